@@ -1,0 +1,53 @@
+Partial Class frmIPMDAR_Settings
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label As System.Windows.Forms.Label
+    Private WithEvents MenuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnuiFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CreateNewProfileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RenameToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnSaveSettings As Button
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents TabControl As System.Windows.Forms.TabControl
+    Friend WithEvents tabpgFieldMapping As TabPage
+    Friend WithEvents tabpgCustomField As TabPage
+    Friend WithEvents cbComments As System.Windows.Forms.ComboBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents cbSub As System.Windows.Forms.ComboBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents cbWP As System.Windows.Forms.ComboBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents cbIMP As System.Windows.Forms.ComboBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents cbCA As System.Windows.Forms.ComboBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cbSOW As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents cbOBS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents cbEVT As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents tlpCustomFields As TableLayoutPanel
+    Friend WithEvents txtTaskField1_Name As TextBox
+    Friend WithEvents txtTaskField1_Comments As TextBox
+    Friend WithEvents cbTaskField1_Field As ComboBox
+    Friend WithEvents Panel10 As Panel
+    Friend WithEvents txtTaskField10_Comments As TextBox
+    Friend WithEvents txtTaskField10_Name As TextBox
+    Friend WithEvents cbTaskField10_Field As ComboBox
+    Friend WithEvents Panel9 As Panel
+    Friend WithEvents txtTaskField5_Comments As TextBox
+    Friend WithEvents txtTaskField5_Name As TextBox
+    Friend WithEvents cbTaskField5_Field As ComboBox
+    Friend WithEvents Panel8 As Panel
+    Friend WithEvents txtTaskField9_Comments As TextBox
+    Friend WithEvents txtTaskField9_Name As TextBox
+    Friend WithEvents cbTaskField9_Field As ComboBox
+    Friend WithEvents Panel7 As Panel
+    Friend WithEvents txtTaskField4_Comments As TextBox
+    Friend WithEvents txtTaskField4_Name As TextBox
+End Class
