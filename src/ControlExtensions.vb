@@ -1,5 +1,6 @@
 Module ControlExtensions
     'Turns double buffering on or off for any object derived from System.Windows.Forms.Control
+    <System.Runtime.CompilerServices.Extension()>
     Public Sub DoubleBuffering(oTargetCtrl As System.Windows.Forms.Control, bEnable As Boolean)
 
         ' DoubleBuffered is protected on Control, so only reflection with the NonPublic flag can

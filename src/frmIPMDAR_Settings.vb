@@ -84,6 +84,14 @@ Partial Public Class frmIPMDAR_Settings
     ''' throws.
     ''' </summary>
     Dim mySavedControls() As MySavedControl
+    Private Structure MySavedControl 'A saved control, its name and the value it was loaded or saved with
+        ''' <summary>
+        ''' Held as Object so that .Checked and .Value bind late for check boxes and date pickers.
+        ''' </summary>
+        Dim Control As Object
+        Dim Name As String
+        Dim Value As String
+    End Structure
     Dim bForceClose As Boolean
     ''' <summary>
     ''' This is Nothing until assigned. String comparisons treat Nothing as equal to an empty
