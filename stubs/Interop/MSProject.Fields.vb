@@ -99,7 +99,7 @@ Namespace Microsoft.Office.Interop.MSProject
         Public Function ParseDuration(v As Object, minutesPerDay As Double) As Double
             If v Is Nothing Then Return 0
             If TypeOf v Is Integer OrElse TypeOf v Is Long OrElse TypeOf v Is Double OrElse TypeOf v Is Decimal OrElse TypeOf v Is Single Then Return CDbl(v)
-            Dim s = CStr(v).Trim().ToLowerInvariant()
+            Dim s = CStr(v).Trim().ToLowerInvariant().TrimStart("+"c)
             Dim m = Text.RegularExpressions.Regex.Match(s, "^(-?[0-9.]+)\s*(e?)([a-z]*)\??$")
             If Not m.Success Then Throw New COMException("The duration is not valid: " & s)
             Dim n = Double.Parse(m.Groups(1).Value, CultureInfo.InvariantCulture)

@@ -58,17 +58,17 @@ Namespace Microsoft.Office.Interop.MSProject
             End If
             CalendarName = If(Doc.Value(Of String)("Calendar"), BaseCalendars(1).Name)
             For Each p As JProperty In If(Doc("DocumentProperties"), New JObject())
-                BuiltinDocumentProperties.Add(p.Name, False, MsoDocProperties.msoPropertyTypeString, p.Value.ToObject(Of Object)())
+                BuiltinDocumentProperties.Add(p.Name, False, MsoDocProperties.msoPropertyTypeString, Plain(p.Value))
             Next
             If Not BuiltinDocumentProperties.List.Any(Function(p) p.Name = "Keywords") Then BuiltinDocumentProperties.Add("Keywords", False, MsoDocProperties.msoPropertyTypeString, "")
             For Each p As JProperty In If(Doc("CustomDocumentProperties"), New JObject())
-                CustomDocumentProperties.Add(p.Name, False, MsoDocProperties.msoPropertyTypeString, p.Value.ToObject(Of Object)())
+                CustomDocumentProperties.Add(p.Name, False, MsoDocProperties.msoPropertyTypeString, Plain(p.Value))
             Next
             ProjectSummaryTask = New Task(Me)
             ProjectSummaryTask.Values("Name") = Name
             ProjectSummaryTask.Values("OutlineLevel") = 0
             For Each p As JProperty In If(Doc("ProjectFields"), New JObject())
-                ProjectSummaryTask.Values(Fields.Find(p.Name).Key) = p.Value.ToObject(Of Object)()
+                ProjectSummaryTask.Values(Fields.Find(p.Name).Key) = Plain(p.Value)
             Next
             For Each t As JObject In If(Doc("Tasks"), New JArray())
                 Dim task As New Task(Me)
@@ -76,7 +76,7 @@ Namespace Microsoft.Office.Interop.MSProject
                     If p.Name = "Predecessors" Then Continue For
                     Dim f = Fields.Find(p.Name)
                     If f Is Nothing Then Throw New FormatException("Unknown task field in schedule: " & p.Name)
-                    task.Values(f.Key) = If(p.Value.Type = JTokenType.Null, Nothing, p.Value.ToObject(Of Object)())
+                    task.Values(f.Key) = Plain(p.Value)
                 Next
                 AllTasks.Add(task)
             Next
@@ -102,6 +102,12 @@ Namespace Microsoft.Office.Interop.MSProject
                 Next
             Next
         End Sub
+
+        Private Shared Function Plain(v As JToken) As Object
+            If v.Type = JTokenType.Null Then Return Nothing
+            If TypeOf v Is JValue Then Return CType(v, JValue).Value
+            Return v.ToString()
+        End Function
 
         Private Shared Function ReadShifts(a As JToken) As List(Of TimeSpan())
             Return a.Select(Function(s) New TimeSpan() {TimeSpan.Parse(CStr(s(0))), TimeSpan.Parse(CStr(s(1)))}).ToList()

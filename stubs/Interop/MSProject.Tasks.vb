@@ -94,6 +94,13 @@ Namespace Microsoft.Office.Interop.MSProject
 
         Public ReadOnly Property Parent As Project
 
+        ' The fields the schedule file or a job gave this task, for the host's grid.
+        Public ReadOnly Property FieldNames As IEnumerable(Of String)
+            Get
+                Return Values.Keys.Select(Function(k) Fields.Find(k).Name)
+            End Get
+        End Property
+
         Friend Function Raw(key As String) As Object
             Dim v As Object = Nothing
             Values.TryGetValue(key, v)
