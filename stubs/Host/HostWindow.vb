@@ -2,7 +2,8 @@
 ' stand-in, creates QuasaVia.AddinModule and connects it through the Add-in Express stand-in, and shows the
 ' OBTEREL ribbon (one button per ribbon button, split button and menu item, by caption) above a read-only
 ' grid of the tasks. It raises WindowActivate when the window is activated and ApplicationBeforeClose when
-' it closes, and "Save Schedule" writes the tasks back to the file.
+' it closes, and "Save Schedule" writes the tasks back to the file. It also registers Milestones Professional
+' (the class key and file-type keys an install creates under HKLM\Software\Classes) for its stand-in.
 Imports AddinExpress.MSO
 Imports MSP = Microsoft.Office.Interop.MSProject
 
@@ -15,6 +16,9 @@ Public Class HostWindow
     Private ReadOnly ribbon As New FlowLayoutPanel With {.Dock = DockStyle.Top, .AutoSize = True}
 
     Public Sub New(schedulePath As String)
+        For Each key In {"Milestones", ".mlb", ".mld", ".mle", ".mlf", ".mlg", ".mlh", ".mlj"}
+            Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\Classes\" & key).Close()
+        Next
         ProjectApp.FileOpenEx(schedulePath)
         Addin = New QuasaVia.AddinModule
         Addin.Connect(ProjectApp)
