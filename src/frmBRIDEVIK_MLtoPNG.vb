@@ -446,7 +446,7 @@ Public Class frmBRIDEVIK_MLtoPNG
 
         For Each sCurSubKey In rkClassRoot.GetSubKeyNames
             'if this key is "Milestones", we *may* have it installed
-            If sCurSubKey = "Milestones" Then isMilesInstalled = True
+            If sCurSubKey.ToLower = "milestones" Then isMilesInstalled = True
             'check to see if it is one of files we check for
             Select Case sCurSubKey.ToLower
                 Case ".mlj", ".mlh", ".mlg", ".mlf", ".mle", ".mld", ".mlb"
