@@ -1,0 +1,99 @@
+' MilestonesPro to PNG (frmBRIDEVIK_MLtoPNG): finds Milestones Professional files in a folder and saves their
+' pages as PNG through the Milestones stand-in (a document is a text file with one line per page).
+<TestFixture, NonParallelizable>
+Public Class MilestonesToPngTests
+
+    <Test>
+    Public Sub SearchesWithAndWithoutSubfoldersAndExportsTheSelectedFiles()
+        Using host As New TestHost()
+            Dim import = Path.Combine(host.Folder, "charts")
+            Directory.CreateDirectory(Path.Combine(import, "sub"))
+            File.WriteAllLines(Path.Combine(import, "Alpha.mlx"), {"Summary", "Detail"})
+            File.WriteAllLines(Path.Combine(import, "Bravo.mlx"), {"Summary"})
+            File.WriteAllLines(Path.Combine(import, "sub", "Charlie.mlx"), {"Summary"})
+            File.WriteAllText(Path.Combine(import, "notes.txt"), "not a chart")
+            Dim export = Directory.CreateDirectory(Path.Combine(host.Folder, "png")).FullName
+
+            host.Click("MilestonesPro to PNG")
+            Assert.That(host.Seen, [Is].Empty, "the activation stand-in refuses, so the click opens nothing")
+            Dim frm = Open(host)
+            Assert.That(host.Seen, Has.None.StartsWith("BRIDEVIK Utilities"), "Milestones Professional is detected as installed")
+
+            Ctl(Of TextBox)(frm, "txtImportLoc").Text = import
+            Ctl(Of CheckBox)(frm, "chkSearchSubs").Checked = False
+            Ctl(Of Button)(frm, "btnSearch").PerformClick()
+            Assert.That(Found(frm), [Is].EquivalentTo({"Alpha.mlx", "Bravo.mlx"}))
+            Ctl(Of CheckBox)(frm, "chkSearchSubs").Checked = True
+            Ctl(Of Button)(frm, "btnSearch").PerformClick()
+            Assert.That(Found(frm), [Is].EquivalentTo({"Alpha.mlx", "Bravo.mlx", "Charlie.mlx"}))
+
+            Ctl(Of DataGridView)(frm, "dgvFoundFiles").Rows(Array.IndexOf(Found(frm), "Bravo.mlx")).Cells("Col_Select").Value = False
+            Ctl(Of TextBox)(frm, "txtExportLoc").Text = export
+            Ctl(Of Button)(frm, "btnSaveFiles").PerformClick()
+            Assert.That(host.Seen, Has.Some.EndsWith("Export process complete!"))
+            Assert.That(Directory.GetFiles(export).Select(AddressOf Path.GetFileName), [Is].EquivalentTo({"Alpha.PNG", "Charlie.PNG"}))
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub ExportToAMissingFolderIsRefused()
+        Using host As New TestHost()
+            Dim frm = Open(host)
+            Ctl(Of TextBox)(frm, "txtExportLoc").Text = Path.Combine(host.Folder, "missing")
+            Ctl(Of Button)(frm, "btnSaveFiles").PerformClick()
+            Assert.That(host.Seen, Has.Some.Contains("The export location does not exist."))
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub FoldersAndSubfolderChoiceAreKeptPerProfileTag()
+        Using host As New TestHost(edit:=Sub(doc) doc("DocumentProperties")("Keywords") = "BRIDEVIK:Alpha")
+            Dim frm = Open(host)
+            host.Answer = Function(f) Answer(f, host.Folder)
+            Ctl(Of Button)(frm, "btnImpBrowse").PerformClick()
+            host.Answer = Function(f) Answer(f, Path.GetTempPath())
+            Ctl(Of Button)(frm, "btnExpBrowse").PerformClick()
+            Ctl(Of CheckBox)(frm, "chkSearchSubs").Checked = True
+            Ctl(Of Button)(frm, "btnSearch").PerformClick()
+            frm.Close()
+
+            For Each tag In {"Beta", "Alpha"}
+                host.App.ActiveProject.CustomDocumentProperties("BRIDEVIK_Profile").Value = tag
+                frm = Open(host)
+                Dim saved = tag = "Alpha"
+                Assert.That(Ctl(Of TextBox)(frm, "txtImportLoc").Text = host.Folder, [Is].EqualTo(saved), tag)
+                Assert.That(Ctl(Of TextBox)(frm, "txtExportLoc").Text = Path.GetTempPath(), [Is].EqualTo(saved), tag)
+                Assert.That(Ctl(Of CheckBox)(frm, "chkSearchSubs").Checked, [Is].EqualTo(saved), tag)
+                frm.Close()
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>Opens the form as the ribbon handler does after activation (shown modeless here).</summary>
+    Private Shared Function Open(host As TestHost) As frmBRIDEVIK_MLtoPNG
+        host.Answer = Function(f) Answer(f)
+        Dim frm As New frmBRIDEVIK_MLtoPNG
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    ''' <summary>Leaves the form under test open, picks this folder in Mono's folder dialog (its DialogForm
+    ''' holds the dialog as "owner") and answers the rest with OK.</summary>
+    Private Shared Function Answer(f As Form, Optional folder As String = Nothing) As Boolean
+        If TypeOf f Is frmBRIDEVIK_MLtoPNG Then Return True
+        Dim owner = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim dialog = If(owner Is Nothing, Nothing, TryCast(owner.GetValue(f), FolderBrowserDialog))
+        If dialog IsNot Nothing Then dialog.SelectedPath = folder
+        Return TestHost.Close(f, DialogResult.OK)
+    End Function
+
+    Private Shared Function Ctl(Of T As Control)(frm As Form, name As String) As T
+        Return CType(frm.Controls.Find(name, True)(0), T)
+    End Function
+
+    Private Shared Function Found(frm As Form) As String()
+        Return Ctl(Of DataGridView)(frm, "dgvFoundFiles").Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("Col_Name").Value)).ToArray()
+    End Function
+
+End Class
