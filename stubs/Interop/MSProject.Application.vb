@@ -399,6 +399,7 @@ Namespace Microsoft.Office.Interop.MSProject
         End Function
 
         Public Function CalculateProject() As Boolean
+            ActiveProject.Calculate()
             Return True
         End Function
 
