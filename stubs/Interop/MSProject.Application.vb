@@ -106,7 +106,7 @@ Namespace Microsoft.Office.Interop.MSProject
         Public ReadOnly Property ActiveWindow As Window
             Get
                 If ActiveProject Is Nothing Then Throw New COMException("No project is open.")
-                Return New Window With {.Caption = ActiveProject.Name}
+                Return New Window With {.Caption = ActiveProject.Name, .Project = ActiveProject}
             End Get
         End Property
 
