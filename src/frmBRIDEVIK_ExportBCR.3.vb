@@ -8,6 +8,17 @@ Partial Public Class frmBRIDEVIK_ExportBCR
     Private Const sApp As String = "BRIDEVIK Utilities - Export BCR"
     Private Const EXPDATEFMT As String = "yyyy-MM-dd"
     Private oFilterTasks As MSP.Tasks
+    ''' <summary>
+    ''' Registry application name of the BRIDEVIK Settings form; the section is the profile tag.
+    ''' </summary>
+    Private Const IPMSETTINGS_SAVE As String = "SharedFlds_BRIDEVIKUtils"
+    ''' <summary>
+    ''' Closed tasks are named "CLOSED - ...", as Inspect Schedule's BRIDEVIK checks also expect.
+    ''' </summary>
+    Private Const ENDED As String = "CLOSED -"
+    Private Const AllowedEVTS As String = frmInspectSched.AllowedEVTS
+    Private Const ISSUEERROR As String = "Error"
+    Private Const ISSUEWARNING As String = "Warning"
 
     Friend WithEvents StatusStrip As System.Windows.Forms.StatusStrip
     Friend WithEvents tsslStatus As System.Windows.Forms.ToolStripStatusLabel
@@ -56,14 +67,12 @@ Partial Public Class frmBRIDEVIK_ExportBCR
         End Try
     End Function
 
-    Private Sub frmBRIDEVIK_ExportBCR_Activated(sender As Object, e As System.EventArgs)
+    Private Sub frmBRIDEVIK_ExportBCR_Activated(sender As Object, e As System.EventArgs) Handles Me.Activated
         If Me.Width < 600 Then txtBCRNum.Focus()
     End Sub
 
-    Private Sub frmBRIDEVIK_ExportBCR_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmBRIDEVIK_ExportBCR_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         AddinModule.CurrentInstance.bExportBCROpen = False
-        ' Releases this form's reference to the Project application.
-        If objProject IsNot Nothing Then Marshal.ReleaseComObject(objProject)
         DialogResult = System.Windows.Forms.DialogResult.Abort
     End Sub
 
@@ -154,13 +163,13 @@ Partial Public Class frmBRIDEVIK_ExportBCR
         End Try
     End Function
 
-    Private Sub frmBRIDEVIK_ExportBCR_Load(sender As Object, e As System.EventArgs)
+    Private Sub frmBRIDEVIK_ExportBCR_Load(sender As Object, e As System.EventArgs) Handles Me.Load
 10:
 20:
         Try
 30:
             If objProject Is Nothing Then
-                objProject = CType(Marshal.GetActiveObject("MSProject.Application"), MSP.Application)
+                objProject = AddinModule.CurrentInstance.HostApplication
             End If
 
 40:
@@ -185,7 +194,68 @@ Partial Public Class frmBRIDEVIK_ExportBCR
         End Try
     End Sub
 
-    Private Sub dgvIssues_CellContentClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs)
+    ''' <summary>
+    ''' Reads the ten field names of the profile tag's BRIDEVIK settings (the first word of each saved
+    ''' value, so "Not Applicable" gives "Not"), selects the tasks whose BCR field equals the number
+    ''' and validates them. Issues are listed in the widened form; any error stops the export, while
+    ''' warnings alone do not.
+    ''' </summary>
+    Private Sub btnRun_Click(sender As Object, e As System.EventArgs) Handles btnRun.Click
+10:     Dim colIssues() As LogicIssue
+20:     Dim sProfile As String
+30:     Dim sFile As String = ""
+
+40:     Try
+50:         sProfile = AddinModule.CurrentInstance.GetProfileTag()
+60:         BCRFLD = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbBCR", ""), " ")(0)
+70:         CAFLD = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbControlAccount", ""), " ")(0)
+80:         WPFLD = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbWorkPackage", ""), " ")(0)
+90:         EVTFLD = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbEVT", ""), " ")(0)
+100:        CAMPCFLD = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbCAMPC", ""), " ")(0)
+110:        BaseWBSFLD = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbBaseWBS", ""), " ")(0)
+120:        MSIDFLD = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbMileID", ""), " ")(0)
+130:        MSWtFLD = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbMileWgt", ""), " ")(0)
+140:        EXMPFLD = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbExemptions", ""), " ")(0)
+150:        RISKFLD = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbRiskID", ""), " ")(0)
+
+160:        dgvIssues.Rows.Clear()
+170:        objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, Create:=True, OverwriteExisting:=True, _
+                              FieldName:=BCRFLD, Test:="equals", Value:=txtBCRNum.Text, ShowInMenu:=False, ShowSummaryTasks:=False)
+180:        SafeFilter(FILTERNAME)
+190:        objProject.SelectSheet()
+200:        oFilterTasks = objProject.ActiveSelection.Tasks
+210:        If oFilterTasks Is Nothing Then
+220:            MessageUser.ShowError(Me, "No activities were found with BCR # [" & txtBCRNum.Text & "].", sApp)
+230:            Exit Sub
+240:        End If
+
+250:        colIssues = FindLogicIssues()
+260:        SetStat("")
+270:        If colIssues IsNot Nothing Then
+280:            For Each oIssue As LogicIssue In colIssues
+290:                dgvIssues.Rows.Add(oIssue.UID, If(oIssue.UID = "", "", CStr(oIssue.ID)), oIssue.Type, oIssue.Cause)
+300:            Next
+310:            Me.ClientSize = New System.Drawing.Size(dgvIssues.Right + 12, dgvIssues.Bottom + StatusStrip.Height + 12)
+320:            dgvIssues.Visible = True
+330:            If colIssues.Any(Function(oIssue) oIssue.Type = ISSUEERROR) Then
+340:                MessageUser.ShowError(Me, "Errors were found in this BCR and it was not exported. Please correct the issues listed and try again.", sApp)
+350:                Exit Sub
+360:            End If
+370:        End If
+
+380:        CreateCSV(sFile)
+390:        MessageUser.ShowInfo(Me, "The BCR was exported to " & sFile, sApp)
+
+400:    Catch ex As Exception
+410:        If Not ex.Data.Contains("Procedure") Then
+420:            ex.Data.Add("Procedure", "btnRun_Click")
+430:            ex.Data.Add("ERL", Err.Erl.ToString)
+440:        End If
+450:        MessageUser.ShowRuntimeError(Me, sApp, ex.Data("Procedure").ToString, CLng(ex.Data("ERL").ToString), Err.Number, ex.Message)
+460:    End Try
+    End Sub
+
+    Private Sub dgvIssues_CellContentClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvIssues.CellContentClick
         Dim ColSelected As System.Windows.Forms.DataGridViewColumn = dgvIssues.Columns(e.ColumnIndex)
         If TypeOf (ColSelected) Is System.Windows.Forms.DataGridViewLinkColumn Then
             'If user clicks on the UID column then find the task by the unique ID and select it in the task sheet.
@@ -250,6 +320,54 @@ Partial Public Class frmBRIDEVIK_ExportBCR
 190:
             Me.Close()
 200:
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Grows the array by one. oTask is Nothing for a finding about a whole package, which then has no
+    ''' ID or UID; bWarning marks the softer findings, which do not stop the export.
+    ''' </summary>
+    Private Sub AddIssue(ByRef colIssues() As LogicIssue, oTask As Object, sCause As String, bWarning As Boolean)
+10:     Dim iIssue As Integer = 0
+
+20:     If colIssues IsNot Nothing Then iIssue = UBound(colIssues) + 1
+30:     ReDim Preserve colIssues(iIssue)
+40:     If oTask IsNot Nothing Then
+50:         colIssues(iIssue).ID = oTask.ID
+60:         colIssues(iIssue).UID = CStr(oTask.UniqueID)
+70:     End If
+80:     colIssues(iIssue).Cause = sCause
+90:     colIssues(iIssue).Type = If(bWarning, ISSUEWARNING, ISSUEERROR)
+    End Sub
+
+    ''' <summary>
+    ''' A task is a milestone of a weighted package when it carries a Milestone ID or a Milestone
+    ''' Weight; blank and "0" mean none.
+    ''' </summary>
+    Private Function IsMilestone(lID As Long) As Boolean
+10:     Dim sMileID As String = objProject.ActiveProject.Tasks(lID).GetField(objProject.FieldNameToFieldConstant(MSIDFLD))
+20:     Dim sMileWgt As String = objProject.ActiveProject.Tasks(lID).GetField(objProject.FieldNameToFieldConstant(MSWtFLD))
+
+30:     IsMilestone = (sMileID <> "" And sMileID <> "0") Or (sMileWgt <> "" And sMileWgt <> "0")
+    End Function
+
+    ''' <summary>
+    ''' In a Gantt or task sheet view the top pane gets the focus and its selection first, so the task
+    ''' filter applies to the task table.
+    ''' </summary>
+    Private Sub SafeFilter(sFilterName As String)
+10:     Try
+20:         If objProject.ActiveWindow.TopPane.View.Screen = MSP.PjViewScreen.pjGantt Or _
+                objProject.ActiveWindow.TopPane.View.Screen = MSP.PjViewScreen.pjTaskSheet Then
+30:             objProject.WindowActivate(TopPane:=True)
+40:             objProject.SelectRow(Row:=0)
+50:         End If
+60:         objProject.FilterApply(Name:=sFilterName)
+
+        Catch ex As Exception
+70:         ex.Data.Add("Procedure", "SafeFilter")
+80:         ex.Data.Add("ERL", Err.Erl.ToString)
+90:         Throw ex
         End Try
     End Sub
 

@@ -126,7 +126,7 @@ Partial Public Class frmBRIDEVIK_ExportBCR
 980:                                                End If
 990:                                            End If
 
-1000:                                           If IsMilestone(oTask.ID) And Not oTask.GetField(objProject.FieldNametoFieldConstant(MSIDFLD)) = oTask.UniqueID Then
+1000:                                           If IsMilestone(oTask.ID) And Not oTask.GetField(objProject.FieldNametoFieldConstant(MSIDFLD)) = CStr(oTask.UniqueID) Then
 1010:                                               AddIssue(colLogicIssues, oTask, "Milestone ID does not equal activity UID.", True)
 1020:                                           Else
 1040:                                               If oTask.GetField(objProject.FieldNametoFieldConstant(CAFLD)) & "-" & oTask.UniqueID _

@@ -35,7 +35,7 @@ Partial Public Class frmInspectSched
     ''' Every code, including the first and last, sits between pipes, so searching for "|PC|"
     ''' matches only PC and not MWPC.
     ''' </summary>
-    Private Const AllowedEVTS As String = "|PP|0/100|25/75|40/60|50/50|PC|LOE|MW|BE|AE|MWPC|"  'Event types for OTB
+    Friend Const AllowedEVTS As String = "|PP|0/100|25/75|40/60|50/50|PC|LOE|MW|BE|AE|MWPC|"  'Event types for OTB
     ''' <summary>
     ''' Uses the same pipe-wrapped format as AllowedEVTS.
     ''' </summary>
