@@ -1,23 +1,10 @@
-' Stand-in for Microsoft Project's object model (Microsoft.Office.Interop.MSProject): the active window's top
-' pane and its view (the host shows the tasks' Gantt Chart sheet), and what CalculateProject does to the
-' dates. It is not a scheduler: the dates a task has (from the file, or as a job set them) are the schedule
+' Stand-in for Microsoft Project's object model (Microsoft.Office.Interop.MSProject): what CalculateProject
+' does to the dates. It is not a scheduler: the dates a task has (from the file, or as a job set them) are the schedule
 ' for the duration it had then. When its duration changes, its finish moves by the change in working time,
 ' and the tasks linked after it move later by whatever the move leaves after the slack on each link; set the
 ' duration back and the dates go back. Nothing is pulled earlier than those dates but the finish of a task
 ' whose own duration shrank.
 Namespace Microsoft.Office.Interop.MSProject
-
-    Partial Public Class Window
-        Public ReadOnly Property TopPane As New Pane
-    End Class
-
-    Public Class Pane
-        Public ReadOnly Property View As New View
-    End Class
-
-    Public Class View
-        Public ReadOnly Property Screen As PjViewScreen = PjViewScreen.pjGantt
-    End Class
 
     Partial Public Class Project
         ''' <summary>Per task: the duration, start and finish it had when its dates were last set other than by CalculateProject.</summary>
