@@ -68,9 +68,8 @@ Public Class frmBRIDEVIK_Baseline
 
 48960:
 
-			' Attaches to the running Project instance; if none is running this throws a
-			' COMException, which is reported as "no valid schedule".
-			If objProject Is Nothing Then objProject = CType(Marshal.GetActiveObject("MSProject.Application"), MSP.Application)
+			' Takes the Project instance that hosts the add-in.
+			If objProject Is Nothing Then objProject = AddinModule.CurrentInstance.HostApplication
 48970:
 
 			' Touching ActiveWindow makes a late-bound call that fails when no schedule window is
@@ -387,13 +386,120 @@ ErrHandler:
 
 	End Function
 
+	''' <summary>
+	''' Reads the baseline EV workbook the user picks (first worksheet, header in row 1) through Excel
+	''' and writes each row's EVT, milestone ID, milestone weight, exemptions and, when mapped, base WBS
+	''' into the task with the row's Unique ID. An empty cell leaves the field as it is. The first empty
+	''' UID ends the rows; UIDs not in the schedule are listed to the user at the end with their WBS.
+	''' </summary>
+	Private Sub ImportBaseEV()
+		Const sProcedure As String = "ImportBaseEV"
+		Dim xlApp As Object = Nothing
+		Dim xlBook As Object = Nothing
+		Dim xlSheet As Object
+		Dim oTask As MSP.Task
+		Dim sFile As String
+		Dim sUID As String
+		Dim sExceptions As String = ""
+		Dim iRow As Integer
+
+50070:
+		Try
+50080:
+			sFile = MessageUser.GetUserFile(Me, "Please select the Excel baseline EV file", "Excel Files (*.xlsx;*.xlsm;*.xls)|*.xlsx;*.xlsm;*.xls", 1)
+50090:
+			If sFile = "" Then Exit Sub
+
+50100:
+			StatusBar("Opening " & sFile)
+50110:
+			xlApp = CreateObject("Excel.Application")
+50120:
+			xlBook = xlApp.Workbooks.Open(sFile)
+50130:
+			xlSheet = xlBook.Worksheets(1)
+
+50140:
+			iRow = iStartRow
+50150:
+			sUID = Trim(CStr(xlSheet.Cells(iRow, iUIDCol).Value))
+50160:
+			Do While sUID <> ""
+50170:
+				StatusBar("Importing row " & CStr(iRow) & ", task UID " & sUID)
+50180:
+				oTask = Nothing
+50190:
+				Try
+					oTask = objProject.ActiveProject.Tasks.UniqueID(sUID)
+				Catch ex As Exception
+					' Not in the schedule: reported below.
+				End Try
+
+50200:
+				If oTask Is Nothing Then
+50210:
+					sExceptions = sExceptions & "UID " & sUID & ", WBS " & CStr(xlSheet.Cells(iRow, iWBSCol).Value) & vbCrLf
+50220:
+				Else
+50230:
+					SetFieldFromCell(oTask, lEVMFld, xlSheet.Cells(iRow, iEVMCol).Value)
+50240:
+					SetFieldFromCell(oTask, lMileIDFld, xlSheet.Cells(iRow, iMileIDCol).Value)
+50250:
+					SetFieldFromCell(oTask, lMileWgtFld, xlSheet.Cells(iRow, iMileWgtCol).Value)
+50260:
+					SetFieldFromCell(oTask, CLng(lExemptionFld), xlSheet.Cells(iRow, iExemptionsCol).Value)
+50270:
+					If lBaseWBSFld <> "-1" Then SetFieldFromCell(oTask, CLng(lBaseWBSFld), xlSheet.Cells(iRow, iBaseWBSCol).Value)
+50280:
+				End If
+
+50290:
+				iRow = iRow + 1
+50300:
+				sUID = Trim(CStr(xlSheet.Cells(iRow, iUIDCol).Value))
+50310:
+			Loop
+
+50320:
+			StatusBar("")
+50330:
+			If sExceptions <> "" Then
+50340:
+				MessageUser.ShowError(Me, "These rows were not imported because their UID is not in the schedule:" & vbCrLf & sExceptions, sApp)
+50350:
+			Else
+50360:
+				MessageUser.ShowInfo(Me, "Import Process Complete", sApp)
+50370:
+			End If
+
+50380:
+		Catch ex As Exception
+50390:
+			MessageUser.ShowRuntimeError(Me, sApp, sProcedure, Err.Erl, Err.Number, Err.Description)
+
+		Finally
+50400:
+			If xlBook IsNot Nothing Then xlBook.Close(False)
+50410:
+			If xlApp IsNot Nothing Then xlApp.Quit()
+50420:
+		End Try
+
+	End Sub
+
+	''' <summary>
+	''' Writes a cell's value into a task field; an empty cell leaves the field unchanged.
+	''' </summary>
+	Private Sub SetFieldFromCell(ByVal oTask As MSP.Task, ByVal lField As Long, ByVal vValue As Object)
+		If CStr(vValue) <> "" Then oTask.SetField(lField, CStr(vValue))
+	End Sub
+
 	Private Sub frmBRIDEVIK_Baseline_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
 
-		'Release active object
 		If objProject IsNot Nothing Then
-			' Releases the COM reference taken in Load so this form does not keep Project
-			' referenced after closing.
-			System.Runtime.InteropServices.Marshal.ReleaseComObject(objProject)
 			Me.DialogResult = Windows.Forms.DialogResult.Abort
 		End If
 	End Sub
