@@ -1,6 +1,6 @@
 ''' <summary>
-''' Import/export dialog for schedule status. The exports collect LogicIssue entries, list them in
-''' the grid and keep the form open when any are found.
+''' Import/export dialog for schedule status. The exports and the import collect LogicIssue
+''' entries, list them in the grid and keep the form open when any are found.
 ''' </summary>
 Public Class frmBRIDEVIK_Status
     ''' <summary>
@@ -9,7 +9,7 @@ Public Class frmBRIDEVIK_Status
     ''' </summary>
     Private Const sApp As String = "BRIDEVIK Utilites - Import/Export Status"
     ''' <summary>
-    ''' Held from Load until FormClosing releases it.
+    ''' Taken from the host in Load.
     ''' </summary>
     Private objProject As Object
 
@@ -82,7 +82,7 @@ Public Class frmBRIDEVIK_Status
 
     Private Const sOpenTest As String = "Please select the Excel status file"
     ''' <summary>
-    ''' Set True by an export that found issues so btnRun_Click keeps the form open with the grid;
+    ''' Set True by a run that found issues so btnRun_Click keeps the form open with the grid;
     ''' reset to False before each run.
     ''' </summary>
     Private bDontClose As Boolean
@@ -101,10 +101,10 @@ Public Class frmBRIDEVIK_Status
         End Set
     End Property
     ''' <summary>
-    ''' Attaches to the running Project instance; a COMException shows the open-schedule message and
-    ''' closes the form. The mode comes from StatusSwitch, so it must be set before the form loads.
-    ''' The checkbox setting is stored as text and converted to Boolean, with an empty value meaning
-    ''' unchecked. The format index defaults to 1, which is "BRIDEVIK" given the designer item order MPM,
+    ''' Takes the Project instance that hosts the add-in; a COMException shows the open-schedule
+    ''' message and closes the form. The mode comes from StatusSwitch, so it must be set before the
+    ''' form loads. The checkbox setting is stored as text and converted to Boolean, with an empty
+    ''' value meaning unchecked. The format index defaults to 1, which is "BRIDEVIK" given the designer item order MPM,
     ''' BRIDEVIK, and btnRun_Click relies on that same order.
     ''' </summary>
     Private Sub frmBRIDEVIK_Status_Load(sender As Object, e As EventArgs) Handles Me.Load
@@ -113,9 +113,9 @@ Public Class frmBRIDEVIK_Status
 
 30:     Try
 40:         If objProject Is Nothing Then
-                ' Cast to the typed Application but stored in an Object field, so every later
-                ' member call is late-bound and a wrong member name only fails at run time.
-                objProject = CType(System.Runtime.InteropServices.Marshal.GetActiveObject("MSProject.Application"), Microsoft.Office.Interop.MSProject.Application)
+                ' The Project instance that hosts the add-in, stored in an Object field, so every
+                ' later member call is late-bound and a wrong member name only fails at run time.
+                objProject = AddinModule.CurrentInstance.HostApplication
             End If
 
 50:         Dim sCaption As String = CStr(objProject.ActiveWindow.Caption)
@@ -189,8 +189,8 @@ Public Class frmBRIDEVIK_Status
     ''' StatusBar and the task loops call DoEvents, so a second click would otherwise start another
     ''' run. Field constants are resolved from the settings CheckSettings has just read, and an
     ''' unknown field name ends in the error handler. The export format is saved only when an export
-    ''' runs. Afterwards the form closes unless an export set bDontClose, in which case the grid is
-    ''' shown and the button re-enabled.
+    ''' runs, the Physical % Complete choice only when an import runs. Afterwards the form closes
+    ''' unless a run set bDontClose, in which case the grid is shown and the button re-enabled.
     ''' </summary>
     Private Sub btnRun_Click(sender As Object, e As EventArgs) Handles btnRun.Click
 
@@ -217,6 +217,7 @@ Public Class frmBRIDEVIK_Status
 
 190:            If sBRIDEVIKStatusSwitch = "STATUS IMPORT" Then
 200:                StatusSwitch = "STATUS IMPORT"
+205:                SaveSetting(sApp, "Options", "ckSetPhyPC", ckSetPhyPC.Checked)
 210:                Me.Activate()
 220:                Me.Refresh()
 230:                ImportStatus()
@@ -342,16 +343,134 @@ ErrorHandler:
     End Function
 
     ''' <summary>
-    ''' Releases the one COM reference this form holds. The dialog result is Abort whenever that
-    ''' reference existed, whatever the outcome of the run.
+    ''' The dialog result is Abort whenever the form holds the Project instance, whatever the
+    ''' outcome of the run.
     ''' </summary>
     Private Sub frmBRIDEVIK_Status_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         If Not objProject Is Nothing Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objProject)
             Me.DialogResult = Windows.Forms.DialogResult.Abort
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' Reads the status workbook the user picks (first worksheet, header in row 1, rows until the
+    ''' first empty UID) through Excel. For each row the task with that UID gets the CAM % Complete
+    ''' (and the same Physical % Complete when ckSetPhyPC is checked), forecast start and finish,
+    ''' actual start and finish, and duration; an empty cell leaves the value as it is. A value that
+    ''' cannot be taken is an issue: it goes into the row's issue column and into the grid, and the
+    ''' form stays open. The values the task holds afterwards go into the result columns, and the
+    ''' workbook is saved.
+    ''' </summary>
+    Private Sub ImportStatus()
+10:     Dim xlApp As Object = Nothing
+20:     Dim xlBook As Object = Nothing
+30:     Dim xlSheet As Object
+40:     Dim oTask As Object
+50:     Dim Issues() As LogicIssue = Nothing
+60:     Dim sFile As String
+70:     Dim sUID As String
+80:     Dim sIssue As String
+90:     Dim vValue As Object
+100:    Dim iRow As Integer
+
+110:    Try
+120:        sFile = GetUserFile(Me, sOpenTest, "Excel Files (*.xlsx;*.xlsm;*.xls)|*.xlsx;*.xlsm;*.xls", 1)
+130:        If sFile = "" Then Exit Sub
+
+140:        StatusBar("Opening " & sFile)
+150:        xlApp = CreateObject("Excel.Application")
+160:        xlBook = xlApp.Workbooks.Open(sFile)
+170:        xlSheet = xlBook.Worksheets(1)
+
+180:        iRow = iStartRow
+190:        sUID = Trim(CStr(xlSheet.Cells(iRow, iUIDCol).Value))
+
+200:        Do While sUID <> ""
+210:            StatusBar("Importing row " & CStr(iRow) & ", task UID " & sUID)
+220:            sIssue = ""
+230:            oTask = Nothing
+240:            Try
+250:                oTask = objProject.ActiveProject.Tasks.UniqueID(sUID)
+260:            Catch ex As Exception
+270:                sIssue = "The UID is not in the schedule. "
+280:            End Try
+
+290:            If Not oTask Is Nothing Then
+300:                vValue = xlSheet.Cells(iRow, iCAMPCCol).Value
+310:                If CStr(vValue) = "" Then
+320:                ElseIf IsNumeric(vValue) Then
+330:                    oTask.SetField(lCAMPCFld, CStr(vValue))
+340:                    If ckSetPhyPC.Checked Then oTask.PhysicalPercentComplete = CInt(vValue)
+350:                Else
+360:                    sIssue = sIssue & "CAM % Complete '" & CStr(vValue) & "' is not a number. "
+370:                End If
+
+380:                sIssue = sIssue & SetTaskDate(oTask, "Start", xlSheet.Cells(iRow, iFSCol).Value, "Forecast Start")
+390:                sIssue = sIssue & SetTaskDate(oTask, "Finish", xlSheet.Cells(iRow, iFFCol).Value, "Forecast Finish")
+400:                sIssue = sIssue & SetTaskDate(oTask, "ActualStart", xlSheet.Cells(iRow, iASCol).Value, "Actual Start")
+410:                sIssue = sIssue & SetTaskDate(oTask, "ActualFinish", xlSheet.Cells(iRow, iAFCol).Value, "Actual Finish")
+
+420:                vValue = xlSheet.Cells(iRow, iDurCol).Value
+430:                If CStr(vValue) = "" Then
+440:                ElseIf Not CStr(vValue) Like "*#*" Then
+450:                    sIssue = sIssue & "Duration '" & CStr(vValue) & "' is not a duration. "
+460:                ElseIf IsElapsedDuration(CStr(vValue)) Then
+470:                    sIssue = sIssue & "Duration '" & CStr(vValue) & "' is elapsed; use working time. "
+480:                Else
+490:                    oTask.Duration = objProject.DurationValue(CStr(vValue))
+500:                End If
+
+510:                xlSheet.Cells(iRow, iUIDResCol).Value = oTask.UniqueID
+520:                xlSheet.Cells(iRow, iCAMPCResCol).Value = oTask.GetField(lCAMPCFld)
+530:                xlSheet.Cells(iRow, iFSResCol).Value = oTask.Start
+540:                xlSheet.Cells(iRow, iFFResCol).Value = oTask.Finish
+550:                xlSheet.Cells(iRow, iASResCol).Value = oTask.ActualStart
+560:                xlSheet.Cells(iRow, iAFResCol).Value = oTask.ActualFinish
+570:                xlSheet.Cells(iRow, iDurResCol).Value = objProject.DurationFormat(oTask.Duration)
+580:            End If
+
+590:            xlSheet.Cells(iRow, iIssueCol).Value = Trim(sIssue)
+600:            If sIssue <> "" Then AddIssue(Issues, ISSUETASK, sUID, Trim(sIssue))
+
+610:            iRow = iRow + 1
+620:            sUID = Trim(CStr(xlSheet.Cells(iRow, iUIDCol).Value))
+630:        Loop
+
+640:        xlBook.Save()
+650:        StatusBar("")
+
+660:        If Not Issues Is Nothing Then
+670:            PopulateIssues(Issues)
+680:            ShowError(Me, "Errors were encountered that need to be addressed. Please see the Errors grid on the form and the issue column of the workbook.", sApp)
+690:            bDontClose = True
+700:        Else
+710:            ShowInfo(Me, "Import Process Complete", sApp)
+720:        End If
+
+730:    Catch ex As Exception
+740:        ShowRuntimeError(Me, sApp, "ImportStatus", Err.Erl, Err.Number, Err.Description)
+750:        Me.Close()
+760:    Finally
+770:        If Not xlBook Is Nothing Then xlBook.Close(False)
+780:        If Not xlApp Is Nothing Then xlApp.Quit()
+790:    End Try
+    End Sub
+
+    ''' <summary>
+    ''' Sets a task's date property (Start, Finish, ActualStart or ActualFinish) from a cell; an empty
+    ''' cell leaves it as it is. Returns the issue for a value that is not a date, else "".
+    ''' </summary>
+    Private Function SetTaskDate(oTask As Object, sProperty As String, vValue As Object, sCaption As String) As String
+10:     SetTaskDate = ""
+20:     If CStr(vValue) = "" Then
+30:     ElseIf IsDate(vValue) Then
+40:         CallByName(oTask, sProperty, CallType.Let, CDate(vValue))
+50:     Else
+60:         SetTaskDate = sCaption & " '" & CStr(vValue) & "' is not a date. "
+70:     End If
+    End Function
+
     Private Sub ExportStatus_BRIDEVIK()
 10:     Dim oTask As Microsoft.Office.Interop.MSProject.Task
 20:     Dim oLastMilestone As Microsoft.Office.Interop.MSProject.Task = Nothing
@@ -462,13 +581,13 @@ ErrorHandler:
 910:                        sCLINID = "UNDEFINED"
 920:                        AddIssue(Issues, ISSUETASK, oTask.UniqueID, "Cost Contract Code field didn't contain a value.")
 930:                    ElseIf sCLINID <> sPrevCLINID And sPrevCLINID <> "" Then
-940:                        If Issues.Length = 0 Then
-950:                            StatusBar("Exporting file for Cost Contract Code [" & sCLINID & "]")
-960:                            System.IO.File.WriteAllText(objProject.ActiveProject.Path & "\[" & sCLINID & "] " & System.IO.Path.GetFileNameWithoutExtension(objProject.ActiveProject.Name) & "-BRIDEVIK_STATUS.csv", sResult, oEncoder)
+940:                        If Issues Is Nothing Then
+950:                            StatusBar("Exporting file for Cost Contract Code [" & sPrevCLINID & "]")
+960:                            System.IO.File.WriteAllText(objProject.ActiveProject.Path & "\[" & sPrevCLINID & "] " & System.IO.Path.GetFileNameWithoutExtension(objProject.ActiveProject.Name) & "-BRIDEVIK_STATUS.csv", sResult, oEncoder)
 970:                        End If
 980:                        sResult = ""
-990:                        sPrevCLINID = sCLINID
 1000:                   End If
+1005:                   sPrevCLINID = sCLINID
 1010:               End If
 
                     'Check for leading and trailing milestoneS

@@ -195,15 +195,21 @@ Namespace Microsoft.Office.Interop.MSProject
                 Return Flag("LinkedFields")
             End Get
         End Property
-        Public ReadOnly Property Start As Object
+        Public Property Start As Object
             Get
                 Return DateOrNA("Start")
             End Get
+            Set(value As Object)
+                Values("Start") = value
+            End Set
         End Property
-        Public ReadOnly Property Finish As Object
+        Public Property Finish As Object
             Get
                 Return DateOrNA("Finish")
             End Get
+            Set(value As Object)
+                Values("Finish") = value
+            End Set
         End Property
         Public Property ActualStart As Object
             Get
