@@ -56,7 +56,8 @@ Partial Public Class frmIPMDAR_Settings
     End Sub
 
     ''' <summary>
-    ''' Writes the current Text of every tagged control under "Profile: Default Profile". There is
+    ''' Writes the current Text of every tagged control (a check box's checked state, as SaveSettings
+    ''' writes it) under "Profile: Default Profile". There is
     ''' no Try here, so errors reach the caller.
     ''' </summary>
     Private Sub CreateDefaultProfile(ByRef oContainer As Control)
@@ -70,7 +71,7 @@ Partial Public Class frmIPMDAR_Settings
             If InStr(c.Tag, SAVETAG) > 0 Then
                 ' SaveSetting stores the value under the current user's VB and VBA Program
                 ' Settings key. The section is PROFTAG followed by the profile name.
-                SaveSetting("IPMDAR_Settings", PROFTAG & sDefaultProfileName, c.Name, c.Text)
+                SaveSetting("IPMDAR_Settings", PROFTAG & sDefaultProfileName, c.Name, If(TypeOf c Is CheckBox, CType(c, CheckBox).Checked.ToString, c.Text))
             ElseIf c.HasChildren Then
                 CreateDefaultProfile(c)
             End If
@@ -108,15 +109,17 @@ Partial Public Class frmIPMDAR_Settings
             End If
 
             'Load the profile's controls.
+            ' FindStringExact ignores case, as the registry does: Mono's registry lists
+            ' "Profile: Default Profile" as "profile: default profile".
 17580:      If sProfToUse = "" Then
-17590:          cbProfile.SelectedItem = "Default Profile"
+17590:          cbProfile.SelectedIndex = cbProfile.FindStringExact("Default Profile")
 17600:
             Else
-17610:          cbProfile.SelectedItem = Replace(sProfToUse, PROFTAG, "")
+17610:          cbProfile.SelectedIndex = cbProfile.FindStringExact(Replace(sProfToUse, PROFTAG, ""))
 17620:          If cbProfile.SelectedItem = "" Then
                     ' A name not in the list leaves SelectedItem as Nothing, which compares equal
                     ' to "" here, so an unknown profile falls back to the default.
-                    cbProfile.SelectedItem = "Default Profile"
+                    cbProfile.SelectedIndex = cbProfile.FindStringExact("Default Profile")
 17630:
                 End If
 17640:
@@ -463,7 +466,7 @@ Partial Public Class frmIPMDAR_Settings
 19470:                      If InStr(tb.Name, "_Comments") Then
 19480:                          tb.Text = "Task Field Comments"
 19490:
-                            ElseIf InStr(tb.Name, "_Field") Then
+                            ElseIf InStr(tb.Name, "_Name") Then
 19500:                          tb.Text = "Task Field Name"
 19510:
                             End If
