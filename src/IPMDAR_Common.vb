@@ -95,7 +95,7 @@ Module IPMDAR_Common
 		If Not oBRIDEVIKSetsKey Is Nothing Then
 			arrSubkeyNames = oBRIDEVIKSetsKey.GetSubKeyNames
 			For Each sSubkey In arrSubkeyNames
-				If PROFTAG & sProfileName = sSubkey Then
+				If StrComp(PROFTAG & sProfileName, sSubkey, CompareMethod.Text) = 0 Then
 					bExists = True
 					oBRIDEVIKSetsKey.Close()
 					Return bExists

@@ -137,10 +137,11 @@ Partial Public Class frmIPMDAR_Settings
             For Each sProfName In lFolderKey.GetSubKeyNames
 17070:
                 ' Keeps names containing the tag anywhere, as long as text remains once every
-                ' occurrence is removed. For example, "Profile: Alpha" is listed as "Alpha".
-                If InStr(sProfName, PROFTAG) > 0 And Len(Replace(sProfName, PROFTAG, "")) > 0 Then
+                ' occurrence is removed. For example, "Profile: Alpha" is listed as "Alpha". The tag is
+                ' matched in any case, as Mono's registry returns "profile: alpha".
+                If InStr(1, sProfName, PROFTAG, CompareMethod.Text) > 0 And Len(Replace(sProfName, PROFTAG, "", Compare:=CompareMethod.Text)) > 0 Then
 17080:
-                    cbProfile.Items.Add(Replace(sProfName, PROFTAG, ""))
+                    cbProfile.Items.Add(Replace(sProfName, PROFTAG, "", Compare:=CompareMethod.Text))
 17090:
                 End If
 17100:
