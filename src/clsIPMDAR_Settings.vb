@@ -187,7 +187,7 @@ Public Class clsIPMDAR_Settings
 1040:
 1050:   t = Me.GetType() 'reflect the class instance
 1060:
-1070:   objProject = System.Runtime.InteropServices.Marshal.GetActiveObject("MSProject.Application")
+1070:   objProject = AddinModule.CurrentInstance.HostApplication
 1080:
 1090:
         ' The Catch stores the procedure name and Err.Erl only when no inner call has already
