@@ -93,16 +93,11 @@ Partial Public Class frmInspectSched
 
     ''' <summary>
     ''' A forced close skips the edit-mode check and the RestoreProjAuto call. A normal close is
-    ''' cancelled while Project is in edit mode. Both paths mark the form closed in AddinModule and
-    ''' release the COM object.
+    ''' cancelled while Project is in edit mode. Both paths mark the form closed in AddinModule.
     ''' </summary>
     Private Sub frmBRIDEVIK_SchedCheck_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 10:     Try
 20:         If Me.bForceClose = True Then
-30:             If Not Me.objProject Is Nothing Then
-40:                 Runtime.InteropServices.Marshal.ReleaseComObject(Me.objProject)
-50:             End If
-
 60:             AddinModule.CurrentInstance.bInspectSchedOpen = False
 70:             Me.DialogResult = Windows.Forms.DialogResult.Abort
 80:         Else
@@ -110,7 +105,6 @@ Partial Public Class frmInspectSched
 
 100:                If Not Me.objProject Is Nothing Then
 110:                    Me.RestoreProjAuto()
-120:                    Runtime.InteropServices.Marshal.ReleaseComObject(Me.objProject)
 130:                End If
 
 140:                AddinModule.CurrentInstance.bInspectSchedOpen = False
@@ -138,7 +132,7 @@ Partial Public Class frmInspectSched
 
 20:         Me.lvwChecks.DoubleBuffering(True)
 30:         AddinModule.CurrentInstance.bInspectSchedOpen = True
-40:         If Me.objProject Is Nothing Then Me.objProject = CType(Runtime.InteropServices.Marshal.GetActiveObject("MSProject.Application"), Microsoft.Office.Interop.MSProject.Application)
+40:         If Me.objProject Is Nothing Then Me.objProject = AddinModule.CurrentInstance.HostApplication
 50:         Me.bProj10Pro = (CLng(Me.objProject.Version) >= 14 AndAlso Me.objProject.Edition = Microsoft.Office.Interop.MSProject.PjEditionType.pjEditionProfessional)
 60:         Me.PopulateFormItems(Me.CurrentConfig, False)
 70:         Me.lblStatusDate.Text = Format(Me.objProject.ActiveProject.StatusDate, "MM/dd/yyyy hh:mm tt")
