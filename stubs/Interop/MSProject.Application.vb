@@ -165,9 +165,26 @@ Namespace Microsoft.Office.Interop.MSProject
         Public Sub CustomFieldPropertiesEx(FieldID As Object, Optional Attribute As PjFieldAttributes = PjFieldAttributes.pjFieldAttributeNone,
                                            Optional SummaryCalc As PjSummaryCalc = PjSummaryCalc.pjCalcNone, Optional GraphicalIndicators As Boolean = False,
                                            Optional AutomaticallyRolldownToAssn As Boolean = False)
+            If Attribute <> PjFieldAttributes.pjFieldAttributeFormula Then Return
+            ' A formula field takes the formula's value in every task: a field reference such as
+            ' "[Baseline Start]", or blank when the field has no formula.
+            Dim f = Fields.ById(CInt(FieldID))
+            Dim formula = ""
+            Formulas.TryGetValue(f.Key, formula)
+            Dim source As FieldDef = Nothing
+            If formula <> "" Then
+                source = Fields.Find(formula.Trim("["c, "]"c))
+                If source Is Nothing OrElse Not formula.StartsWith("[") Then Throw New COMException("The formula is not supported: " & formula)
+            End If
+            For Each t In ActiveProject.AllTasks
+                t.Values(f.Key) = If(source Is Nothing, Nothing, t.Value(source))
+            Next
         End Sub
 
+        Private ReadOnly Formulas As New Dictionary(Of String, String)
+
         Public Sub CustomFieldSetFormula(FieldID As Object, Formula As String)
+            Formulas(Fields.ById(CInt(FieldID)).Key) = Formula
         End Sub
 
         ' ---- filters, rows and selection ----
