@@ -116,13 +116,11 @@ ErrorHandler:
 
 23090:  Try
 23100:      If objProject Is Nothing Then
-                ' Attaches to a running Project instance. If none is running, the COMException is
-                ' caught below and the user is asked to open a schedule.
-                objProject = CType(Marshal.GetActiveObject("MSProject.Application"), MSProject.Application)
+                ' The Project instance that hosts the add-in.
+                objProject = AddinModule.CurrentInstance.HostApplication
             End If
 
 23110:      If Not CheckView() Then
-23120:          Marshal.ReleaseComObject(objProject)
 23130:          MessageUser.ShowError(Me, "The utility failed to focus a task based view to filter your Project file, and is unable to continue. Please set the top pane of your project as a task based view and try again.", sApp)
 23140:          Me.Close()
 23150:          Exit Sub
@@ -439,13 +437,10 @@ ErrorHandler:
     End Sub
 
     ''' <summary>
-    ''' Every close path, including load failures and completion, passes through here. The COM
-    ''' reference to Project is released and the result is set to Abort.
+    ''' Every close path, including load failures and completion, passes through here. The result
+    ''' is set to Abort.
     ''' </summary>
     Private Sub frmMilestoneSetRelease_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        If objProject IsNot Nothing Then
-            Marshal.ReleaseComObject(objProject)
-        End If
         DialogResult = DialogResult.Abort
     End Sub
 

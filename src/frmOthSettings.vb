@@ -551,8 +551,8 @@ Public Class frmOthSettings
     End Sub
     ''' <summary>
     ''' bForceClose skips the unsaved-changes prompt after an error path has already reported a
-    ''' failure. The Finally block releases the Project COM object even if the prompt or the save
-    ''' throws. DialogResult is set to Abort only when that object exists.
+    ''' failure. The Finally block sets DialogResult to Abort, even if the prompt or the save throws,
+    ''' but only when the Project object exists.
     ''' </summary>
     Private Sub frmOthSettings_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         'If the user is trying to close the form, verify if they want to save unsaved changes first.
@@ -585,8 +585,6 @@ Public Class frmOthSettings
 110:
         Finally
 120:        If Me.objProject IsNot Nothing Then
-130:            Marshal.ReleaseComObject(Me.objProject)
-
 140:            Me.DialogResult = System.Windows.Forms.DialogResult.Abort
 
 150:
@@ -596,16 +594,15 @@ Public Class frmOthSettings
     End Sub
     ''' <summary>
     ''' The lists must be filled before GetSettings selects items by their saved text. SaveIndexes
-    ''' must run last so the loaded profile becomes the baseline. GetActiveObject raises a
-    ''' COMException when no Project instance is running, and that case is reported as no open
-    ''' schedule.
+    ''' must run last so the loaded profile becomes the baseline. ActiveWindow raises a
+    ''' COMException when no schedule is open, and that case is reported as no open schedule.
     ''' </summary>
     Private Sub frmOthSettings_Load(sender As Object, e As EventArgs) Handles Me.Load
 10:
 20:
         Try
 
-30:         If Me.objProject Is Nothing Then Me.objProject = CType(Marshal.GetActiveObject("MSProject.Application"), MSProject.Application)
+30:         If Me.objProject Is Nothing Then Me.objProject = AddinModule.CurrentInstance.HostApplication
 40:
             Dim sTitle As String = objProject.ActiveWindow.Caption
 50:         Me.bSettingsSaved = False

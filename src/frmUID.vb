@@ -18,8 +18,6 @@ Public Class frmUID
     Private Sub frmUID_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Not objProject Is Nothing Then
             AddinModule.CurrentInstance.bUIDOpen = False
-            ' Releases the reference taken in Load, the only place objProject is set.
-            Runtime.InteropServices.Marshal.ReleaseComObject(objProject)
             Me.DialogResult = Windows.Forms.DialogResult.Abort
         End If
     End Sub
@@ -96,10 +94,10 @@ Public Class frmUID
 36800:      AddinModule.CurrentInstance.bUIDOpen = True
 
 36810:      If objProject Is Nothing Then
-                ' Attaches to the running Project instance. GetActiveObject throws COMException
-                ' when none is running, and the Catch below turns that into the warning and closes
+                ' The Project instance that hosts the add-in. With no schedule open, ActiveWindow
+                ' below throws COMException, and the Catch turns that into the warning and closes
                 ' the form.
-                objProject = CType(Runtime.InteropServices.Marshal.GetActiveObject("MSProject.Application"), MSP.Application)
+                objProject = AddinModule.CurrentInstance.HostApplication
             End If
 
             'Check for open project here
