@@ -106,7 +106,7 @@ Namespace Microsoft.Office.Interop.MSProject
         Public ReadOnly Property ActiveWindow As Window
             Get
                 If ActiveProject Is Nothing Then Throw New COMException("No project is open.")
-                Return New Window With {.Caption = ActiveProject.Name}
+                Return New Window With {.Caption = ActiveProject.Name, .Project = ActiveProject}
             End Get
         End Property
 
@@ -354,10 +354,12 @@ Namespace Microsoft.Office.Interop.MSProject
         End Function
 
         Public Function SelectTaskField(Row As Integer, Column As String, Optional RowRelative As Boolean = True) As Boolean
+            SelectedColumn = Column
             Return SelectRow(Row, RowRelative)
         End Function
 
         Public Function SelectTaskColumn(Optional Column As String = "Name") As Boolean
+            SelectedColumn = Column
             Return SelectSheet()
         End Function
 

@@ -72,7 +72,7 @@ Namespace Microsoft.Office.Interop.MSProject
 
     Public Enum PjViewScreen
         pjGantt = 1
-        pjTaskSheet = 8
+        pjTaskSheet = 5
     End Enum
 
     Public Enum PjFieldAttributes

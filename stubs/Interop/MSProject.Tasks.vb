@@ -264,7 +264,7 @@ Namespace Microsoft.Office.Interop.MSProject
                 Return CInt(If(Raw("ConstraintType"), 0))
             End Get
             Set(value As Object)
-                Values("ConstraintType") = CInt(value)
+                Values("ConstraintType") = If(IsNumeric(value), CInt(value), Array.IndexOf(ConstraintNames, CStr(value)))
             End Set
         End Property
         Public Property Deadline As Object
@@ -428,10 +428,7 @@ Namespace Microsoft.Office.Interop.MSProject
                 Case FieldKind.Flag : Return If(CBool(v), "Yes", "No")
             End Select
             If TypeOf v Is Boolean Then Return If(CBool(v), "Yes", "No")
-            If f.Key = "ConstraintType" Then
-                Return {"As Soon As Possible", "As Late As Possible", "Must Start On", "Must Finish On", "Start No Earlier Than",
-                        "Start No Later Than", "Finish No Earlier Than", "Finish No Later Than"}(CInt(v))
-            End If
+            If f.Key = "ConstraintType" Then Return ConstraintNames(CInt(v))
             If TypeOf v Is Double Then Return CDbl(v).ToString(Globalization.CultureInfo.InvariantCulture)
             Return CStr(v)
         End Function
@@ -444,6 +441,10 @@ Namespace Microsoft.Office.Interop.MSProject
             Dim f = Fields.ById(CInt(FieldID))
             If f.Kind = FieldKind.Computed OrElse f.Key = "ID" OrElse f.Key = "UniqueID" Then
                 Throw New COMException("The field " & f.Name & " cannot be edited.")
+            End If
+            If f.Key = "ConstraintType" Then
+                ConstraintType = Value
+                Return
             End If
             Select Case f.Kind
                 Case FieldKind.DateTime
