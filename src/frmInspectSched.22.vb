@@ -256,7 +256,7 @@ Partial Public Class frmInspectSched
             For Each SKey In sSubKeys
                 ' Stored profile subkeys carry the PROFTAG prefix, so the name passed in is
                 ' matched only with that prefix added.
-                If PROFTAG & sProfileName = SKey Then
+                If StrComp(PROFTAG & sProfileName, SKey, CompareMethod.Text) = 0 Then
                     'profile found
                     sReturn = True
                     'only deal with the one at hand

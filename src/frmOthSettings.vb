@@ -317,8 +317,8 @@ Public Class frmOthSettings
 
 240:        For Each sTemp In rkCurr.GetSubKeyNames
                 'Loop through all distinct profile names and add them to the dropdown
-250:            If InStr(sTemp, PROFTAG) > 0 And Len(Replace(sTemp, PROFTAG, "")) > 0 Then
-260:                cbProfile.Items.Add(Replace(sTemp, PROFTAG, ""))
+250:            If InStr(1, sTemp, PROFTAG, CompareMethod.Text) > 0 And Len(Replace(sTemp, PROFTAG, "", Compare:=CompareMethod.Text)) > 0 Then
+260:                cbProfile.Items.Add(Replace(sTemp, PROFTAG, "", Compare:=CompareMethod.Text))
 
 270:
                 End If
@@ -392,15 +392,15 @@ Public Class frmOthSettings
                 'If the registry text is empty, set the dropdown text to be "Default Profile".
                 'Otherwise, set it the the text that was returned from the given registry field
 120:            If sTemp = "" Then
-130:                cbProfile.SelectedItem = "Default Profile"
+130:                cbProfile.SelectedIndex = cbProfile.FindStringExact("Default Profile")
 140:
                 Else
-150:                cbProfile.SelectedItem = Replace(sTemp, PROFTAG, "")
+150:                cbProfile.SelectedIndex = cbProfile.FindStringExact(Replace(sTemp, PROFTAG, ""))
 160:                If cbProfile.SelectedItem = "" Then
                         ' A saved name with no matching list entry leaves SelectedItem as Nothing,
                         ' which VB compares equal to an empty string. In that case the default
                         ' profile is used.
-                        cbProfile.SelectedItem = "Default Profile"
+                        cbProfile.SelectedIndex = cbProfile.FindStringExact("Default Profile")
 170:
                     End If
 180:
@@ -685,10 +685,10 @@ Public Class frmOthSettings
         Try
 
 20:         If MessageUser.GetYesNo(Me, "Are you sure you want to delete this profile?", Me.sApp) = Windows.Forms.DialogResult.Yes Then
-30:             If Not cbProfile.Text = "Default Profile" Then
+30:             If StrComp(cbProfile.Text, "Default Profile", CompareMethod.Text) <> 0 Then
 40:                 DeleteSetting(OTHSETTINGS_SAVE, PROFTAG & cbProfile.Text)
 50:                 cbProfile.Items.Remove(cbProfile.Items(cbProfile.SelectedIndex))
-60:                 cbProfile.SelectedItem = "Default Profile"
+60:                 cbProfile.SelectedIndex = cbProfile.FindStringExact("Default Profile")
 
 70:                 SaveSetting(OTHSETTINGS_SAVE, "LastUsedProf", "LastUsedProf", "Default Profile")
 80:                 GetSettings("Default Profile")
@@ -723,7 +723,7 @@ Public Class frmOthSettings
 30:
         Try
 
-40:         If cbProfile.SelectedItem = "Default Profile" Then
+40:         If StrComp(cbProfile.SelectedItem, "Default Profile", CompareMethod.Text) = 0 Then
 50:             MessageUser.ShowInfo(Me, "Cannot rename the default profile", Me.sApp)
 60:             Exit Sub
             End If
@@ -800,8 +800,8 @@ Public Class frmOthSettings
         End Try
     End Sub
     ''' <summary>
-    ''' Matches exact subkey names, so a name passes only if PROFTAG &amp; name equals an existing
-    ''' section. When the settings key is absent, it returns False.
+    ''' Matches subkey names ignoring case, so a name passes if PROFTAG &amp; name equals an existing
+    ''' section in any case. When the settings key is absent, it returns False.
     ''' </summary>
     Private Function ProfExists(ByVal sProfileName As String)
         'If the profile name already exists in the registry, return True, otherwise return False
@@ -811,7 +811,7 @@ Public Class frmOthSettings
         If rkCurr IsNot Nothing Then
             Dim sTemp As String
             For Each sTemp In rkCurr.GetSubKeyNames
-                If PROFTAG & sProfileName = sTemp Then
+                If StrComp(PROFTAG & sProfileName, sTemp, CompareMethod.Text) = 0 Then
                     ProfExists = True
                     rkCurr.Close()
                     Exit Function
