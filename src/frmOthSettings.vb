@@ -783,12 +783,13 @@ Public Class frmOthSettings
 40:                 SaveSettings(sCurrProf)
 50:
                 End If
-
-60:             SaveSetting(OTHSETTINGS_SAVE, "LastUsedProf", "LastUsedProf", cbProfile.Text)
-70:             GetSettings(cbProfile.SelectedItem)
-80:             SaveIndexes()
-90:
             End If
+
+60:         SaveSetting(OTHSETTINGS_SAVE, "LastUsedProf", "LastUsedProf", cbProfile.Text)
+70:         GetSettings(cbProfile.SelectedItem)
+            sCurrProf = cbProfile.SelectedItem
+80:         SaveIndexes()
+90:
 
 100:
         Catch ex As Exception
