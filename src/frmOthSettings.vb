@@ -317,8 +317,8 @@ Public Class frmOthSettings
 
 240:        For Each sTemp In rkCurr.GetSubKeyNames
                 'Loop through all distinct profile names and add them to the dropdown
-250:            If InStr(sTemp, PROFTAG) > 0 And Len(Replace(sTemp, PROFTAG, "")) > 0 Then
-260:                cbProfile.Items.Add(Replace(sTemp, PROFTAG, ""))
+250:            If InStr(1, sTemp, PROFTAG, CompareMethod.Text) > 0 And Len(Replace(sTemp, PROFTAG, "", Compare:=CompareMethod.Text)) > 0 Then
+260:                cbProfile.Items.Add(Replace(sTemp, PROFTAG, "", Compare:=CompareMethod.Text))
 
 270:
                 End If
@@ -392,15 +392,15 @@ Public Class frmOthSettings
                 'If the registry text is empty, set the dropdown text to be "Default Profile".
                 'Otherwise, set it the the text that was returned from the given registry field
 120:            If sTemp = "" Then
-130:                cbProfile.SelectedItem = "Default Profile"
+130:                cbProfile.SelectedIndex = cbProfile.FindStringExact("Default Profile")
 140:
                 Else
-150:                cbProfile.SelectedItem = Replace(sTemp, PROFTAG, "")
+150:                cbProfile.SelectedIndex = cbProfile.FindStringExact(Replace(sTemp, PROFTAG, ""))
 160:                If cbProfile.SelectedItem = "" Then
                         ' A saved name with no matching list entry leaves SelectedItem as Nothing,
                         ' which VB compares equal to an empty string. In that case the default
                         ' profile is used.
-                        cbProfile.SelectedItem = "Default Profile"
+                        cbProfile.SelectedIndex = cbProfile.FindStringExact("Default Profile")
 170:
                     End If
 180:
@@ -551,8 +551,8 @@ Public Class frmOthSettings
     End Sub
     ''' <summary>
     ''' bForceClose skips the unsaved-changes prompt after an error path has already reported a
-    ''' failure. The Finally block releases the Project COM object even if the prompt or the save
-    ''' throws. DialogResult is set to Abort only when that object exists.
+    ''' failure. The Finally block sets DialogResult to Abort, even if the prompt or the save throws,
+    ''' but only when the Project object exists.
     ''' </summary>
     Private Sub frmOthSettings_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         'If the user is trying to close the form, verify if they want to save unsaved changes first.
@@ -585,8 +585,6 @@ Public Class frmOthSettings
 110:
         Finally
 120:        If Me.objProject IsNot Nothing Then
-130:            Marshal.ReleaseComObject(Me.objProject)
-
 140:            Me.DialogResult = System.Windows.Forms.DialogResult.Abort
 
 150:
@@ -596,16 +594,15 @@ Public Class frmOthSettings
     End Sub
     ''' <summary>
     ''' The lists must be filled before GetSettings selects items by their saved text. SaveIndexes
-    ''' must run last so the loaded profile becomes the baseline. GetActiveObject raises a
-    ''' COMException when no Project instance is running, and that case is reported as no open
-    ''' schedule.
+    ''' must run last so the loaded profile becomes the baseline. ActiveWindow raises a
+    ''' COMException when no schedule is open, and that case is reported as no open schedule.
     ''' </summary>
     Private Sub frmOthSettings_Load(sender As Object, e As EventArgs) Handles Me.Load
 10:
 20:
         Try
 
-30:         If Me.objProject Is Nothing Then Me.objProject = CType(Marshal.GetActiveObject("MSProject.Application"), MSProject.Application)
+30:         If Me.objProject Is Nothing Then Me.objProject = AddinModule.CurrentInstance.HostApplication
 40:
             Dim sTitle As String = objProject.ActiveWindow.Caption
 50:         Me.bSettingsSaved = False
@@ -688,10 +685,10 @@ Public Class frmOthSettings
         Try
 
 20:         If MessageUser.GetYesNo(Me, "Are you sure you want to delete this profile?", Me.sApp) = Windows.Forms.DialogResult.Yes Then
-30:             If Not cbProfile.Text = "Default Profile" Then
+30:             If StrComp(cbProfile.Text, "Default Profile", CompareMethod.Text) <> 0 Then
 40:                 DeleteSetting(OTHSETTINGS_SAVE, PROFTAG & cbProfile.Text)
 50:                 cbProfile.Items.Remove(cbProfile.Items(cbProfile.SelectedIndex))
-60:                 cbProfile.SelectedItem = "Default Profile"
+60:                 cbProfile.SelectedIndex = cbProfile.FindStringExact("Default Profile")
 
 70:                 SaveSetting(OTHSETTINGS_SAVE, "LastUsedProf", "LastUsedProf", "Default Profile")
 80:                 GetSettings("Default Profile")
@@ -726,7 +723,7 @@ Public Class frmOthSettings
 30:
         Try
 
-40:         If cbProfile.SelectedItem = "Default Profile" Then
+40:         If StrComp(cbProfile.SelectedItem, "Default Profile", CompareMethod.Text) = 0 Then
 50:             MessageUser.ShowInfo(Me, "Cannot rename the default profile", Me.sApp)
 60:             Exit Sub
             End If
@@ -786,12 +783,13 @@ Public Class frmOthSettings
 40:                 SaveSettings(sCurrProf)
 50:
                 End If
-
-60:             SaveSetting(OTHSETTINGS_SAVE, "LastUsedProf", "LastUsedProf", cbProfile.Text)
-70:             GetSettings(cbProfile.SelectedItem)
-80:             SaveIndexes()
-90:
             End If
+
+60:         SaveSetting(OTHSETTINGS_SAVE, "LastUsedProf", "LastUsedProf", cbProfile.Text)
+70:         GetSettings(cbProfile.SelectedItem)
+            sCurrProf = cbProfile.SelectedItem
+80:         SaveIndexes()
+90:
 
 100:
         Catch ex As Exception
@@ -803,8 +801,8 @@ Public Class frmOthSettings
         End Try
     End Sub
     ''' <summary>
-    ''' Matches exact subkey names, so a name passes only if PROFTAG &amp; name equals an existing
-    ''' section. When the settings key is absent, it returns False.
+    ''' Matches subkey names ignoring case, so a name passes if PROFTAG &amp; name equals an existing
+    ''' section in any case. When the settings key is absent, it returns False.
     ''' </summary>
     Private Function ProfExists(ByVal sProfileName As String)
         'If the profile name already exists in the registry, return True, otherwise return False
@@ -814,7 +812,7 @@ Public Class frmOthSettings
         If rkCurr IsNot Nothing Then
             Dim sTemp As String
             For Each sTemp In rkCurr.GetSubKeyNames
-                If PROFTAG & sProfileName = sTemp Then
+                If StrComp(PROFTAG & sProfileName, sTemp, CompareMethod.Text) = 0 Then
                     ProfExists = True
                     rkCurr.Close()
                     Exit Function

@@ -371,10 +371,12 @@ Namespace Microsoft.Office.Interop.MSProject
         End Function
 
         Public Function SelectTaskField(Row As Integer, Column As String, Optional RowRelative As Boolean = True) As Boolean
+            SelectedColumn = Column
             Return SelectRow(Row, RowRelative)
         End Function
 
         Public Function SelectTaskColumn(Optional Column As String = "Name") As Boolean
+            SelectedColumn = Column
             Return SelectSheet()
         End Function
 
