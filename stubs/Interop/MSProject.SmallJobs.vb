@@ -1,6 +1,6 @@
 ' Stand-in for Microsoft Project's object model (Microsoft.Office.Interop.MSProject): the top pane's view
-' and its screen type, the selected column with FillDown, and constraint types by name, as Set/Release
-' Milestones uses them.
+' and its screen type, which Inspect Schedule, Export BCR and Set/Release Milestones read before they filter,
+' the selected column with FillDown, and constraint types by name, as Set/Release Milestones uses them.
 Namespace Microsoft.Office.Interop.MSProject
 
     Partial Public Class Window
