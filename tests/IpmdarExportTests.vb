@@ -69,6 +69,9 @@ Public Class IpmdarExportTests
 
             Dim folder = Export(host)
             Assert.That(host.Seen, Has.Some.StartsWith("IPMDAR - Export: The IPMDAR files were written"))
+            host.Seen.Clear()
+            Find(Of Button)(Application.OpenForms.OfType(Of frmIPMDAR)().Single(), "btnSettings").PerformClick()
+            Assert.That(host.Seen, Has.Some.StartsWith("frmIPMDAR_Settings"), "the settings form opens from the export form")
             Assert.That(Issues(), [Is].EqualTo({"Warning: [UID 7] Task Planning Level is 'PLANNING_PACKAGE' with EVT not equal to 'PP'"}))
 
             Dim files = Directory.GetFiles(folder).Select(Function(f) Path.GetFileName(f)).ToList()
