@@ -38,7 +38,8 @@ Public Class DcmaChecksTests
         Assert.That({r.Count, r.Denom, Math.Round(r.Percentage, 2), r.Goal, r.Score, r.Exempt}, [Is].EqualTo({count, denom, pct, goal, score, exempt}))
     End Sub
 
-    ' Tasks 3, 6 and 7 are the unfinished, non-milestone ones (the X-NAF denominator is 3).
+    ' Tasks 3 and 6 are the unfinished, non-milestone ones (the X-NAF denominator is 2); task 7 is LOE,
+    ' left out although it has no resource.
     <Test>
     Public Sub IncompleteTaskChecksCountTheirShareAndTagTheOffenders()
         Using host As New TestHost(edit:=Sub(doc)
@@ -47,27 +48,29 @@ Public Class DcmaChecksTests
                                               Edit(doc, 3, "TotalSlack", "-2d")
                                               Edit(doc, 6, "TotalSlack", "50d")
                                               Edit(doc, 6, "BaselineDuration", "45d")
-                                              Edit(doc, 7, "ResourceNames", "Crew")
+                                              Edit(doc, 6, "ResourceNames", "Crew")
                                           End Sub)
             Dim f = OpenChecks(host)
-            AssertCheck(f.check_DCMA_HardConst("K5", "{5}"), 1, 3, 33.33, " <= 5", False, -1)
-            AssertCheck(f.check_DCMA_HighFloat("K6", "{6}"), 1, 3, 33.33, " <= 5", False, -1)
-            AssertCheck(f.check_DCMA_NegFloat("K7", "{7}"), 1, 3, 33.33, " = 0", False, -1)
-            AssertCheck(f.check_DCMA_HighDur("K8", "{8}"), 1, 3, 33.33, " <= 5", False, -1)
-            AssertCheck(f.check_DCMA_Resources("K10", "{10}"), 2, 3, 66.67, " = 0", False, -1)
+            AssertCheck(f.check_DCMA_HardConst("K5", "{5}"), 1, 2, 50, " <= 5", False, -1)
+            AssertCheck(f.check_DCMA_HighFloat("K6", "{6}"), 1, 2, 50, " <= 5", False, -1)
+            AssertCheck(f.check_DCMA_NegFloat("K7", "{7}"), 1, 2, 50, " = 0", False, -1)
+            AssertCheck(f.check_DCMA_HighDur("K8", "{8}"), 1, 2, 50, " <= 5", False, -1)
+            AssertCheck(f.check_DCMA_Resources("K10", "{10}"), 1, 2, 50, " = 0", False, -1)
             Assert.That(Tags(host, 3), [Is].EqualTo(",K5,,K7,,K10,"))
-            Assert.That(Tags(host, 6), [Is].EqualTo(",K6,,K8,,K10,"))
-            Assert.That(Tags(host, 7), [Is].EqualTo(""))
+            Assert.That(Tags(host, 6), [Is].EqualTo(",K6,,K8,"))
+            Assert.That(Tags(host, 7), [Is].EqualTo(",X-TOT,,X-NAF,"))
             Assert.That(host.Seen, Has.All.StartsWith("frmInspectSched"))
         End Using
     End Sub
 
     ' Leads, invalid dates, missed tasks, CPLI and BEI on the example as of its status date (6 March):
     ' task 2 finished on its baseline, task 3 is late (baseline finish 20 February), task 6 has not started
-    ' although its start (23 February) is past, task 7 carries a lead and an actual start after the status date.
+    ' although its start (23 February) is past, task 7 (made discrete: PC, not LOE) carries a lead and an
+    ' actual start after the status date.
     <Test>
     Public Sub LinkProgressAndIndexChecksScoreTheExample()
         Using host As New TestHost(edit:=Sub(doc)
+                                              Edit(doc, 7, "Text1", "PC")
                                               Edit(doc, 7, "Predecessors", "6SS+10d,3FS-1d")
                                               Edit(doc, 7, "ActualStart", "2026-03-09T08:00:00")
                                               Edit(doc, 8, "TotalSlack", "-2d")
@@ -89,9 +92,11 @@ Public Class DcmaChecksTests
     End Sub
 
     ' Exempt tasks leave the count (and, for links and due tasks, the denominator) and are counted apart.
+    ' Task 7 is made discrete (PC, not LOE) so that its exempt lead is seen.
     <Test>
     Public Sub ExemptTasksAreCountedApart()
         Using host As New TestHost(edit:=Sub(doc)
+                                              Edit(doc, 7, "Text1", "PC")
                                               Edit(doc, 6, "TotalSlack", "50d")
                                               Edit(doc, 6, "Text4", "{6}{9}")
                                               Edit(doc, 3, "Text4", "{11}")

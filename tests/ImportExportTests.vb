@@ -63,18 +63,18 @@ Public Class ImportExportTests
         Using host As New TestHost()
             SaveSettings()
             Dim file = Workbook(host, {"UID", "WBS", "EVT", "Milestone ID", "Weight", "Base WBS", "Exemptions"},
-                                {3, "1.2", "K", Nothing, Nothing, "B-1.2", "X1"},
-                                {99, "9.9", "C"},
-                                {4, "1.3", "B", "5", 50, "B-1.3"})
+                                {3, "1.2", "PP", Nothing, Nothing, "B-1.2", "X1"},
+                                {99, "9.9", "PC"},
+                                {4, "1.3", "MW", "5", 50, "B-1.3"})
             Run(host, New frmBRIDEVIK_Baseline, file)
             Assert.That(host.Seen, Has.Some.Contains("UID 99, WBS 9.9"))
             Dim t3 = host.Task(3), t4 = host.Task(4), f = host.App
             Assert.That({t3.GetField(f.FieldNameToFieldConstant("Text1")), t3.GetField(f.FieldNameToFieldConstant("Text8")),
                          t3.GetField(f.FieldNameToFieldConstant("Text4")), t3.GetField(f.FieldNameToFieldConstant("Text3"))},
-                        [Is].EqualTo({"K", "B-1.2", "X1", ""}))
+                        [Is].EqualTo({"PP", "B-1.2", "X1", ""}))
             Assert.That({t4.GetField(f.FieldNameToFieldConstant("Text1")), t4.GetField(f.FieldNameToFieldConstant("Text3")),
                          t4.GetField(f.FieldNameToFieldConstant("Number1")), t4.GetField(f.FieldNameToFieldConstant("Text8"))},
-                        [Is].EqualTo({"B", "5", "50", "B-1.3"}))
+                        [Is].EqualTo({"MW", "5", "50", "B-1.3"}))
         End Using
     End Sub
 

@@ -134,8 +134,10 @@ Public Class InspectScheduleTests
     <Test>
     Public Sub DcmaChecklistRunsLogicLagsAndRelationshipTypes()
         ' Testing (7) loses its predecessor, so Fabrication (6) has no successor; Fabrication follows Design
-        ' Complete start-to-start with a lag. Summaries, milestones and the finished task are left out.
+        ' Complete start-to-start with a lag. Summaries, milestones and the finished task are left out; Testing
+        ' is made discrete (PC, not LOE) so that it counts.
         Using host As New TestHost(edit:=Sub(doc)
+                                             SetTask(doc, 7, "Text1", "PC")
                                              SetTask(doc, 7, "Predecessors", Nothing)
                                              SetTask(doc, 6, "Predecessors", "4SS+1d")
                                          End Sub)

@@ -101,7 +101,7 @@ Public Class IpmdarSettingsTests
         s.GetSettingsFromSave("Alpha", New frmIPMDAR_Settings())
         Assert.That(s.sField_EVT, [Is].EqualTo("Text1"))
         Assert.That(s.lField_EVT, [Is].EqualTo(host.App.FieldNameToFieldConstant("Text1")))
-        Assert.That(s.dictLookupFieldTables("Text1")("A"), [Is].EqualTo("Level of Effort"))
+        Assert.That(s.dictLookupFieldTables("Text1")("LOE"), [Is].EqualTo("Level of Effort"))
         Assert.That(s.sField_WBS, [Is].EqualTo("Text8"))
         Assert.That(s.dictLookupFieldTables.ContainsKey("Text8"), [Is].False)
         Assert.That({s.sTaskField1_Field, s.sTaskField1_Name}, [Is].EqualTo({"Text2", "Package"}))
