@@ -1,7 +1,5 @@
 ' The DCMA 14-point checks of Inspect Schedule, called on the form as RunChecks calls them (the checklist
 ' rows come from PopulateFormItems, tested with the form itself).
-Imports System.Reflection
-Imports Newtonsoft.Json.Linq
 
 <TestFixture, NonParallelizable>
 Public Class DcmaChecksTests

@@ -1,7 +1,5 @@
 ' Import Baseline EV, Import Status and Export Status: each run through its form's button, with the workbook
 ' picked in the file dialog and read through the Excel stand-in.
-Imports ClosedXML.Excel
-Imports Newtonsoft.Json.Linq
 
 <TestFixture, NonParallelizable>
 Public Class ImportExportTests

@@ -1,6 +1,3 @@
-Imports Newtonsoft.Json.Linq
-Imports MSP = Microsoft.Office.Interop.MSProject
-
 ' Inspect Schedule (frmInspectSched): the checklists, their Count/%/Goal/Exempt cells, the tags the checks put in
 ' the tag field (Text9 here) and the filter a click on a result row applies. Plan.json's tasks by Unique ID:
 ' 1 Design (summary), 2 Requirements (done), 3 Drawings (started), 4 Design Complete, 5 Build (summary),

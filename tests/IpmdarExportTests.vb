@@ -1,5 +1,3 @@
-Imports Newtonsoft.Json.Linq
-
 <TestFixture, NonParallelizable>
 Public Class IpmdarExportTests
 

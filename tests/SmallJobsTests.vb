@@ -1,5 +1,3 @@
-Imports MSP = Microsoft.Office.Interop.MSProject
-
 <TestFixture, NonParallelizable>
 Public Class SmallJobsTests
 

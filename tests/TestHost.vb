@@ -1,7 +1,5 @@
 ' Test support: starts the host stand-in on a copy of a schedule and answers the modal windows a job opens
 ' (message boxes and forms) from a timer that runs inside their modal loops.
-Imports QuasaVia.Host
-Imports MSP = Microsoft.Office.Interop.MSProject
 
 Public Class TestHost
     Implements IDisposable

@@ -4,8 +4,6 @@
 ' grid of the tasks. It raises WindowActivate when the window is activated and ApplicationBeforeClose when
 ' it closes, and "Save Schedule" writes the tasks back to the file. It also registers Milestones Professional
 ' (the class key and file-type keys an install creates under HKLM\Software\Classes) for its stand-in.
-Imports AddinExpress.MSO
-Imports MSP = Microsoft.Office.Interop.MSProject
 
 Public Class HostWindow
     Inherits Form

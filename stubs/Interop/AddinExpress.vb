@@ -1,9 +1,6 @@
 ' Stand-in for the Add-in Express framework (AddinExpress.MSO), which cannot be had here. It holds the
 ' module base class, the ribbon, command-bar, keyboard-shortcut and Project-event components with the
 ' members the add-in sets or handles, and Connect, by which the host start hands its Application to a module.
-Imports System.ComponentModel
-Imports System.Drawing
-Imports System.Windows.Forms
 
 Namespace AddinExpress.MSO
 

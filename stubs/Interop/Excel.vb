@@ -2,7 +2,6 @@
 ' Workbooks.Open, a workbook's Worksheets, a worksheet's Cells(row, column).Value, Save, Close and Quit,
 ' over real .xlsx files read and written with ClosedXML. Cells hold what Excel's Value gives: Nothing when
 ' empty, else the number, date, text or Boolean in the cell.
-Imports ClosedXML.Excel
 
 Namespace ExcelStandIn
 

@@ -2,7 +2,6 @@
 ' the members the add-in calls: field lookups, filters, the task sheet's rows and selection, Find and Sort,
 ' custom field names and value lists, date and duration formatting, working-time arithmetic, opening a
 ' second schedule, and the window events the host raises. It is not a scheduler.
-Imports System.Globalization
 
 Namespace Microsoft.Office.Interop.MSProject
 

@@ -1,7 +1,6 @@
 ' Stand-in for Microsoft Project's object model (Microsoft.Office.Interop.MSProject): the task fields a
 ' schedule file may hold, their display names ("Actual Finish"), keys ("ActualFinish"), kinds and field
 ' constants, and the text Project shows for a value of each kind.
-Imports System.Globalization
 
 Namespace Microsoft.Office.Interop.MSProject
 

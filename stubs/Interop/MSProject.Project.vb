@@ -1,8 +1,6 @@
 ' Stand-in for Microsoft Project's object model (Microsoft.Office.Interop.MSProject): a project read from
 ' and saved to a schedule file (JSON, see the README), with its tasks, calendars, custom field names and
 ' value lists, and document properties.
-Imports Microsoft.Office.Core
-Imports Newtonsoft.Json.Linq
 
 Namespace Microsoft.Office.Interop.MSProject
 
