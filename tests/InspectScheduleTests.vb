@@ -84,6 +84,11 @@ Public Class InspectScheduleTests
             Assert.That(Tagged(host, "BRIDEVIK1"), [Is].EqualTo({7}))
             Assert.That(Tagged(host, "BRIDEVIK3"), [Is].EqualTo({1, 5}))
             Assert.That(Tagged(host, "BRIDEVIK21"), [Is].EqualTo({6}))
+            ' A second run clears the tags of the first before it tags again.
+            Dim tag = host.App.FieldNameToFieldConstant("Text9")
+            Dim firstTags = host.Task(7).GetField(tag)
+            Run(f, "Missing Predecessors")
+            Assert.That(host.Task(7).GetField(tag), [Is].EqualTo(firstTags))
             ' A click on the row's label filters the tasks to those the check tagged.
             Dim r = Row(f, "Summary Tasks with Logic").GetBounds(ItemBoundsPortion.Label)
             Dim click = GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
