@@ -72,7 +72,9 @@ Public Class frmIPMDAR
 38190:  sTaggedProf = AddinModule.CurrentInstance.GetProfileTag
 38200:  If IPMDAR_Common.ProfExists(sTaggedProf) Then sProfile = sTaggedProf
 38210:  If sProfile = "" Then sProfile = "Default Profile"
-38220:  cbProfile.Text = Replace(sProfile, PROFTAG, "")
+38220:  cbProfile.SelectedIndex = cbProfile.FindStringExact(Replace(sProfile, PROFTAG, ""))
+        ' A saved name no longer in the list falls back to the default, as the settings form does.
+38230:  If cbProfile.SelectedIndex = -1 Then cbProfile.Text = "Default Profile"
     End Sub
 
     ''' <summary>
