@@ -30,7 +30,7 @@ Public Class NavTasksTests
             Assert.That(host.App.ActiveCell.Task.UniqueID, [Is].EqualTo(4))
             Assert.That(host.Seen, Has.Some.Contains("currently hidden"))
             Assert.That(SmallJobsTests.Ctl(Of Label)(frm, "lblTask").Text, [Is].EqualTo("4 - Design Complete"))
-            Assert.That(Row(frm, "lvSuccessors"), [Is].EqualTo("6|Fabrication|FS|1 days"))
+            Assert.That(Row(frm, "lvSuccessors"), [Is].EqualTo("6|Fabrication|FS|1 day"))
             Choose(frm, "lvPredecessors")
             Assert.That(host.App.ActiveCell.Task.UniqueID, [Is].EqualTo(3))
             Assert.That(Row(frm, "lvPredecessors"), [Is].EqualTo("2|Requirements|FS|0 days"))

@@ -8,8 +8,6 @@ Namespace ExcelStandIn
     <ComVisible(True), ProgId("Excel.Application")>
     Public Class Application
         Public ReadOnly Property Workbooks As New Workbooks
-        Public Property Visible As Boolean
-        Public Property DisplayAlerts As Boolean = True
 
         Public Sub Quit()
             For Each wb In Workbooks.List.ToList()
@@ -37,10 +35,9 @@ Namespace ExcelStandIn
             Me.Book = book
         End Sub
 
-        ''' <summary>A worksheet by position (from 1) or by name.</summary>
+        ''' <summary>A worksheet by position (from 1).</summary>
         Public ReadOnly Property Worksheets(Index As Object) As Worksheet
             Get
-                If TypeOf Index Is String Then Return New Worksheet(Book.Worksheet(CStr(Index)))
                 Return New Worksheet(Book.Worksheet(CInt(Index)))
             End Get
         End Property
@@ -50,7 +47,6 @@ Namespace ExcelStandIn
         End Sub
 
         Public Sub Close(Optional SaveChanges As Object = Nothing)
-            If SaveChanges IsNot Nothing AndAlso CBool(SaveChanges) Then Book.Save()
             Book.Dispose()
             Owner.List.Remove(Me)
         End Sub

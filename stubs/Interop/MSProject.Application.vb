@@ -21,7 +21,6 @@ Namespace Microsoft.Office.Interop.MSProject
 
     Partial Public Class Cell
         Public Property Task As Task
-        Public Property Text As String
     End Class
 
     Partial Public Class Window
@@ -79,13 +78,7 @@ Namespace Microsoft.Office.Interop.MSProject
             Return True
         End Function
 
-        Public Function FileSave() As Boolean
-            ActiveProject.Save()
-            Return True
-        End Function
-
         Friend Sub ResetView()
-            Filters.Remove(If(ActiveProject?.CurrentFilter, ""))
             If ActiveProject IsNot Nothing Then ActiveProject.CurrentFilter = "All Tasks"
             SortKey = "ID"
             SortAscending = True
@@ -126,10 +119,6 @@ Namespace Microsoft.Office.Interop.MSProject
             If f Is Nothing Then f = Fields.All.FirstOrDefault(Function(x) String.Equals(CustomName(x), FieldName, StringComparison.OrdinalIgnoreCase) AndAlso CustomName(x) <> "")
             If f Is Nothing Then Throw New COMException("The field name is not valid: " & FieldName)
             Return If(FieldType = PjFieldType.pjProject, f.Id - Fields.TaskBase + Fields.ProjectBase, f.Id)
-        End Function
-
-        Public Function FieldConstantToFieldName(Field As Object) As String
-            Return Fields.ById(CInt(Field)).Name
         End Function
 
         Private Function CustomDef(f As FieldDef) As Newtonsoft.Json.Linq.JToken
@@ -209,7 +198,7 @@ Namespace Microsoft.Office.Interop.MSProject
                 row = f.Rows.Last(Function(r) String.Equals(r.Field, FieldName, StringComparison.OrdinalIgnoreCase))
                 If NewFieldName <> "" Then row.Field = NewFieldName
             End If
-            If Fields.Find(row.Field) Is Nothing AndAlso FieldNameToFieldConstant(row.Field) = 0 Then Return False
+            FieldNameToFieldConstant(row.Field)
             row.Test = Test
             row.Value = Value
             row.Operation = If(Operation = "", "And", Operation)
@@ -241,7 +230,7 @@ Namespace Microsoft.Office.Interop.MSProject
                 Dim actual = t.Value(f)
                 If Fields.IsNA(actual) Then Return test.Contains("not")
                 cmp = CDate(actual).CompareTo(CDate(v))
-            ElseIf (f.Kind = FieldKind.Number OrElse f.Key = "ID" OrElse f.Key = "UniqueID") AndAlso IsNumeric(v) AndAlso f.Key <> "ConstraintType" Then
+            ElseIf f.Kind = FieldKind.Number AndAlso IsNumeric(v) AndAlso f.Key <> "ConstraintType" Then
                 cmp = CDbl(t.Value(f)).CompareTo(CDbl(v))
             ElseIf f.Kind = FieldKind.Duration AndAlso CStr(v) <> "" Then
                 cmp = CDbl(t.Value(f)).CompareTo(Fields.ParseDuration(v, ActiveProject.HoursPerDay * 60))
@@ -260,8 +249,6 @@ Namespace Microsoft.Office.Interop.MSProject
                 Case "is less than" : Return cmp < 0
                 Case "is greater than or equal to" : Return cmp >= 0
                 Case "is less than or equal to" : Return cmp <= 0
-                Case "contains" : Return text.IndexOf(CStr(v), StringComparison.OrdinalIgnoreCase) >= 0
-                Case "does not contain" : Return text.IndexOf(CStr(v), StringComparison.OrdinalIgnoreCase) < 0
             End Select
             Throw New COMException("The filter test is not valid: " & r.Test)
         End Function
@@ -347,10 +334,6 @@ Namespace Microsoft.Office.Interop.MSProject
             Return True
         End Function
 
-        Public Function SelectAll() As Boolean
-            Return SelectSheet()
-        End Function
-
         Public Function SelectBeginning() As Boolean
             Return SelectRow(1, False)
         End Function
@@ -388,7 +371,7 @@ Namespace Microsoft.Office.Interop.MSProject
         Public ReadOnly Property ActiveCell As Cell
             Get
                 Dim t = If(Selected.Count > 0, Selected(0), Nothing)
-                Return New Cell With {.Task = t, .Text = If(t Is Nothing, "", t.Name)}
+                Return New Cell With {.Task = t}
             End Get
         End Property
 
@@ -455,19 +438,18 @@ Namespace Microsoft.Office.Interop.MSProject
         End Function
 
         Public Function DurationFormat(Duration As Object, Optional Units As PjFormatUnit = PjFormatUnit.pjDay) As String
-            Dim minutes = CDbl(Duration)
             Dim name = Units.ToString().Replace("Estimated", "").Replace("pjElapsed", "").Replace("pj", "").Replace("Unit", "").TrimEnd("s"c)
             Dim elapsed = Units.ToString().StartsWith("pjElapsed")
             Dim perDay = If(elapsed, 1440, ActiveProject.HoursPerDay * 60)
-            Dim n As Double
+            Dim perUnit As Double
             Select Case name
-                Case "Minute" : n = minutes
-                Case "Hour" : n = minutes / 60
-                Case "Week" : n = minutes / (perDay * If(elapsed, 7, 5))
-                Case "Month" : n = minutes / (perDay * If(elapsed, 30, 20))
-                Case Else : n = minutes / perDay
+                Case "Minute" : perUnit = 1
+                Case "Hour" : perUnit = 60
+                Case "Week" : perUnit = perDay * If(elapsed, 7, 5)
+                Case "Month" : perUnit = perDay * If(elapsed, 30, 20)
+                Case Else : perUnit = perDay
             End Select
-            Return Math.Round(n, 2).ToString(CultureInfo.InvariantCulture) & " " & If(elapsed, "e", "") & name.ToLowerInvariant() & "s"
+            Return Fields.FormatDuration(CDbl(Duration), perUnit, If(elapsed, "e", "") & name.ToLowerInvariant())
         End Function
 
         Private Function CalendarOf(c As Object) As Calendar

@@ -88,10 +88,10 @@ Namespace Microsoft.Office.Interop.MSProject
             Return d.ToString(pattern, CultureInfo.InvariantCulture)
         End Function
 
-        ''' <summary>Minutes as Project shows a duration: "5 days", "0.5 days", elapsed units with an "e".</summary>
-        Public Function FormatDuration(minutes As Double, minutesPerDay As Double) As String
-            Dim days = Math.Round(minutes / minutesPerDay, 2)
-            Return days.ToString(CultureInfo.InvariantCulture) & If(days = 1, " day", " days")
+        ''' <summary>Minutes as Project shows a duration in a unit: "5 days", "1 day", "0.5 hours", "3 edays".</summary>
+        Public Function FormatDuration(minutes As Double, minutesPerUnit As Double, Optional unit As String = "day") As String
+            Dim n = Math.Round(minutes / minutesPerUnit, 2)
+            Return n.ToString(CultureInfo.InvariantCulture) & " " & unit & If(n = 1, "", "s")
         End Function
 
         ''' <summary>Parses "5d", "5 days", "40h", "2w", "3 edays", "1mo" or a plain number of days into minutes.</summary>

@@ -36,7 +36,7 @@ Namespace Microsoft.Office.Interop.MSProject
             Doc = JObject.Parse(IO.File.ReadAllText(FilePath))
             HoursPerDay = If(Doc.Value(Of Double?)("HoursPerDay"), 8)
             If Doc("StatusDate") IsNot Nothing Then StatusDate = CDate(Doc.Value(Of String)("StatusDate"))
-            For Each c As JObject In If(Doc("Calendars"), New JArray())
+            For Each c As JObject In If(Doc("Calendars"), JArray.Parse("[{""Name"":""Standard""}]"))
                 Dim cal As New Calendar With {.Name = c.Value(Of String)("Name")}
                 Dim shifts = ReadShifts(If(c("Shifts"), JArray.Parse("[[""08:00"",""12:00""],[""13:00"",""17:00""]]")))
                 For Each d In If(c("WorkingDays"), JArray.Parse("[2,3,4,5,6]"))
@@ -47,13 +47,6 @@ Namespace Microsoft.Office.Interop.MSProject
                 Next
                 BaseCalendars.List.Add(cal)
             Next
-            If BaseCalendars.Count = 0 Then
-                Dim std As New Calendar With {.Name = "Standard"}
-                For d = 1 To 5
-                    std.WeekDays(d).Shifts.AddRange(ReadShifts(JArray.Parse("[[""08:00"",""12:00""],[""13:00"",""17:00""]]")))
-                Next
-                BaseCalendars.List.Add(std)
-            End If
             CalendarName = If(Doc.Value(Of String)("Calendar"), BaseCalendars(1).Name)
             For Each p As JProperty In If(Doc("DocumentProperties"), New JObject())
                 BuiltinDocumentProperties.Add(p.Name, False, MsoDocProperties.msoPropertyTypeString, Plain(p.Value))
@@ -192,19 +185,16 @@ Namespace Microsoft.Office.Interop.MSProject
                     Dim f = Fields.Find(kv.Key)
                     Dim existing = t.Properties().FirstOrDefault(Function(p) Fields.Find(p.Name) Is f)
                     Dim name = If(existing IsNot Nothing, existing.Name, kv.Key)
-                    t(name) = If(kv.Value Is Nothing, JValue.CreateNull(), JToken.FromObject(kv.Value))
+                    t(name) = New JValue(kv.Value)
                 Next
             Next
-            Dim props As New JObject
-            For Each p In BuiltinDocumentProperties.List
-                props(p.Name) = If(p.Value Is Nothing, JValue.CreateNull(), JToken.FromObject(p.Value))
+            For Each kind In {"DocumentProperties", "CustomDocumentProperties"}
+                Dim props As New JObject
+                For Each p In If(kind = "DocumentProperties", BuiltinDocumentProperties, CustomDocumentProperties).List
+                    props(p.Name) = New JValue(p.Value)
+                Next
+                Doc(kind) = props
             Next
-            Doc("DocumentProperties") = props
-            Dim custom As New JObject
-            For Each p In CustomDocumentProperties.List
-                custom(p.Name) = If(p.Value Is Nothing, JValue.CreateNull(), JToken.FromObject(p.Value))
-            Next
-            Doc("CustomDocumentProperties") = custom
             IO.File.WriteAllText(FilePath, Doc.ToString())
         End Sub
     End Class

@@ -18,7 +18,7 @@ Namespace Microsoft.Office.Interop.MSProject
             If lagMin <> 0 Then
                 Dim perDay = other.Parent.HoursPerDay * 60
                 Dim elapsed = LagType.ToString().StartsWith("pjElapsed")
-                s &= If(lagMin > 0, "+", "") & Math.Round(lagMin / If(elapsed, 1440, perDay), 2).ToString(Globalization.CultureInfo.InvariantCulture) & If(elapsed, " edays", " days")
+                s &= If(lagMin > 0, "+", "") & Fields.FormatDuration(lagMin, If(elapsed, 1440, perDay), If(elapsed, "eday", "day"))
             End If
             Return s
         End Function
@@ -58,9 +58,6 @@ Namespace Microsoft.Office.Interop.MSProject
 
         Default Public ReadOnly Property Item(index As Object) As Task
             Get
-                If TypeOf index Is String AndAlso Not IsNumeric(index) Then
-                    Return List.First(Function(t) t.Name = CStr(index))
-                End If
                 Return List(CInt(index) - 1)
             End Get
         End Property
@@ -379,11 +376,6 @@ Namespace Microsoft.Office.Interop.MSProject
                 Dim d As New TaskDependencies
                 d.List.AddRange(Links)
                 Return d
-            End Get
-        End Property
-        Public ReadOnly Property PredecessorTasks As Tasks
-            Get
-                Return New Tasks(Links.Where(Function(l) l.To Is Me).Select(Function(l) l.From))
             End Get
         End Property
         Public ReadOnly Property SuccessorTasks As Tasks
