@@ -16,9 +16,9 @@ Public Class BridevikSettingsBcrTests
         host.Answer = Function(f)
                           If TypeOf f IsNot frmBRIDEVIK_Settings Then Return TestHost.Close(f, DialogResult.OK)
                           For Each m In Mappings
-                              CType(f.Controls(m.Key), ComboBox).SelectedItem = m.Value
+                              TestHost.Ctl(Of ComboBox)(f, m.Key).SelectedItem = m.Value
                           Next
-                          CType(f.Controls("btnSave"), Button).PerformClick()
+                          TestHost.Ctl(Of Button)(f, "btnSave").PerformClick()
                           Return True
                       End Function
         Using frm As New frmBRIDEVIK_Settings
@@ -43,8 +43,8 @@ Public Class BridevikSettingsBcrTests
         host.Answer = Function(f) TypeOf f Is frmBRIDEVIK_ExportBCR OrElse TestHost.Close(f, DialogResult.OK)
         Dim frm As New frmBRIDEVIK_ExportBCR
         frm.Show()
-        frm.Controls("txtBCRNum").Text = sBCR
-        CType(frm.Controls("btnRun"), Button).PerformClick()
+        TestHost.Ctl(Of TextBox)(frm, "txtBCRNum").Text = sBCR
+        TestHost.Ctl(Of Button)(frm, "btnRun").PerformClick()
         Application.DoEvents()
         Return frm
     End Function
@@ -63,7 +63,7 @@ Public Class BridevikSettingsBcrTests
 
             Dim shown As New List(Of String)
             host.Answer = Function(f)
-                              shown.AddRange(Mappings.Keys.Select(Function(k) f.Controls(k).Text))
+                              shown.AddRange(Mappings.Keys.Select(Function(k) TestHost.Ctl(Of ComboBox)(f, k).Text))
                               Return TestHost.Close(f, DialogResult.Cancel)
                           End Function
             Using frm As New frmBRIDEVIK_Settings
@@ -87,7 +87,7 @@ Public Class BridevikSettingsBcrTests
                                              tasks(3)("Number1").Parent.Remove()
                                          End Sub)
             Using frm = RunExportBCR(host, "BCR-7")
-                Dim grid = CType(frm.Controls("dgvIssues"), DataGridView)
+                Dim grid = TestHost.Ctl(Of DataGridView)(frm, "dgvIssues")
                 Assert.That(grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Col_UID").Value & " " & r.Cells("Col_Type").Value),
                             [Is].EqualTo({"2 Warning"}))
             End Using
@@ -109,7 +109,7 @@ Public Class BridevikSettingsBcrTests
                                              doc("Tasks")(3)("Text3").Parent.Remove()
                                          End Sub)
             Using frm = RunExportBCR(host, "BCR-7")
-                Dim grid = CType(frm.Controls("dgvIssues"), DataGridView)
+                Dim grid = TestHost.Ctl(Of DataGridView)(frm, "dgvIssues")
                 Assert.That(grid.Visible And frm.Width >= 600, [Is].True, "the form widens to show the issues")
                 Assert.That(grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Col_UID").Value & " " & r.Cells("Col_Type").Value & " " & r.Cells("Col_Cause").Value),
                             Has.Member("4 Error Task is assigned a Milestone Weight without a Milestone ID."))

@@ -29,10 +29,6 @@ Public Class ImportExportTests
         Return file
     End Function
 
-    Private Shared Function Find(Of T As Control)(f As Form, name As String) As T
-        Return CType(f.Controls.Find(name, True)(0), T)
-    End Function
-
     ''' <summary>
     ''' Opens the form as the ribbon click does after activation, lets prepare set its controls, clicks Run,
     ''' picks file in the file dialog and closes message boxes; closes the form if the run left it open.
@@ -42,7 +38,7 @@ Public Class ImportExportTests
                           If f Is frm Then
                               f.BeginInvoke(New Action(Sub()
                                                            If prepare IsNot Nothing Then prepare(f)
-                                                           Find(Of Button)(f, "btnRun").PerformClick()
+                                                           TestHost.Ctl(Of Button)(f, "btnRun").PerformClick()
                                                            If f.Visible Then f.Close()
                                                        End Sub))
                           ElseIf f.Text = "Please select the Excel baseline EV file" OrElse f.Text = "Please select the Excel status file" Then
@@ -107,7 +103,7 @@ Public Class ImportExportTests
     Public Sub ExportStatusBridevikWritesOneFilePerContractCode()
         Using host As New TestHost(edit:=AddressOf Statused)
             SaveSettings(contract:="Text7 (Contract Group)")
-            Run(host, New frmBRIDEVIK_Status With {.StatusSwitch = "STATUS EXPORT"}, prepare:=Sub(f) Find(Of ComboBox)(f, "cbExpFormat").SelectedIndex = 1)
+            Run(host, New frmBRIDEVIK_Status With {.StatusSwitch = "STATUS EXPORT"}, prepare:=Sub(f) TestHost.Ctl(Of ComboBox)(f, "cbExpFormat").SelectedIndex = 1)
             Assert.That(File.ReadAllLines(Path.Combine(host.Folder, "[CLIN1] Plan-BRIDEVIK_STATUS.csv")), [Is].EqualTo({
                 "WP-110,0,2026-02-02,2026-02-06,2026-02-02,2026-02-06,100", "WP-110,0,2026-02-09,2026-03-10,2026-02-09,,40",
                 "WP-120,0,2026-02-20,2026-02-20,2026-02-20,2026-02-20,100"}))
@@ -120,7 +116,7 @@ Public Class ImportExportTests
     Public Sub ExportStatusMpmWritesMilestonesAndBcwp()
         Using host As New TestHost(edit:=AddressOf Statused)
             SaveSettings()
-            Run(host, New frmBRIDEVIK_Status With {.StatusSwitch = "STATUS EXPORT"}, prepare:=Sub(f) Find(Of ComboBox)(f, "cbExpFormat").SelectedIndex = 0)
+            Run(host, New frmBRIDEVIK_Status With {.StatusSwitch = "STATUS EXPORT"}, prepare:=Sub(f) TestHost.Ctl(Of ComboBox)(f, "cbExpFormat").SelectedIndex = 0)
             Assert.That(host.Seen, Has.Some.Contains("Status Period for BCWP"))
             Dim mst = File.ReadAllLines(Path.Combine(host.Folder, "Plan-MST_STATUS.csv"))
             Assert.That(mst, Has.Length.EqualTo(12))
@@ -141,7 +137,7 @@ Public Class ImportExportTests
                                 {99, 10},
                                 {7, 100, Nothing, Nothing, #3/2/2026 8:00:00 AM#, #3/5/2026 5:00:00 PM#})
             Dim frm As New frmBRIDEVIK_Status With {.StatusSwitch = "STATUS IMPORT"}
-            Run(host, frm, file, Sub(f) Find(Of CheckBox)(f, "ckSetPhyPC").Checked = True)
+            Run(host, frm, file, Sub(f) TestHost.Ctl(Of CheckBox)(f, "ckSetPhyPC").Checked = True)
 
             Dim t3 = host.Task(3), t6 = host.Task(6), t7 = host.Task(7), camPC = host.App.FieldNameToFieldConstant("Number2")
             Assert.That({t3.GetField(camPC), t3.PhysicalPercentComplete, t3.Finish, t3.Duration}, [Is].EqualTo(New Object() {"60", 60, #3/12/2026 5:00:00 PM#, 12 * 480}))
@@ -157,7 +153,7 @@ Public Class ImportExportTests
                 Assert.That(ws.Cell(5, 14).GetDateTime(), [Is].EqualTo(#3/5/2026 5:00:00 PM#))
             End Using
 
-            Dim grid = Find(Of DataGridView)(frm, "dgvIssues")
+            Dim grid = TestHost.Ctl(Of DataGridView)(frm, "dgvIssues")
             Assert.That(grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("colUID").Value), [Is].EqualTo({"6", "99"}))
             Assert.That(GetSetting(StatusApp, "Options", "ckSetPhyPC"), [Is].EqualTo("True"))
         End Using

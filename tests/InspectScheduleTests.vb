@@ -27,7 +27,7 @@ Public Class InspectScheduleTests
     End Function
 
     Private Shared Function Rows(f As Form) As ListView
-        Return CType(f.Controls("lvwChecks"), ListView)
+        Return TestHost.Ctl(Of ListView)(f, "lvwChecks")
     End Function
 
     Private Shared Function Row(f As Form, text As String) As ListViewItem
@@ -39,7 +39,7 @@ Public Class InspectScheduleTests
         For Each t In texts
             Row(f, t).Checked = True
         Next
-        CType(f.Controls("btn_RunChecks"), Button).PerformClick()
+        TestHost.Ctl(Of Button)(f, "btn_RunChecks").PerformClick()
         Application.DoEvents()
     End Sub
 
@@ -72,7 +72,7 @@ Public Class InspectScheduleTests
             Assert.That(Application.OpenForms.OfType(Of frmInspectSched)(), [Is].Empty, "activation is refused")
             SaveSetting("SharedFlds_OthUtils", "Profile: Alpha", "cbTag", "Text9")
             Dim f = Open(host, "BRIDEVIK")
-            Dim profiles = CType(f.Controls("cbProfile"), ComboBox)
+            Dim profiles = TestHost.Ctl(Of ComboBox)(f, "cbProfile")
             Assert.That(profiles.Items.Cast(Of String)().Select(Function(p) p.ToLowerInvariant()), [Is].EquivalentTo({"alpha", "default profile"}))
             Assert.That(profiles.Text, [Is].EqualTo("Default Profile").IgnoreCase)
             Assert.That(Rows(f).Items.Count, [Is].EqualTo(29))
@@ -118,7 +118,7 @@ Public Class InspectScheduleTests
             File.WriteAllText(priorPath, p.ToString())
             Dim f = Open(host, "DECM")
             host.Answer = Function(w) TypeOf w Is frmInspectSched OrElse If(w.GetType().Name = "DialogForm", PickFile(w, priorPath), TestHost.Close(w, DialogResult.OK))
-            CType(f.Controls("chkExempt"), CheckBox).Checked = True
+            TestHost.Ctl(Of CheckBox)(f, "chkExempt").Checked = True
             Assert.That(Rows(f).Items.Count, [Is].EqualTo(13))
             Run(f, "(06A208a)", "(06A504a)", "(06A504b)", "(06A506c)")
             Assert.That(host.Seen, Has.Member("Other Utilities - Inspect Schedule: Process complete!"), String.Join(" | ", host.Seen))

@@ -26,29 +26,25 @@ Public Class IpmdarExportTests
         doc("Tasks")(2)("Flag1") = True
     End Sub
 
-    Private Shared Function Find(Of T As Control)(f As Form, name As String) As T
-        Return CType(f.Controls.Find(name, True).Single(), T)
-    End Function
-
     ''' <summary>Opens the form as the ribbon handler does after activation, exports in hours into a new folder, and returns that folder.</summary>
     Private Shared Function Export(host As TestHost) As String
         ' Issue lists stay open to be read; everything else is answered.
         host.Answer = Function(f) TypeOf f Is frmIPMDAR_Issues OrElse TestHost.Close(f, DialogResult.OK)
         Dim form As New frmIPMDAR
         form.Show()
-        Assert.That(form.Controls.Find("cbProfile", True)(0).Text, [Is].EqualTo(Profile).IgnoreCase)
+        Assert.That(TestHost.Ctl(Of ComboBox)(form, "cbProfile").Text, [Is].EqualTo(Profile).IgnoreCase)
         Dim folder = Path.Combine(host.Folder, "out")
         Directory.CreateDirectory(folder)
-        Find(Of TextBox)(form, "txtOutputFolder").Text = folder
-        Find(Of DateTimePicker)(form, "dtpReportingEndDate").Value = #3/6/2026#
-        Find(Of RadioButton)(form, "rbHours").Checked = True
-        Find(Of Button)(form, "btnExport").PerformClick()
+        TestHost.Ctl(Of TextBox)(form, "txtOutputFolder").Text = folder
+        TestHost.Ctl(Of DateTimePicker)(form, "dtpReportingEndDate").Value = #3/6/2026#
+        TestHost.Ctl(Of RadioButton)(form, "rbHours").Checked = True
+        TestHost.Ctl(Of Button)(form, "btnExport").PerformClick()
         Application.DoEvents()
         Return folder
     End Function
 
     Private Shared Function Issues() As List(Of String)
-        Dim grid = Find(Of DataGridView)(Application.OpenForms.OfType(Of frmIPMDAR_Issues)().Single(), "dgvIssues")
+        Dim grid = TestHost.Ctl(Of DataGridView)(Application.OpenForms.OfType(Of frmIPMDAR_Issues)().Single(), "dgvIssues")
         Return grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(1).Value) & ": " & CStr(r.Cells(3).Value)).ToList()
     End Function
 
@@ -68,7 +64,7 @@ Public Class IpmdarExportTests
             Dim folder = Export(host)
             Assert.That(host.Seen, Has.Some.StartsWith("IPMDAR - Export: The IPMDAR files were written"))
             host.Seen.Clear()
-            Find(Of Button)(Application.OpenForms.OfType(Of frmIPMDAR)().Single(), "btnSettings").PerformClick()
+            TestHost.Ctl(Of Button)(Application.OpenForms.OfType(Of frmIPMDAR)().Single(), "btnSettings").PerformClick()
             Assert.That(host.Seen, Has.Some.StartsWith("frmIPMDAR_Settings"), "the settings form opens from the export form")
             Assert.That(Issues(), [Is].EqualTo({"Warning: [UID 7] Task Planning Level is 'PLANNING_PACKAGE' with EVT not equal to 'PP'"}))
 

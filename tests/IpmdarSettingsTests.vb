@@ -42,11 +42,6 @@ Public Class IpmdarSettingsTests
         Return f
     End Function
 
-    ''' <summary>A control of the form by name (the designer declares them Friend), used late-bound.</summary>
-    Private Shared Function C(f As Form, name As String) As Object
-        Return f.Controls.Find(name, True).Single()
-    End Function
-
     ''' <summary>Clicks an item of the form's File menu.</summary>
     Private Shared Sub Menu(f As Form, item As String)
         CType(f.MainMenuStrip.Items(0), ToolStripMenuItem).DropDownItems(item).PerformClick()
@@ -60,7 +55,7 @@ Public Class IpmdarSettingsTests
     End Function
 
     Private Shared Sub Choose(f As frmIPMDAR_Settings, profile As String)
-        C(f, "cbProfile").SelectedIndex = C(f, "cbProfile").FindStringExact(profile)
+        TestHost.Ctl(Of ComboBox)(f, "cbProfile").SelectedIndex = TestHost.Ctl(Of ComboBox)(f, "cbProfile").FindStringExact(profile)
         Application.DoEvents()
     End Sub
 
@@ -71,27 +66,27 @@ Public Class IpmdarSettingsTests
     <Test>
     Public Sub ProfileIsCreatedMappedSavedSwitchedRenamedAndDeleted()
         Dim f = Open()
-        Assert.That(C(f, "cbProfile").Text, [Is].EqualTo("Default Profile").IgnoreCase)
+        Assert.That(TestHost.Ctl(Of ComboBox)(f, "cbProfile").Text, [Is].EqualTo("Default Profile").IgnoreCase)
         Dim byDefault As New clsIPMDAR_Settings()
         byDefault.GetSettingsFromSave("Default Profile", New frmIPMDAR_Settings())
         Assert.That(byDefault.bEVMS_Accepted, [Is].False)
 
         names.Enqueue("Alpha")
         Menu(f, "CreateNewProfileToolStripMenuItem")
-        Assert.That(C(f, "cbProfile").Text, [Is].EqualTo("Alpha"))
-        C(f, "cbEVT").SelectedItem = "Text1 (EVT)"
-        Assert.That(C(f, "chkEVT_Desc").Enabled, [Is].True, "Text1 has a value list")
-        C(f, "chkEVT_Desc").Checked = True
-        C(f, "cbWBS").SelectedItem = "Text8 (Base WBS)"
-        Assert.That(C(f, "chkWBS_Desc").Enabled, [Is].False, "Text8 has no value list")
-        C(f, "cbTaskField1_Field").SelectedItem = "Text2 (Work Package)"
-        C(f, "txtTaskField1_Name").Text = "Package"
-        C(f, "chkEVMS").Checked = True
-        Assert.That(C(f, "datetimeEVMS").Enabled, [Is].True)
-        C(f, "datetimeEVMS").Value = New Date(2024, 5, 17)
-        C(f, "cbContractor_IDType").SelectedItem = "CAGE"
-        Assert.That(C(f, "txtContractor_IDCode").Enabled, [Is].True)
-        C(f, "txtContractor_IDCode").Text = "1ABC2"
+        Assert.That(TestHost.Ctl(Of ComboBox)(f, "cbProfile").Text, [Is].EqualTo("Alpha"))
+        TestHost.Ctl(Of ComboBox)(f, "cbEVT").SelectedItem = "Text1 (EVT)"
+        Assert.That(TestHost.Ctl(Of CheckBox)(f, "chkEVT_Desc").Enabled, [Is].True, "Text1 has a value list")
+        TestHost.Ctl(Of CheckBox)(f, "chkEVT_Desc").Checked = True
+        TestHost.Ctl(Of ComboBox)(f, "cbWBS").SelectedItem = "Text8 (Base WBS)"
+        Assert.That(TestHost.Ctl(Of CheckBox)(f, "chkWBS_Desc").Enabled, [Is].False, "Text8 has no value list")
+        TestHost.Ctl(Of ComboBox)(f, "cbTaskField1_Field").SelectedItem = "Text2 (Work Package)"
+        TestHost.Ctl(Of TextBox)(f, "txtTaskField1_Name").Text = "Package"
+        TestHost.Ctl(Of CheckBox)(f, "chkEVMS").Checked = True
+        Assert.That(TestHost.Ctl(Of DateTimePicker)(f, "datetimeEVMS").Enabled, [Is].True)
+        TestHost.Ctl(Of DateTimePicker)(f, "datetimeEVMS").Value = New Date(2024, 5, 17)
+        TestHost.Ctl(Of ComboBox)(f, "cbContractor_IDType").SelectedItem = "CAGE"
+        Assert.That(TestHost.Ctl(Of TextBox)(f, "txtContractor_IDCode").Enabled, [Is].True)
+        TestHost.Ctl(Of TextBox)(f, "txtContractor_IDCode").Text = "1ABC2"
         Menu(f, "SaveToolStripMenuItem")
 
         Assert.That(Saved("Alpha", "cbEVT"), [Is].EqualTo("Text1"))
@@ -110,24 +105,24 @@ Public Class IpmdarSettingsTests
         Assert.That({s.sContractor_IDCodeType, s.sContractor_IDCode}, [Is].EqualTo({"CAGE", "1ABC2"}))
 
         Choose(f, "Default Profile")
-        Assert.That(C(f, "cbEVT").Text, [Is].EqualTo("(Not Applicable)"))
-        Assert.That(C(f, "chkEVMS").Checked, [Is].False)
-        Assert.That(C(f, "txtTaskField1_Name").Text, [Is].EqualTo("Task Field Name"))
+        Assert.That(TestHost.Ctl(Of ComboBox)(f, "cbEVT").Text, [Is].EqualTo("(Not Applicable)"))
+        Assert.That(TestHost.Ctl(Of CheckBox)(f, "chkEVMS").Checked, [Is].False)
+        Assert.That(TestHost.Ctl(Of TextBox)(f, "txtTaskField1_Name").Text, [Is].EqualTo("Task Field Name"))
         Choose(f, "Alpha")
-        Assert.That(C(f, "cbEVT").Text, [Is].EqualTo("Text1 (EVT)"))
-        Assert.That(C(f, "chkEVT_Desc").Enabled And C(f, "chkEVT_Desc").Checked, [Is].True)
-        Assert.That(C(f, "txtTaskField1_Name").Text, [Is].EqualTo("Package"))
+        Assert.That(TestHost.Ctl(Of ComboBox)(f, "cbEVT").Text, [Is].EqualTo("Text1 (EVT)"))
+        Assert.That(TestHost.Ctl(Of CheckBox)(f, "chkEVT_Desc").Enabled And TestHost.Ctl(Of CheckBox)(f, "chkEVT_Desc").Checked, [Is].True)
+        Assert.That(TestHost.Ctl(Of TextBox)(f, "txtTaskField1_Name").Text, [Is].EqualTo("Package"))
 
         names.Enqueue("Beta")
         Menu(f, "RenameToolStripMenuItem")
-        Assert.That(C(f, "cbProfile").Text, [Is].EqualTo("Beta"))
+        Assert.That(TestHost.Ctl(Of ComboBox)(f, "cbProfile").Text, [Is].EqualTo("Beta"))
         Assert.That(Saved("Beta", "cbEVT"), [Is].EqualTo("Text1"))
         Assert.That(Exists("Alpha"), [Is].False)
 
         Menu(f, "DeleteToolStripMenuItem")
         Assert.That(Exists("Beta"), [Is].False)
-        Assert.That(C(f, "cbProfile").Items.Count, [Is].EqualTo(1))
-        Assert.That(C(f, "cbProfile").Text, [Is].EqualTo("Default Profile").IgnoreCase)
+        Assert.That(TestHost.Ctl(Of ComboBox)(f, "cbProfile").Items.Count, [Is].EqualTo(1))
+        Assert.That(TestHost.Ctl(Of ComboBox)(f, "cbProfile").Text, [Is].EqualTo("Default Profile").IgnoreCase)
         f.Close()
         Assert.That(host.Seen.Count, [Is].EqualTo(4), String.Join(vbLf, host.Seen))
     End Sub
@@ -137,28 +132,28 @@ Public Class IpmdarSettingsTests
         Dim f = Open()
         names.Enqueue("Alpha")
         Menu(f, "CreateNewProfileToolStripMenuItem")
-        C(f, "cbEVT").SelectedItem = "Text1 (EVT)"
-        C(f, "txtTaskField1_Name").Text = "Package"
+        TestHost.Ctl(Of ComboBox)(f, "cbEVT").SelectedItem = "Text1 (EVT)"
+        TestHost.Ctl(Of TextBox)(f, "txtTaskField1_Name").Text = "Package"
         f.Close()
         Assert.That(Saved("Alpha", "cbEVT"), [Is].EqualTo("Text1"))
 
         f = Open()
-        Assert.That(C(f, "cbProfile").Text, [Is].EqualTo("Alpha").IgnoreCase)
-        Assert.That(C(f, "cbEVT").Text, [Is].EqualTo("Text1 (EVT)"))
-        Assert.That(C(f, "chkEVT_Desc").Enabled, [Is].True)
-        C(f, "cbOBS").SelectedItem = "Text6 (Control Account)"
+        Assert.That(TestHost.Ctl(Of ComboBox)(f, "cbProfile").Text, [Is].EqualTo("Alpha").IgnoreCase)
+        Assert.That(TestHost.Ctl(Of ComboBox)(f, "cbEVT").Text, [Is].EqualTo("Text1 (EVT)"))
+        Assert.That(TestHost.Ctl(Of CheckBox)(f, "chkEVT_Desc").Enabled, [Is].True)
+        TestHost.Ctl(Of ComboBox)(f, "cbOBS").SelectedItem = "Text6 (Control Account)"
         reply = DialogResult.No
         Choose(f, "Default Profile")
         Assert.That(Saved("Alpha", "cbOBS"), [Is].EqualTo("(Not Applicable)"))
         Choose(f, "Alpha")
-        C(f, "cbOBS").SelectedItem = "Text6 (Control Account)"
+        TestHost.Ctl(Of ComboBox)(f, "cbOBS").SelectedItem = "Text6 (Control Account)"
         reply = DialogResult.Yes
         Choose(f, "Default Profile")
         Assert.That(Saved("Alpha", "cbOBS"), [Is].EqualTo("Text6"))
         Choose(f, "Alpha")
         names.Enqueue("Beta")
         Menu(f, "CreateNewProfileToolStripMenuItem")
-        Assert.That(C(f, "txtTaskField1_Name").Text, [Is].EqualTo("Task Field Name"), "a new profile starts empty")
+        Assert.That(TestHost.Ctl(Of TextBox)(f, "txtTaskField1_Name").Text, [Is].EqualTo("Task Field Name"), "a new profile starts empty")
         f.Close()
         Assert.That(host.Seen.Where(Function(t) t.Contains("unsaved changes")).Count(), [Is].EqualTo(3))
     End Sub
@@ -171,16 +166,16 @@ Public Class IpmdarSettingsTests
         Menu(f, "SaveToolStripMenuItem")
         names.Enqueue("ALPHA")
         Menu(f, "CreateNewProfileToolStripMenuItem")
-        Assert.That(C(f, "cbProfile").Items.Count, [Is].EqualTo(2))
+        Assert.That(TestHost.Ctl(Of ComboBox)(f, "cbProfile").Items.Count, [Is].EqualTo(2))
 
         Choose(f, "Default Profile")
         Menu(f, "RenameToolStripMenuItem")
         Menu(f, "DeleteToolStripMenuItem")
         Assert.That(Exists("Default Profile"), [Is].True)
 
-        C(f, "cbEVT").SelectedItem = "Text1 (EVT)"
-        C(f, "cbOBS").SelectedItem = "Text1 (EVT)"
-        C(f, "btnSaveSettings").PerformClick()
+        TestHost.Ctl(Of ComboBox)(f, "cbEVT").SelectedItem = "Text1 (EVT)"
+        TestHost.Ctl(Of ComboBox)(f, "cbOBS").SelectedItem = "Text1 (EVT)"
+        TestHost.Ctl(Of Button)(f, "btnSaveSettings").PerformClick()
         Assert.That(f.Visible, [Is].True)
         Assert.That(Saved("Default Profile", "cbEVT"), [Is].EqualTo(""))
         reply = DialogResult.No

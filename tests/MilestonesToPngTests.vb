@@ -19,17 +19,17 @@ Public Class MilestonesToPngTests
             Dim frm = Open(host)
             Assert.That(host.Seen, Has.None.StartsWith("BRIDEVIK Utilities"), "Milestones Professional is detected as installed")
 
-            Ctl(Of TextBox)(frm, "txtImportLoc").Text = import
-            Ctl(Of CheckBox)(frm, "chkSearchSubs").Checked = False
-            Ctl(Of Button)(frm, "btnSearch").PerformClick()
+            TestHost.Ctl(Of TextBox)(frm, "txtImportLoc").Text = import
+            TestHost.Ctl(Of CheckBox)(frm, "chkSearchSubs").Checked = False
+            TestHost.Ctl(Of Button)(frm, "btnSearch").PerformClick()
             Assert.That(Found(frm), [Is].EquivalentTo({"Alpha.mlx", "Bravo.mlx"}))
-            Ctl(Of CheckBox)(frm, "chkSearchSubs").Checked = True
-            Ctl(Of Button)(frm, "btnSearch").PerformClick()
+            TestHost.Ctl(Of CheckBox)(frm, "chkSearchSubs").Checked = True
+            TestHost.Ctl(Of Button)(frm, "btnSearch").PerformClick()
             Assert.That(Found(frm), [Is].EquivalentTo({"Alpha.mlx", "Bravo.mlx", "Charlie.mlx"}))
 
-            Ctl(Of DataGridView)(frm, "dgvFoundFiles").Rows(Array.IndexOf(Found(frm), "Bravo.mlx")).Cells("Col_Select").Value = False
-            Ctl(Of TextBox)(frm, "txtExportLoc").Text = export
-            Ctl(Of Button)(frm, "btnSaveFiles").PerformClick()
+            TestHost.Ctl(Of DataGridView)(frm, "dgvFoundFiles").Rows(Array.IndexOf(Found(frm), "Bravo.mlx")).Cells("Col_Select").Value = False
+            TestHost.Ctl(Of TextBox)(frm, "txtExportLoc").Text = export
+            TestHost.Ctl(Of Button)(frm, "btnSaveFiles").PerformClick()
             Assert.That(host.Seen, Has.Some.EndsWith("Export process complete!"))
             Assert.That(Directory.GetFiles(export).Select(AddressOf Path.GetFileName), [Is].EquivalentTo({"Alpha.PNG", "Charlie.PNG"}))
         End Using
@@ -39,8 +39,8 @@ Public Class MilestonesToPngTests
     Public Sub ExportToAMissingFolderIsRefused()
         Using host As New TestHost()
             Dim frm = Open(host)
-            Ctl(Of TextBox)(frm, "txtExportLoc").Text = Path.Combine(host.Folder, "missing")
-            Ctl(Of Button)(frm, "btnSaveFiles").PerformClick()
+            TestHost.Ctl(Of TextBox)(frm, "txtExportLoc").Text = Path.Combine(host.Folder, "missing")
+            TestHost.Ctl(Of Button)(frm, "btnSaveFiles").PerformClick()
             Assert.That(host.Seen, Has.Some.Contains("The export location does not exist."))
         End Using
     End Sub
@@ -50,20 +50,20 @@ Public Class MilestonesToPngTests
         Using host As New TestHost(edit:=Sub(doc) doc("DocumentProperties")("Keywords") = "BRIDEVIK:Alpha")
             Dim frm = Open(host)
             host.Answer = Function(f) Answer(f, host.Folder)
-            Ctl(Of Button)(frm, "btnImpBrowse").PerformClick()
+            TestHost.Ctl(Of Button)(frm, "btnImpBrowse").PerformClick()
             host.Answer = Function(f) Answer(f, Path.GetTempPath())
-            Ctl(Of Button)(frm, "btnExpBrowse").PerformClick()
-            Ctl(Of CheckBox)(frm, "chkSearchSubs").Checked = True
-            Ctl(Of Button)(frm, "btnSearch").PerformClick()
+            TestHost.Ctl(Of Button)(frm, "btnExpBrowse").PerformClick()
+            TestHost.Ctl(Of CheckBox)(frm, "chkSearchSubs").Checked = True
+            TestHost.Ctl(Of Button)(frm, "btnSearch").PerformClick()
             frm.Close()
 
             For Each tag In {"Beta", "Alpha"}
                 host.App.ActiveProject.CustomDocumentProperties("BRIDEVIK_Profile").Value = tag
                 frm = Open(host)
                 Dim saved = tag = "Alpha"
-                Assert.That(Ctl(Of TextBox)(frm, "txtImportLoc").Text = host.Folder, [Is].EqualTo(saved), tag)
-                Assert.That(Ctl(Of TextBox)(frm, "txtExportLoc").Text = Path.GetTempPath(), [Is].EqualTo(saved), tag)
-                Assert.That(Ctl(Of CheckBox)(frm, "chkSearchSubs").Checked, [Is].EqualTo(saved), tag)
+                Assert.That(TestHost.Ctl(Of TextBox)(frm, "txtImportLoc").Text = host.Folder, [Is].EqualTo(saved), tag)
+                Assert.That(TestHost.Ctl(Of TextBox)(frm, "txtExportLoc").Text = Path.GetTempPath(), [Is].EqualTo(saved), tag)
+                Assert.That(TestHost.Ctl(Of CheckBox)(frm, "chkSearchSubs").Checked, [Is].EqualTo(saved), tag)
                 frm.Close()
             Next
         End Using
@@ -88,12 +88,8 @@ Public Class MilestonesToPngTests
         Return TestHost.Close(f, DialogResult.OK)
     End Function
 
-    Private Shared Function Ctl(Of T As Control)(frm As Form, name As String) As T
-        Return CType(frm.Controls.Find(name, True)(0), T)
-    End Function
-
     Private Shared Function Found(frm As Form) As String()
-        Return Ctl(Of DataGridView)(frm, "dgvFoundFiles").Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("Col_Name").Value)).ToArray()
+        Return TestHost.Ctl(Of DataGridView)(frm, "dgvFoundFiles").Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("Col_Name").Value)).ToArray()
     End Function
 
 End Class

@@ -3,12 +3,12 @@ Public Class NavTasksTests
 
     ''' <summary>What the first row of a link list shows: ID, name, link type and lag.</summary>
     Private Shared Function Row(frm As Form, list As String) As String
-        Return String.Join("|", SmallJobsTests.Ctl(Of ListView)(frm, list).Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(x) x.Text))
+        Return String.Join("|", TestHost.Ctl(Of ListView)(frm, list).Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(x) x.Text))
     End Function
 
     ''' <summary>Chooses the first row of a link list, as a double-click or Enter does.</summary>
     Private Shared Sub Choose(frm As Form, list As String)
-        Dim lv = SmallJobsTests.Ctl(Of ListView)(frm, list)
+        Dim lv = TestHost.Ctl(Of ListView)(frm, list)
         lv.Items(0).Selected = True
         GetType(ListView).GetMethod("OnItemActivate", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lv, {EventArgs.Empty})
         Application.DoEvents()
@@ -29,7 +29,7 @@ Public Class NavTasksTests
             Choose(frm, "lvSuccessors")
             Assert.That(host.App.ActiveCell.Task.UniqueID, [Is].EqualTo(4))
             Assert.That(host.Seen, Has.Some.Contains("currently hidden"))
-            Assert.That(SmallJobsTests.Ctl(Of Label)(frm, "lblTask").Text, [Is].EqualTo("4 - Design Complete"))
+            Assert.That(TestHost.Ctl(Of Label)(frm, "lblTask").Text, [Is].EqualTo("4 - Design Complete"))
             Assert.That(Row(frm, "lvSuccessors"), [Is].EqualTo("6|Fabrication|FS|1 day"))
             Choose(frm, "lvPredecessors")
             Assert.That(host.App.ActiveCell.Task.UniqueID, [Is].EqualTo(3))
@@ -60,7 +60,7 @@ Public Class NavTasksTests
             SmallJobsTests.InOthSettings(host, New Queue(Of String)({"Alpha"}), Sub(f, menu)
                                                                                     menu("CreateNewProfileToolStripMenuItem")
                                                                                     SmallJobsTests.Fill(f, 1)
-                                                                                    SmallJobsTests.Ctl(Of CheckBox)(f, "ckAlwaysDisplayNavTasks").Checked = True
+                                                                                    TestHost.Ctl(Of CheckBox)(f, "ckAlwaysDisplayNavTasks").Checked = True
                                                                                     menu("SaveToolStripMenuItem")
                                                                                 End Sub)
             modal.Clear()

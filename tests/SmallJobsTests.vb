@@ -1,10 +1,6 @@
 <TestFixture, NonParallelizable>
 Public Class SmallJobsTests
 
-    Friend Shared Function Ctl(Of T As Control)(f As Form, name As String) As T
-        Return CType(f.Controls.Find(name, True).Single(), T)
-    End Function
-
     Private Const Instance As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
 
     ''' <summary>Lets the gated jobs run, as after a successful activation check: the stand-in always refuses one.</summary>
@@ -50,7 +46,7 @@ Public Class SmallJobsTests
     Friend Shared Sub InOthSettings(host As TestHost, replies As Queue(Of String), steps As Action(Of Form, Action(Of String)))
         host.Answer = Function(f)
                           If TypeOf f Is frmOthSettings Then
-                              Dim file = CType(CType(f.Controls.Find("MenuStrip", True).Single(), MenuStrip).Items(0), ToolStripMenuItem)
+                              Dim file = CType(TestHost.Ctl(Of MenuStrip)(f, "MenuStrip").Items(0), ToolStripMenuItem)
                               Return Drive(f, Sub() steps(f, Sub(item) file.DropDownItems(item).PerformClick()))
                           End If
                           Dim inputBox = f.GetType() Is GetType(Form)
@@ -64,15 +60,15 @@ Public Class SmallJobsTests
     End Sub
 
     Private Shared Function Profiles(f As Form) As String()
-        Return Ctl(Of ComboBox)(f, "cbProfile").Items.Cast(Of String)().OrderBy(Function(x) x).ToArray()
+        Return TestHost.Ctl(Of ComboBox)(f, "cbProfile").Items.Cast(Of String)().OrderBy(Function(x) x).ToArray()
     End Function
 
     ''' <summary>Fills the six field settings with distinct fields, the CAM % Complete field first.</summary>
     Friend Shared Sub Fill(f As Form, camPC As Integer)
         For Each cb In {"cbTag", "cbMjrEvents", "cbEVT", "cbEmptyDate", "cbExempt"}
-            Ctl(Of ComboBox)(f, cb).SelectedIndex = 4 + Array.IndexOf({"cbTag", "cbMjrEvents", "cbEVT"}, cb)
+            TestHost.Ctl(Of ComboBox)(f, cb).SelectedIndex = 4 + Array.IndexOf({"cbTag", "cbMjrEvents", "cbEVT"}, cb)
         Next
-        Ctl(Of ComboBox)(f, "cbCAMPC").SelectedIndex = camPC - 1
+        TestHost.Ctl(Of ComboBox)(f, "cbCAMPC").SelectedIndex = camPC - 1
     End Sub
 
     <Test>
@@ -86,11 +82,11 @@ Public Class SmallJobsTests
             Activate(host)
             CtrlShiftF(host)
             Dim frm = Application.OpenForms.OfType(Of frmUID)().Single()
-            Ctl(Of TextBox)(frm, "txtUID").Text = "999"
-            Ctl(Of Button)(frm, "btnRun").PerformClick()
+            TestHost.Ctl(Of TextBox)(frm, "txtUID").Text = "999"
+            TestHost.Ctl(Of Button)(frm, "btnRun").PerformClick()
             Application.DoEvents()
-            Ctl(Of TextBox)(frm, "txtUID").Text = "7"
-            Ctl(Of Button)(frm, "btnRun").PerformClick()
+            TestHost.Ctl(Of TextBox)(frm, "txtUID").Text = "7"
+            TestHost.Ctl(Of Button)(frm, "btnRun").PerformClick()
             Application.DoEvents()
             Assert.That(host.App.ActiveCell.Task.UniqueID, [Is].EqualTo(7))
             Assert.That(host.Seen, Has.Some.EndsWith("Invalid UID").And.Some.Contains("currently hidden"))
@@ -131,12 +127,12 @@ Public Class SmallJobsTests
             host.Answer = Function(f)
                               If Not TypeOf f Is frmMilestoneSetRelease Then Return TestHost.Close(f, DialogResult.OK)
                               Return Drive(f, Sub()
-                                                  Ctl(Of ComboBox)(f, "cbMSIDField").Text = "Text3 (Milestone ID)"
-                                                  Ctl(Of ComboBox)(f, "cbTargetField").Text = "Baseline Finish"
-                                                  Ctl(Of ComboBox)(f, "cbConstField").Text = "Must Finish On"
-                                                  Ctl(Of TabControl)(f, "tabSetRelease").SelectedIndex = If(action = "Set", 0, 1)
+                                                  TestHost.Ctl(Of ComboBox)(f, "cbMSIDField").Text = "Text3 (Milestone ID)"
+                                                  TestHost.Ctl(Of ComboBox)(f, "cbTargetField").Text = "Baseline Finish"
+                                                  TestHost.Ctl(Of ComboBox)(f, "cbConstField").Text = "Must Finish On"
+                                                  TestHost.Ctl(Of TabControl)(f, "tabSetRelease").SelectedIndex = If(action = "Set", 0, 1)
                                                   ' Set reads the target and constraint only while its tab holds the focus.
-                                                  Dim btn = Ctl(Of Button)(f, "btn" & action & "Milestones")
+                                                  Dim btn = TestHost.Ctl(Of Button)(f, "btn" & action & "Milestones")
                                                   btn.Focus()
                                                   btn.PerformClick()
                                               End Sub)
@@ -161,7 +157,7 @@ Public Class SmallJobsTests
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\VB and VBA Program Settings\" & frmOthSettings.OTHSETTINGS_SAVE, False)
         Using host As New TestHost()
             Dim replies As New Queue(Of String)({"Alpha", "Beta"})
-            Dim camPC = Function(f As Form) Ctl(Of ComboBox)(f, "cbCAMPC").Text
+            Dim camPC = Function(f As Form) TestHost.Ctl(Of ComboBox)(f, "cbCAMPC").Text
             InOthSettings(host, replies, Sub(f, menu)
                                              Fill(f, 4)
                                              menu("SaveToolStripMenuItem")
@@ -177,11 +173,11 @@ Public Class SmallJobsTests
                                              ' Listed again, in the lower case Mono's registry gives, with the last used one loaded.
                                              Assert.That(Profiles(f), [Is].EqualTo({"alpha", "default profile"}))
                                              Assert.That(camPC(f), [Is].EqualTo("Number6"))
-                                             Dim cbProfile = Ctl(Of ComboBox)(f, "cbProfile")
+                                             Dim cbProfile = TestHost.Ctl(Of ComboBox)(f, "cbProfile")
                                              cbProfile.SelectedIndex = cbProfile.FindStringExact("Default Profile")
                                              Assert.That(camPC(f), [Is].EqualTo("Number4"))
                                              ' An edit left unsaved is saved, on the prompt, under the profile being left.
-                                             Ctl(Of ComboBox)(f, "cbCAMPC").SelectedIndex = 2
+                                             TestHost.Ctl(Of ComboBox)(f, "cbCAMPC").SelectedIndex = 2
                                              cbProfile.SelectedIndex = cbProfile.FindStringExact("Alpha")
                                              Assert.That(camPC(f), [Is].EqualTo("Number6"))
                                              Assert.That(GetSetting(frmOthSettings.OTHSETTINGS_SAVE, "Profile: Default Profile", "cbCAMPC"), [Is].EqualTo("Number3"))
@@ -200,10 +196,10 @@ Public Class SmallJobsTests
         Using host As New TestHost()
             Dim shown As New List(Of String)
             host.Answer = Function(f)
-                              If TypeOf f Is frmAbout Then shown.Add(Ctl(Of Label)(f, "lblVersion").Text)
+                              If TypeOf f Is frmAbout Then shown.Add(TestHost.Ctl(Of Label)(f, "lblVersion").Text)
                               If TypeOf f Is frmUpdate Then
-                                  shown.Add(Ctl(Of TextBox)(f, "txtUpdate").Text)
-                                  Ctl(Of CheckBox)(f, "chkForUpdates").Checked = False
+                                  shown.Add(TestHost.Ctl(Of TextBox)(f, "txtUpdate").Text)
+                                  TestHost.Ctl(Of CheckBox)(f, "chkForUpdates").Checked = False
                               End If
                               Return TestHost.Close(f, DialogResult.OK)
                           End Function

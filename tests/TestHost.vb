@@ -58,6 +58,17 @@ Public Class TestHost
         Return App.ActiveProject.Tasks.UniqueID(uid)
     End Function
 
+    ''' <summary>A control of a form, found by name among all its descendants.</summary>
+    Public Shared Function Ctl(Of T As Control)(f As Form, name As String) As T
+        Return CType(f.Controls.Find(name, True).Single(), T)
+    End Function
+
+    ''' <summary>Sets a field of the task with this Unique ID in a schedule JObject; Nothing removes the field.</summary>
+    Public Shared Sub SetTask(doc As Newtonsoft.Json.Linq.JObject, uid As Integer, field As String, value As Newtonsoft.Json.Linq.JToken)
+        Dim t = CType(doc("Tasks").Single(Function(x) CInt(x("UniqueID")) = uid), Newtonsoft.Json.Linq.JObject)
+        If value Is Nothing Then t.Remove(field) Else t(field) = value
+    End Sub
+
     ''' <summary>Clicks the ribbon button with this caption, as a user would.</summary>
     Public Sub Click(caption As String)
         Window.RibbonButton(caption).PerformClick()
