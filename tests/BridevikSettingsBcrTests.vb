@@ -5,7 +5,7 @@
 Public Class BridevikSettingsBcrTests
 
     ''' <summary>The mapping of each combo box (its registry key) to examples/Plan.json's named custom fields.</summary>
-    Private Shared ReadOnly Mappings As New Dictionary(Of String, String) From {
+    Friend Shared ReadOnly Mappings As New Dictionary(Of String, String) From {
         {"cbWorkPackage", "Text2 (Work Package)"}, {"cbEVT", "Text1 (EVT)"}, {"cbMileID", "Text3 (Milestone ID)"},
         {"cbMileWgt", "Number1 (Milestone Weight)"}, {"cbCAMPC", "Number2 (CAM Percent Complete)"},
         {"cbExemptions", "Text4 (Exemptions)"}, {"cbCONTGRPING", "Text7 (Contract Group)"}, {"cbBaseWBS", "Text8 (Base WBS)"},

@@ -8,10 +8,8 @@ Public Class ImportExportTests
 
     ''' <summary>The BRIDEVIK field settings as the settings form saves them ("Field (Alias)").</summary>
     Private Shared Sub SaveSettings(Optional contract As String = "Not Applicable", Optional evt As String = "Text1 (EVT)")
-        For Each kv In {"cbWorkPackage=Text2 (Work Package)", "cbEVT=" & evt, "cbMileWgt=Number1 (Milestone Weight)",
-                        "cbMileID=Text3 (Milestone ID)", "cbBaseWBS=Text8 (Base WBS)", "cbExemptions=Text4 (Exemptions)",
-                        "cbCAMPC=Number2 (CAM Percent Complete)", "cbCONTGRPING=" & contract}
-            SaveSetting("SharedFlds_BRIDEVIKUtils", "Options", kv.Split("="c)(0), kv.Split("="c)(1))
+        For Each m In BridevikSettingsBcrTests.Mappings
+            SaveSetting("SharedFlds_BRIDEVIKUtils", "Options", m.Key, If(m.Key = "cbEVT", evt, If(m.Key = "cbCONTGRPING", contract, m.Value)))
         Next
     End Sub
 
@@ -35,21 +33,15 @@ Public Class ImportExportTests
     ''' </summary>
     Private Shared Sub Run(host As TestHost, frm As Form, Optional file As String = Nothing, Optional prepare As Action(Of Form) = Nothing)
         host.Answer = Function(f)
-                          If f Is frm Then
-                              f.BeginInvoke(New Action(Sub()
-                                                           If prepare IsNot Nothing Then prepare(f)
-                                                           TestHost.Ctl(Of Button)(f, "btnRun").PerformClick()
-                                                           If f.Visible Then f.Close()
-                                                       End Sub))
-                          ElseIf f.Text = "Please select the Excel baseline EV file" OrElse f.Text = "Please select the Excel status file" Then
-                              f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
-                              f.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
-                          Else
-                              Return TestHost.Close(f, DialogResult.OK)
-                          End If
-                          Return True
+                          If f Is frm Then Return SmallJobsTests.Drive(f, Sub()
+                                                                          If prepare IsNot Nothing Then prepare(f)
+                                                                          TestHost.Ctl(Of Button)(f, "btnRun").PerformClick()
+                                                                      End Sub)
+                          If f.Text = "Please select the Excel baseline EV file" OrElse f.Text = "Please select the Excel status file" Then Return InspectScheduleTests.PickFile(f, file)
+                          Return TestHost.Close(f, DialogResult.OK)
                       End Function
         frm.ShowDialog()
+        SmallJobsTests.Rethrow()
     End Sub
 
     <Test>
@@ -87,16 +79,21 @@ Public Class ImportExportTests
     ''' IDs 0, contract codes CLIN1 (UIDs 2-4) and CLIN2 (UIDs 6-8).
     ''' </summary>
     Private Shared Sub Statused(doc As JObject)
-        Dim edits = {"2|Text1=PC", "3|Text1=PC|Finish=2026-03-10T17:00:00", "4|Text1=0/100|Text3=0|Number2=100|ActualStart=2026-02-20T17:00:00|ActualFinish=2026-02-20T17:00:00",
-                     "6|Text1=PC|Number2=50|ActualStart=2026-02-23T08:00:00", "7|Text1=LOE", "8|Text1=0/100|Text3=0"}
-        For Each t As JObject In doc("Tasks")
-            t("Text3") = If(t("Text3"), "0")
-            For Each e In edits.Where(Function(x) x.Split("|"c)(0) = CStr(t("UniqueID")))
-                For Each kv In e.Split("|"c).Skip(1)
-                    t(kv.Split("="c)(0)) = kv.Split("="c)(1)
-                Next
-            Next
+        For Each t In doc("Tasks")
+            t("Text3") = "0"
         Next
+        TestHost.SetTask(doc, 2, "Text1", "PC")
+        TestHost.SetTask(doc, 3, "Text1", "PC")
+        TestHost.SetTask(doc, 3, "Finish", "2026-03-10T17:00:00")
+        TestHost.SetTask(doc, 4, "Text1", "0/100")
+        TestHost.SetTask(doc, 4, "Number2", "100")
+        TestHost.SetTask(doc, 4, "ActualStart", "2026-02-20T17:00:00")
+        TestHost.SetTask(doc, 4, "ActualFinish", "2026-02-20T17:00:00")
+        TestHost.SetTask(doc, 6, "Text1", "PC")
+        TestHost.SetTask(doc, 6, "Number2", "50")
+        TestHost.SetTask(doc, 6, "ActualStart", "2026-02-23T08:00:00")
+        TestHost.SetTask(doc, 7, "Text1", "LOE")
+        TestHost.SetTask(doc, 8, "Text1", "0/100")
     End Sub
 
     <Test>

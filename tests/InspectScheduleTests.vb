@@ -54,17 +54,12 @@ Public Class InspectScheduleTests
         Return host.App.ActiveProject.Tasks.Cast(Of MSP.Task)().Where(Function(t) t.GetField(id).Contains("," & key & ",")).Select(Function(t) t.UniqueID).ToArray()
     End Function
 
-    Private Shared Sub SetTask(doc As JObject, uid As Integer, field As String, value As String)
-        Dim t = CType(doc("Tasks")(uid - 1), JObject)
-        If value Is Nothing Then t.Remove(field) Else t(field) = value
-    End Sub
-
     <Test>
     Public Sub BridevikChecklistCountsTagsAndFiltersOnRowClick()
         ' Testing (7) loses its predecessor; Build (5) follows Design (1), so two summaries carry logic.
         Using host As New TestHost(edit:=Sub(doc)
-                                             SetTask(doc, 7, "Predecessors", Nothing)
-                                             SetTask(doc, 5, "Predecessors", "1")
+                                             TestHost.SetTask(doc, 7, "Predecessors", Nothing)
+                                             TestHost.SetTask(doc, 5, "Predecessors", "1")
                                          End Sub)
             For Each caption In {"Inspect Schedule", "BRIDEVIK", "DCMA 14-Point", "DECM", "ALL"}
                 host.Click(caption)
@@ -106,14 +101,14 @@ Public Class InspectScheduleTests
         ' Prior: Requirements and Drawings (3) started earlier than they now show, and Fabrication was due on 2026-02-23.
         Using host As New TestHost(edit:=Sub(doc)
                                              prior = doc.ToString()
-                                             SetTask(doc, 8, "Predecessors", "7SF")
-                                             SetTask(doc, 2, "Text4", "{06A504a}")
-                                             SetTask(doc, 4, "ActualStart", "2026-02-20T17:00:00")
-                                             SetTask(doc, 6, "Start", "2026-03-09T08:00:00")
+                                             TestHost.SetTask(doc, 8, "Predecessors", "7SF")
+                                             TestHost.SetTask(doc, 2, "Text4", "{06A504a}")
+                                             TestHost.SetTask(doc, 4, "ActualStart", "2026-02-20T17:00:00")
+                                             TestHost.SetTask(doc, 6, "Start", "2026-03-09T08:00:00")
                                          End Sub)
             Dim p = JObject.Parse(prior)
-            SetTask(p, 2, "ActualStart", "2026-01-30T08:00:00")
-            SetTask(p, 3, "ActualStart", "2026-02-06T08:00:00")
+            TestHost.SetTask(p, 2, "ActualStart", "2026-01-30T08:00:00")
+            TestHost.SetTask(p, 3, "ActualStart", "2026-02-06T08:00:00")
             Dim priorPath = Path.Combine(host.Folder, "Prior.mpp")
             File.WriteAllText(priorPath, p.ToString())
             Dim f = Open(host, "DECM")
@@ -139,9 +134,9 @@ Public Class InspectScheduleTests
         ' Complete start-to-start with a lag. Summaries, milestones and the finished task are left out; Testing
         ' is made discrete (PC, not LOE) so that it counts.
         Using host As New TestHost(edit:=Sub(doc)
-                                             SetTask(doc, 7, "Text1", "PC")
-                                             SetTask(doc, 7, "Predecessors", Nothing)
-                                             SetTask(doc, 6, "Predecessors", "4SS+1d")
+                                             TestHost.SetTask(doc, 7, "Text1", "PC")
+                                             TestHost.SetTask(doc, 7, "Predecessors", Nothing)
+                                             TestHost.SetTask(doc, 6, "Predecessors", "4SS+1d")
                                          End Sub)
             Dim f = Open(host, "DCMA")
             Assert.That(Rows(f).Items.Count, [Is].EqualTo(14))
@@ -158,7 +153,7 @@ Public Class InspectScheduleTests
 
     <Test>
     Public Sub AllChecklistRoutesEachGroupAndMenuSwitchesLists()
-        Using host As New TestHost(edit:=Sub(doc) SetTask(doc, 8, "Predecessors", "7SF"))
+        Using host As New TestHost(edit:=Sub(doc) TestHost.SetTask(doc, 8, "Predecessors", "7SF"))
             Dim f = Open(host, "ALL")
             Dim lv = Rows(f)
             Assert.That(lv.Items.Count, [Is].EqualTo(56))
@@ -177,7 +172,7 @@ Public Class InspectScheduleTests
     End Sub
 
     ''' <summary>Answers the open-file dialog (Mono's) with this file.</summary>
-    Private Shared Function PickFile(dialog As Form, file As String) As Boolean
+    Friend Shared Function PickFile(dialog As Form, file As String) As Boolean
         dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
         dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
         Return True
