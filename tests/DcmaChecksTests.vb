@@ -1,63 +1,44 @@
-' The DCMA 14-point checks of Inspect Schedule, called on the form as RunChecks calls them (the checklist
-' rows come from PopulateFormItems, tested with the form itself).
+' The DCMA 14-point checks of Inspect Schedule, run from the DCMA checklist rows with "Run Selected" as the
+' user runs them; the checklist itself is tested with the form in InspectScheduleTests.
 
 <TestFixture, NonParallelizable>
 Public Class DcmaChecksTests
 
-    ''' <summary>Opens the form as the DCMA ribbon item does after activation (and keeps it open), then reads the profile and runs the DCMA preparation as Run Selected does.</summary>
-    Private Shared Function OpenChecks(host As TestHost, Optional exempt As Boolean = False) As frmInspectSched
-        host.Answer = Function(w) TypeOf w Is frmInspectSched OrElse TestHost.Close(w, DialogResult.OK)
-        For Each s In {"cbTag|Text9", "cbCAMPC|Number2 (CAM Percent Complete)", "cbMjrEvents|Text3 (Milestone ID)", "cbEVT|Text1 (EVT)",
-                       "cbEmptyDate|Date1", "cbExempt|Text4 (Exemptions)"}
-            SaveSetting("SharedFlds_OthUtils", "Profile: Default Profile", s.Split("|"c)(0), s.Split("|"c)(1))
-        Next
-        Dim f As New frmInspectSched With {.Configuration = "DCMA"}
-        f.Show()
-        Application.DoEvents()
-        Assert.That(Run(f, "CheckSettings"), [Is].True)
-        GetType(frmInspectSched).GetField("bUseExempt", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, exempt)
-        Run(f, "DCMAChecksPrep")
-        Return f
+    ''' <summary>A row's Count, %, Goal and Exempt cells, its tooltip (the count out of the denominator) and the colour of its score.</summary>
+    Private Shared Function Result(f As Form, text As String) As String()
+        Dim r = InspectScheduleTests.Row(f, text)
+        Return InspectScheduleTests.Cells(f, text).Concat({r.ToolTipText, r.SubItems(2).BackColor.Name}).ToArray()
     End Function
 
-    Private Shared Function Run(f As frmInspectSched, method As String) As Object
-        Return GetType(frmInspectSched).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)
+    ''' <summary>The Unique IDs tagged with each key, as "key:uid,uid".</summary>
+    Private Shared Function Tags(host As TestHost, ParamArray keys As String()) As String()
+        Return keys.Select(Function(k) k & ":" & String.Join(",", InspectScheduleTests.Tagged(host, k))).ToArray()
     End Function
 
-    Private Shared Function Tags(host As TestHost, uid As Integer) As String
-        Return host.Task(uid).GetField(host.App.FieldNameToFieldConstant("Text9"))
-    End Function
-
-    Private Shared Sub Edit(doc As JObject, uid As Integer, field As String, value As JToken)
-        doc("Tasks").Single(Function(t) CInt(t("UniqueID")) = uid)(field) = value
-    End Sub
-
-    Private Shared Sub AssertCheck(r As frmInspectSched.DCMACheck, count As Long, denom As Long, pct As Double, goal As String, score As Boolean, exempt As Double)
-        Assert.That({r.Count, r.Denom, Math.Round(r.Percentage, 2), r.Goal, r.Score, r.Exempt}, [Is].EqualTo({count, denom, pct, goal, score, exempt}))
-    End Sub
+    Private Const Done As String = "Other Utilities - Inspect Schedule: Process complete!"
 
     ' Tasks 3 and 6 are the unfinished, non-milestone ones (the X-NAF denominator is 2); task 7 is LOE,
     ' left out although it has no resource.
     <Test>
     Public Sub IncompleteTaskChecksCountTheirShareAndTagTheOffenders()
         Using host As New TestHost(edit:=Sub(doc)
-                                              Edit(doc, 3, "ConstraintType", 2)
-                                              Edit(doc, 3, "ConstraintDate", "2026-02-09T08:00:00")
-                                              Edit(doc, 3, "TotalSlack", "-2d")
-                                              Edit(doc, 6, "TotalSlack", "50d")
-                                              Edit(doc, 6, "BaselineDuration", "45d")
-                                              Edit(doc, 6, "ResourceNames", "Crew")
+                                              TestHost.SetTask(doc, 3, "ConstraintType", 2)
+                                              TestHost.SetTask(doc, 3, "ConstraintDate", "2026-02-09T08:00:00")
+                                              TestHost.SetTask(doc, 3, "TotalSlack", "-2d")
+                                              TestHost.SetTask(doc, 6, "TotalSlack", "50d")
+                                              TestHost.SetTask(doc, 6, "BaselineDuration", "45d")
+                                              TestHost.SetTask(doc, 6, "ResourceNames", "Crew")
                                           End Sub)
-            Dim f = OpenChecks(host)
-            AssertCheck(f.check_DCMA_HardConst("K5", "{5}"), 1, 2, 50, " <= 5", False, -1)
-            AssertCheck(f.check_DCMA_HighFloat("K6", "{6}"), 1, 2, 50, " <= 5", False, -1)
-            AssertCheck(f.check_DCMA_NegFloat("K7", "{7}"), 1, 2, 50, " = 0", False, -1)
-            AssertCheck(f.check_DCMA_HighDur("K8", "{8}"), 1, 2, 50, " <= 5", False, -1)
-            AssertCheck(f.check_DCMA_Resources("K10", "{10}"), 1, 2, 50, " = 0", False, -1)
-            Assert.That(Tags(host, 3), [Is].EqualTo(",K5,,K7,,K10,"))
-            Assert.That(Tags(host, 6), [Is].EqualTo(",K6,,K8,"))
-            Assert.That(Tags(host, 7), [Is].EqualTo(",X-TOT,,X-NAF,"))
-            Assert.That(host.Seen, Has.All.StartsWith("frmInspectSched"))
+            Dim f = InspectScheduleTests.Open(host, "DCMA")
+            InspectScheduleTests.Run(f, "5. Hard Constraints", "6. High Float", "7. Negative Float", "8. High Duration", "10. Resources")
+            Assert.That(Result(f, "5. Hard Constraints"), [Is].EqualTo({"1", "50", " <= 5", "-", "1 out of 2 (50%)", "PaleVioletRed"}))
+            Assert.That(Result(f, "6. High Float"), [Is].EqualTo({"1", "50", " <= 5", "-", "1 out of 2 (50%)", "PaleVioletRed"}))
+            Assert.That(Result(f, "7. Negative Float"), [Is].EqualTo({"1", "50", " = 0", "-", "1 out of 2 (50%)", "PaleVioletRed"}))
+            Assert.That(Result(f, "8. High Duration"), [Is].EqualTo({"1", "50", " <= 5", "-", "1 out of 2 (50%)", "PaleVioletRed"}))
+            Assert.That(Result(f, "10. Resources"), [Is].EqualTo({"1", "50", " = 0", "-", "1 out of 2 (50%)", "PaleVioletRed"}))
+            Assert.That(Tags(host, "DCMA5", "DCMA6", "DCMA7", "DCMA8", "DCMA10", "X-TOT", "X-NAF"),
+                        [Is].EqualTo({"DCMA5:3", "DCMA6:6", "DCMA7:3", "DCMA8:6", "DCMA10:3", "X-TOT:1,4,5,7,8", "X-NAF:1,2,4,5,7,8"}))
+            Assert.That(host.Seen.Where(Function(s) Not s.StartsWith("frmInspectSched")), [Is].EqualTo({Done}))
         End Using
     End Sub
 
@@ -68,24 +49,22 @@ Public Class DcmaChecksTests
     <Test>
     Public Sub LinkProgressAndIndexChecksScoreTheExample()
         Using host As New TestHost(edit:=Sub(doc)
-                                              Edit(doc, 7, "Text1", "PC")
-                                              Edit(doc, 7, "Predecessors", "6SS+10d,3FS-1d")
-                                              Edit(doc, 7, "ActualStart", "2026-03-09T08:00:00")
-                                              Edit(doc, 8, "TotalSlack", "-2d")
+                                              TestHost.SetTask(doc, 7, "Text1", "PC")
+                                              TestHost.SetTask(doc, 7, "Predecessors", "6SS+10d,3FS-1d")
+                                              TestHost.SetTask(doc, 7, "ActualStart", "2026-03-09T08:00:00")
+                                              TestHost.SetTask(doc, 8, "TotalSlack", "-2d")
                                           End Sub)
-            Dim f = OpenChecks(host)
-            AssertCheck(f.check_DCMA_Leads("K2", "{2}"), 1, 4, 25, " = 0", False, -1)
-            AssertCheck(f.check_DCMA_InvalidDates("K9", "{9}"), 3, 4, 75, " = 0", False, -1)
-            AssertCheck(f.check_DCMA_MissedTasks("K11", "{11}"), 1, 2, 50, " <= 5", False, -1)
+            Dim f = InspectScheduleTests.Open(host, "DCMA")
+            InspectScheduleTests.Run(f, "2. Leads", "9. Invalid Dates", "11. Missed Tasks", "13. Critical Path Length Index", "14. Baseline Execution Index")
+            Assert.That(Result(f, "2. Leads"), [Is].EqualTo({"1", "25", " = 0", "-", "1 out of 4 (25%)", "PaleVioletRed"}))
+            Assert.That(Result(f, "9. Invalid Dates"), [Is].EqualTo({"3", "75", " = 0", "-", "3 out of 4 (75%)", "PaleVioletRed"}))
+            Assert.That(Result(f, "11. Missed Tasks"), [Is].EqualTo({"1", "50", " <= 5", "-", "1 out of 2 (50%)", "PaleVioletRed"}))
             ' CPL: 10 working days from the status date to the latest finish (tasks 7 and 8); TF: task 8's -2 days.
-            AssertCheck(f.check_DCMA_CPLI("K13", "{13}"), -1, -1, 0.8, " >= 0.95", False, -1)
-            ' BEI 1 finished of 2 due; the hit-task percentage rides in Exempt.
-            AssertCheck(f.check_DCMA_BEI("K14", "{14}"), 1, 2, 0.5, " >= 0.95", False, 50)
-            Assert.That(Tags(host, 3), [Is].EqualTo(",K9,,K11,,K14,"))
-            Assert.That(Tags(host, 6), [Is].EqualTo(",K9,"))
-            Assert.That(Tags(host, 7), [Is].EqualTo(",K2,,K9,"))
-            Assert.That(Tags(host, 8), [Is].EqualTo(",X-TOT,,X-NAF,,K13,"))
-            Assert.That(Tags(host, 2), [Is].EqualTo(",X-NAF,"))
+            Assert.That(Result(f, "13. Critical Path Length Index"), [Is].EqualTo({"-", "0.8", " >= 0.95", "-", "", "PaleVioletRed"}))
+            ' BEI 1 finished of 2 due; the hit-task percentage goes in the tooltip.
+            Assert.That(Result(f, "14. Baseline Execution Index"), [Is].EqualTo({"1", "0.5", " >= 0.95", "-", "The Hit Task Percentage (HTP) is 50", "PaleVioletRed"}))
+            Assert.That(Tags(host, "DCMA2", "DCMA9", "DCMA11", "DCMA13", "DCMA14", "X-TOT", "X-NAF"),
+                        [Is].EqualTo({"DCMA2:7", "DCMA9:3,6,7", "DCMA11:3", "DCMA13:8", "DCMA14:3", "X-TOT:1,4,5,8", "X-NAF:1,2,4,5,8"}))
         End Using
     End Sub
 
@@ -94,20 +73,22 @@ Public Class DcmaChecksTests
     <Test>
     Public Sub ExemptTasksAreCountedApart()
         Using host As New TestHost(edit:=Sub(doc)
-                                              Edit(doc, 7, "Text1", "PC")
-                                              Edit(doc, 6, "TotalSlack", "50d")
-                                              Edit(doc, 6, "Text4", "{6}{9}")
-                                              Edit(doc, 3, "Text4", "{11}")
-                                              Edit(doc, 7, "Predecessors", "6SS-1d")
-                                              Edit(doc, 7, "Text4", "{2}")
+                                              TestHost.SetTask(doc, 7, "Text1", "PC")
+                                              TestHost.SetTask(doc, 6, "TotalSlack", "50d")
+                                              TestHost.SetTask(doc, 6, "Text4", "{6}{9}")
+                                              TestHost.SetTask(doc, 3, "Text4", "{11}")
+                                              TestHost.SetTask(doc, 7, "Predecessors", "6SS-1d")
+                                              TestHost.SetTask(doc, 7, "Text4", "{2}")
                                           End Sub)
-            Dim f = OpenChecks(host, exempt:=True)
-            AssertCheck(f.check_DCMA_HighFloat("K6", "{6}"), 0, 3, 0, " <= 5", True, 1)
-            AssertCheck(f.check_DCMA_Leads("K2", "{2}"), 0, 2, 0, " = 0", True, 1)
-            AssertCheck(f.check_DCMA_InvalidDates("K9", "{9}"), 1, 4, 25, " = 0", False, 1)
-            AssertCheck(f.check_DCMA_MissedTasks("K11", "{11}"), 0, 1, 0, " <= 5", True, 1)
-            Assert.That(Tags(host, 6) & Tags(host, 7), [Is].EqualTo(""))
-            Assert.That(Tags(host, 3), [Is].EqualTo(",K9,"))
+            Dim f = InspectScheduleTests.Open(host, "DCMA")
+            TestHost.Ctl(Of CheckBox)(f, "chkExempt").Checked = True
+            InspectScheduleTests.Run(f, "2. Leads", "6. High Float", "9. Invalid Dates", "11. Missed Tasks")
+            Assert.That(Result(f, "6. High Float"), [Is].EqualTo({"0", "0", " <= 5", "1", "0 out of 3 (0%)", "PaleGreen"}))
+            Assert.That(Result(f, "2. Leads"), [Is].EqualTo({"0", "0", " = 0", "1", "0 out of 2 (0%)", "PaleGreen"}))
+            Assert.That(Result(f, "9. Invalid Dates"), [Is].EqualTo({"1", "25", " = 0", "1", "1 out of 4 (25%)", "PaleVioletRed"}))
+            Assert.That(Result(f, "11. Missed Tasks"), [Is].EqualTo({"0", "0", " <= 5", "1", "0 out of 1 (0%)", "PaleGreen"}))
+            Assert.That(Tags(host, "DCMA2", "DCMA6", "DCMA9", "DCMA11", "X-TOT", "X-NAF"),
+                        [Is].EqualTo({"DCMA2:", "DCMA6:", "DCMA9:3", "DCMA11:", "X-TOT:1,4,5,8", "X-NAF:1,2,4,5,8"}))
         End Using
     End Sub
 
@@ -115,9 +96,10 @@ Public Class DcmaChecksTests
     <Test>
     Public Sub NothingDueYetPassesMissedTasksAndLeavesTheBeiOpen()
         Using host As New TestHost(edit:=Sub(doc) doc("StatusDate") = "2026-01-30T17:00:00")
-            Dim f = OpenChecks(host)
-            AssertCheck(f.check_DCMA_MissedTasks("K11", "{11}"), 0, 0, 0, " <= 5", True, -1)
-            AssertCheck(f.check_DCMA_BEI("K14", "{14}"), 1, 0, -1, " >= 0.95", True, -1)
+            Dim f = InspectScheduleTests.Open(host, "DCMA")
+            InspectScheduleTests.Run(f, "11. Missed Tasks", "14. Baseline Execution Index")
+            Assert.That(Result(f, "11. Missed Tasks"), [Is].EqualTo({"0", "0", " <= 5", "-", "0 out of 0 (0%)", "PaleGreen"}))
+            Assert.That(Result(f, "14. Baseline Execution Index"), [Is].EqualTo({"1", "-%", " >= 0.95", "-", "The Hit Task Percentage (HTP) is -1", "PaleGreen"}))
         End Using
     End Sub
 
@@ -128,17 +110,17 @@ Public Class DcmaChecksTests
     <TestCase(False)>
     Public Sub CriticalPathTestPassesOnlyWhenTheFinishFollows(linked As Boolean)
         Using host As New TestHost(edit:=Sub(doc)
-                                              Edit(doc, 6, "Calendar", Nothing)
-                                              Edit(doc, 7, "Predecessors", "6")
-                                              If Not linked Then Edit(doc, 4, "Predecessors", Nothing)
+                                              TestHost.SetTask(doc, 6, "Calendar", Nothing)
+                                              TestHost.SetTask(doc, 7, "Predecessors", "6")
+                                              If Not linked Then TestHost.SetTask(doc, 4, "Predecessors", Nothing)
                                           End Sub)
-            Dim f = OpenChecks(host)
-            Dim r = f.check_DCMA_CritPathTest("K12", "{12}")
-            Assert.That({r.Score, r.Count, r.Percentage}, [Is].EqualTo({linked, -1L, -1.0}))
+            Dim f = InspectScheduleTests.Open(host, "DCMA")
+            InspectScheduleTests.Run(f, "12. Critical Path Test")
+            Assert.That(Result(f, "12. Critical Path Test"), [Is].EqualTo({"-", If(linked, "PASS", "FAIL"), "PASS", "NA", "", If(linked, "PaleGreen", "PaleVioletRed")}))
             Assert.That(host.App.ActiveProject.CustomDocumentProperties("CPT_Result").Value, [Is].EqualTo(If(linked, 0, 2)))
             Assert.That({host.App.ActiveProject.ProjectFinish, host.Task(3).Finish, host.Task(3).Duration},
                         [Is].EqualTo({#2026-03-20 17:00#, #2026-02-20 17:00#, 9 * 480.0}))
-            Assert.That(host.Seen, Has.All.StartsWith("frmInspectSched"))
+            Assert.That(host.Seen.Where(Function(s) Not s.StartsWith("frmInspectSched")), [Is].EqualTo({Done}))
         End Using
     End Sub
 

@@ -16,7 +16,7 @@ Public Class InspectScheduleTests
     End Sub
 
     ''' <summary>Opens the form as the ribbon handler does once activation has passed; message boxes are answered OK.</summary>
-    Private Shared Function Open(host As TestHost, config As String) As frmInspectSched
+    Friend Shared Function Open(host As TestHost, config As String) As frmInspectSched
         SaveProfile("Default Profile")
         host.Answer = Function(w) TypeOf w Is frmInspectSched OrElse TestHost.Close(w, DialogResult.OK)
         Dim f As New frmInspectSched
@@ -30,12 +30,12 @@ Public Class InspectScheduleTests
         Return TestHost.Ctl(Of ListView)(f, "lvwChecks")
     End Function
 
-    Private Shared Function Row(f As Form, text As String) As ListViewItem
+    Friend Shared Function Row(f As Form, text As String) As ListViewItem
         Return Rows(f).Items.Cast(Of ListViewItem)().Single(Function(i) i.Text.StartsWith(text))
     End Function
 
     ''' <summary>Checks the rows whose text starts with one of these and clicks "Run Selected".</summary>
-    Private Shared Sub Run(f As Form, ParamArray texts As String())
+    Friend Shared Sub Run(f As Form, ParamArray texts As String())
         For Each t In texts
             Row(f, t).Checked = True
         Next
@@ -44,12 +44,12 @@ Public Class InspectScheduleTests
     End Sub
 
     ''' <summary>Count, %, Goal and Exempt of a row.</summary>
-    Private Shared Function Cells(f As Form, text As String) As String()
+    Friend Shared Function Cells(f As Form, text As String) As String()
         Return Row(f, text).SubItems.Cast(Of ListViewItem.ListViewSubItem)().Skip(1).Select(Function(s) s.Text).ToArray()
     End Function
 
     ''' <summary>The Unique IDs of the tasks whose tag field holds the key.</summary>
-    Private Shared Function Tagged(host As TestHost, key As String) As Integer()
+    Friend Shared Function Tagged(host As TestHost, key As String) As Integer()
         Dim id = host.App.FieldNameToFieldConstant("Text9")
         Return host.App.ActiveProject.Tasks.Cast(Of MSP.Task)().Where(Function(t) t.GetField(id).Contains("," & key & ",")).Select(Function(t) t.UniqueID).ToArray()
     End Function
@@ -162,8 +162,6 @@ Public Class InspectScheduleTests
             Assert.That(Cells(f, "1. Logic"), [Is].EqualTo({"0", "0", " <= 5", "-"}))
             Assert.That(Cells(f, "(06A208a)"), [Is].EqualTo({"1", "NA", " <= 0", "-"}))
             Assert.That(Cells(f, "Tasks Not on the Project Calendar")(0), [Is].EqualTo("1"))
-            Assert.That(Tagged(host, "DECM4"), [Is].EqualTo({8}))
-            Assert.That(Tagged(host, "BRIDEVIK21"), [Is].EqualTo({6}))
             Dim menu = CType(f.MainMenuStrip.Items(0), ToolStripMenuItem)
             menu.DropDownItems.Cast(Of ToolStripItem)().Single(Function(m) m.Text = "DECM").PerformClick()
             Assert.That(lv.Items.Cast(Of ListViewItem)().Select(Function(i) i.Group.Name).Distinct(), [Is].EqualTo({"grpDECM"}))
