@@ -169,6 +169,31 @@ Public Class InspectScheduleTests
         End Using
     End Sub
 
+    <Test>
+    Public Sub AllChecksRunTogetherAndFiltersAddRowsByFieldName()
+        ' Fabrication (6) is a planning package with a zero baseline duration, Testing (7) one of five days;
+        ' Drawings (3) and Fabrication have resources.
+        Using host As New TestHost(edit:=Sub(doc)
+                                             TestHost.SetTask(doc, 6, "Text1", "PP")
+                                             TestHost.SetTask(doc, 6, "BaselineDuration", "0d")
+                                             TestHost.SetTask(doc, 7, "Text1", "PP")
+                                             TestHost.SetTask(doc, 3, "ResourceNames", "Engineer")
+                                             TestHost.SetTask(doc, 6, "ResourceNames", "Welder")
+                                         End Sub)
+            Dim priorPath = Path.Combine(host.Folder, "Prior.mpp")
+            File.Copy(host.SchedulePath, priorPath)
+            Dim f = Open(host, "ALL")
+            host.Answer = Function(w) TypeOf w Is frmInspectSched OrElse If(w.GetType().Name = "DialogForm", PickFile(w, priorPath), TestHost.Close(w, DialogResult.OK))
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(TestHost.Ctl(Of CheckBox)(f, "ck_SelectAll"), {EventArgs.Empty})
+            Run(f)
+            Assert.That(host.Seen, Has.Member("Other Utilities - Inspect Schedule: Process complete!"), String.Join(" | ", host.Seen))
+            Assert.That(Cells(f, "(06A101a)").Take(2), [Is].EqualTo({"1", "50"}))
+            Assert.That(Tagged(host, "DECM1"), [Is].EqualTo({6}))
+            Assert.That(Cells(f, "Tasks with Resources Assigned")(0), [Is].EqualTo("2"))
+            Assert.That(Tagged(host, "BRIDEVIK24"), [Is].EqualTo({3, 6}))
+        End Using
+    End Sub
+
     ''' <summary>Answers the open-file dialog (Mono's) with this file.</summary>
     Friend Shared Function PickFile(dialog As Form, file As String) As Boolean
         dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = file

@@ -47,6 +47,11 @@ Namespace Microsoft.Office.Interop.MSProject
         Public Event Closing()
 
         Public Property ActiveProject As Project
+        Public ReadOnly Property Application As _MSProject
+            Get
+                Return Me
+            End Get
+        End Property
         Friend ReadOnly OpenProjects As New List(Of Project)
         Public Property StatusBar As Object = ""
         Public Property ScreenUpdating As Boolean = True
@@ -190,13 +195,14 @@ Namespace Microsoft.Office.Interop.MSProject
                 Throw New COMException("No filter named " & Name)
             End If
             f.ShowSummaryTasks = ShowSummaryTasks
-            Dim row As FilterRow
-            If Create OrElse FieldName = "" Then
-                row = New FilterRow With {.Field = If(Create, FieldName, NewFieldName)}
+            ' Without Create, a FieldName that no row tests yet appends a row for it.
+            Dim row As FilterRow = If(Create OrElse FieldName = "", Nothing,
+                f.Rows.LastOrDefault(Function(r) String.Equals(r.Field, FieldName, StringComparison.OrdinalIgnoreCase)))
+            If row Is Nothing Then
+                row = New FilterRow With {.Field = If(Create OrElse NewFieldName = "", FieldName, NewFieldName)}
                 f.Rows.Add(row)
-            Else
-                row = f.Rows.Last(Function(r) String.Equals(r.Field, FieldName, StringComparison.OrdinalIgnoreCase))
-                If NewFieldName <> "" Then row.Field = NewFieldName
+            ElseIf NewFieldName <> "" Then
+                row.Field = NewFieldName
             End If
             FieldNameToFieldConstant(row.Field)
             row.Test = Test
@@ -232,7 +238,7 @@ Namespace Microsoft.Office.Interop.MSProject
                 cmp = CDate(actual).CompareTo(CDate(v))
             ElseIf f.Kind = FieldKind.Number AndAlso IsNumeric(v) AndAlso f.Key <> "ConstraintType" Then
                 cmp = CDbl(t.Value(f)).CompareTo(CDbl(v))
-            ElseIf f.Kind = FieldKind.Duration AndAlso CStr(v) <> "" Then
+            ElseIf f.Kind = FieldKind.Duration AndAlso CStr(v) <> "" AndAlso Not test.Contains("contain") Then
                 cmp = CDbl(t.Value(f)).CompareTo(Fields.ParseDuration(v, ActiveProject.HoursPerDay * 60))
             Else
                 Dim s = If(TypeOf v Is Date, Fields.FormatDate(v, DefaultDateFormat), CStr(v))
