@@ -136,7 +136,7 @@ Partial Public Class frmBRIDEVIK_ExportBCR
 1060:                                               Else
 1080:                                                   If strEVT <> "" Then
                                                         'Flag unknown, invalid EVT
-1090:                                                       If InStr(AllowedEVTS, strEVT) = 0 Then
+1090:                                                       If InStr(AllowedEVTS, "|" & strEVT & "|") = 0 Then
 1100:                                                           AddIssue(colLogicIssues, oTask, "Activity with an unknown, invalid EVT.", False)
 1110:                                                           Continue For
 1120:                                                       End If

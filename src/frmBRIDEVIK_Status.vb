@@ -393,7 +393,7 @@ ErrorHandler:
 240:            Try
 250:                oTask = objProject.ActiveProject.Tasks.UniqueID(sUID)
 260:            Catch ex As Exception
-270:                sIssue = "The UID is not in the schedule. "
+270:                sIssue = If(IsNumeric(sUID), "The UID is not in the schedule. ", "The UID '" & sUID & "' is not a number. ")
 280:            End Try
 
 290:            If Not oTask Is Nothing Then
@@ -418,7 +418,11 @@ ErrorHandler:
 460:                ElseIf IsElapsedDuration(CStr(vValue)) Then
 470:                    sIssue = sIssue & "Duration '" & CStr(vValue) & "' is elapsed; use working time. "
 480:                Else
-490:                    oTask.Duration = objProject.DurationValue(CStr(vValue))
+                        Try
+490:                        oTask.Duration = objProject.DurationValue(CStr(vValue))
+                        Catch ex As Exception
+                            sIssue = sIssue & "Duration '" & CStr(vValue) & "' is not a duration. "
+                        End Try
 500:                End If
 
 510:                xlSheet.Cells(iRow, iUIDResCol).Value = oTask.UniqueID
@@ -431,7 +435,7 @@ ErrorHandler:
 580:            End If
 
 590:            xlSheet.Cells(iRow, iIssueCol).Value = Trim(sIssue)
-600:            If sIssue <> "" Then AddIssue(Issues, ISSUETASK, sUID, Trim(sIssue))
+600:            If sIssue <> "" Then AddIssue(Issues, ISSUETASK, If(IsNumeric(sUID), sUID, "0"), Trim(sIssue))
 
 610:            iRow = iRow + 1
 620:            sUID = Trim(CStr(xlSheet.Cells(iRow, iUIDCol).Value))
@@ -511,7 +515,7 @@ ErrorHandler:
 330:                sMileIDValue = Trim(oTask.GetField(lMileIDFld))
 340:                sEVTValue = Trim(oTask.GetField(lEVTFld))
 
-350:                If InStr(AllowedEVTS, sEVTValue) = 0 Then
+350:                If sEVTValue <> "" And InStr("|" & AllowedEVTS & "|", "|" & sEVTValue & "|") = 0 Then
 360:                    AddIssue(Issues, ISSUETASK, oTask.UniqueID, "The assigned earned value technique of '" & sEVTValue & "' is invalid")
 370:                    Continue For
 380:                End If
@@ -749,7 +753,7 @@ ErrorHandler:
 
                 'Check EVT Validity
                 '===========================
-540:            If InStr(AllowedEVTS, sEVTValue) = 0 Then
+540:            If sEVTValue <> "" And InStr("|" & AllowedEVTS & "|", "|" & sEVTValue & "|") = 0 Then
 550:                ShowError(Me, "An invalid earned value technique was assigned for task UID:" & oTask.UniqueID & ". Process cannot continue.", sApp)
 560:                Exit Sub
 570:            End If
@@ -1183,7 +1187,7 @@ ErrorHandler:
     ''' <summary>
     ''' Grows the array by one with ReDim Preserve. Nothing means no issues, which is what both
     ''' exports test before writing or showing the grid. The UID arrives as text and is converted
-    ''' with CLng, so a non-numeric value goes to the error path and closes the form.
+    ''' with CLng; ImportStatus hands "0" for a UID cell that is not a number.
     ''' </summary>
     Private Sub AddIssue(ByRef Issues() As LogicIssue, ByVal sType As String, ByVal sUID As String, ByVal sCause As String)
         Const sProcName As String = "AddIssue"

@@ -104,7 +104,10 @@ Public Class BridevikSettingsBcrTests
 
     <Test>
     Public Sub ExportBcrListsAMilestoneWeightWithoutIdAndWritesNoFile()
+        ' Task 3's EVT "P" is only a part of the allowed code "PP".
         Using host As New TestHost(edit:=Sub(doc)
+                                             doc("Tasks")(2)("Text1") = "P"
+                                             doc("Tasks")(2)("Text2") = "CA-100-3"
                                              doc("Tasks")(3)("Text1").Parent.Remove()
                                              doc("Tasks")(3)("Text3").Parent.Remove()
                                          End Sub)
@@ -112,7 +115,7 @@ Public Class BridevikSettingsBcrTests
                 Dim grid = TestHost.Ctl(Of DataGridView)(frm, "dgvIssues")
                 Assert.That(grid.Visible And frm.Width >= 600, [Is].True, "the form widens to show the issues")
                 Assert.That(grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Col_UID").Value & " " & r.Cells("Col_Type").Value & " " & r.Cells("Col_Cause").Value),
-                            Has.Member("4 Error Task is assigned a Milestone Weight without a Milestone ID."))
+                            Has.Member("4 Error Task is assigned a Milestone Weight without a Milestone ID.").And.Member("3 Error Activity with an unknown, invalid EVT."))
             End Using
             Assert.That(host.Seen, Has.Some.Contains("was not exported"))
             Assert.That(Directory.GetFiles(host.Folder, "*.csv"), [Is].Empty)

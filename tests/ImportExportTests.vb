@@ -110,6 +110,21 @@ Public Class ImportExportTests
     End Sub
 
     <Test>
+    Public Sub ExportStatusRefusesAnEvtThatIsOnlyPartOfACode()
+        Using host As New TestHost(edit:=Sub(doc)
+                                             Statused(doc)
+                                             TestHost.SetTask(doc, 7, "Text1", "LO")
+                                         End Sub)
+            SaveSettings()
+            Dim frm As New frmBRIDEVIK_Status With {.StatusSwitch = "STATUS EXPORT"}
+            Run(host, frm, prepare:=Sub(f) TestHost.Ctl(Of ComboBox)(f, "cbExpFormat").SelectedIndex = 1)
+            Dim grid = TestHost.Ctl(Of DataGridView)(frm, "dgvIssues")
+            Assert.That(grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("colUID").Value & " " & r.Cells("colError").Value),
+                        [Is].EqualTo({"7 The assigned earned value technique of 'LO' is invalid"}))
+        End Using
+    End Sub
+
+    <Test>
     Public Sub ExportStatusMpmWritesMilestonesAndBcwp()
         Using host As New TestHost(edit:=AddressOf Statused)
             SaveSettings()
@@ -132,6 +147,8 @@ Public Class ImportExportTests
                                 {3, 60, Nothing, #3/12/2026 5:00:00 PM#, Nothing, Nothing, "12d"},
                                 {6, "abc", Nothing, Nothing, #2/23/2026 8:00:00 AM#, Nothing, "3 edays"},
                                 {99, 10},
+                                {"X9", 10},
+                                {8, Nothing, Nothing, Nothing, Nothing, Nothing, "1,5d"},
                                 {7, 100, Nothing, Nothing, #3/2/2026 8:00:00 AM#, #3/5/2026 5:00:00 PM#})
             Dim frm As New frmBRIDEVIK_Status With {.StatusSwitch = "STATUS IMPORT"}
             Run(host, frm, file, Sub(f) TestHost.Ctl(Of CheckBox)(f, "ckSetPhyPC").Checked = True)
@@ -147,11 +164,13 @@ Public Class ImportExportTests
                 Assert.That(ws.Cell(2, 12).GetDateTime(), [Is].EqualTo(#3/12/2026 5:00:00 PM#))
                 Assert.That(ws.Cell(3, 8).GetString(), Does.Contain("'abc' is not a number").And.Contain("'3 edays' is elapsed"))
                 Assert.That(ws.Cell(4, 8).GetString(), Does.Contain("not in the schedule"))
-                Assert.That(ws.Cell(5, 14).GetDateTime(), [Is].EqualTo(#3/5/2026 5:00:00 PM#))
+                Assert.That(ws.Cell(5, 8).GetString(), Does.Contain("'X9' is not a number"))
+                Assert.That(ws.Cell(6, 8).GetString(), Does.Contain("'1,5d' is not a duration"))
+                Assert.That(ws.Cell(7, 14).GetDateTime(), [Is].EqualTo(#3/5/2026 5:00:00 PM#))
             End Using
 
             Dim grid = TestHost.Ctl(Of DataGridView)(frm, "dgvIssues")
-            Assert.That(grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("colUID").Value), [Is].EqualTo({"6", "99"}))
+            Assert.That(grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("colUID").Value), [Is].EqualTo({"0", "6", "8", "99"}))
             Assert.That(GetSetting(StatusApp, "Options", "ckSetPhyPC"), [Is].EqualTo("True"))
         End Using
     End Sub
