@@ -98,6 +98,8 @@ Public Class clsDatasetMetadata
         ' comparisons, which is harmless for plain string tests.
         If (Settings.sContractor_IDCodeType <> "None") And (Settings.sContractor_IDCodeType <> "") Then
             ContractorIDCodeTypeID = Settings.sContractor_IDCodeType
+            ' The combo box shows "DUNS+4"; the format's value is DUNS_PLUS_4.
+            If ContractorIDCodeTypeID = "DUNS+4" Then ContractorIDCodeTypeID = QuasaVia.ContractorIDCode.DUNS_PLUS_4
             ContractorIDCode = Settings.sContractor_IDCode
         End If
 

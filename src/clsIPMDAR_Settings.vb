@@ -469,7 +469,7 @@ Public Class clsIPMDAR_Settings
         End If
         If Me.sField_TaskSubtype Is Nothing OrElse Me.sField_TaskSubtype = "" Then
             iErrorCounter += 1
-            sValidateMessage = sValidateMessage & iErrorCounter & ") Your settings profile ('" & myProfileName & "') does not have a Task Planning Level field identified." & vbCrLf & vbCrLf
+            sValidateMessage = sValidateMessage & iErrorCounter & ") Your settings profile ('" & myProfileName & "') does not have a Task Subtype field identified." & vbCrLf & vbCrLf
         End If
         If Me.sField_PlanningLevel Is Nothing OrElse Me.sField_PlanningLevel = "" Then
             iErrorCounter += 1

@@ -183,12 +183,12 @@ Public Class frmIPMDAR
 38870:                      lstRelationships.Add(oRelationship)
 38880:                  End If
 38890:              Next
-                    ' A custom field value is listed only when the task has one.
+                    ' A custom field value is listed only when the task has one (Project gives "NA" for an empty date).
 38900:              For i As Integer = 1 To 10
 38910:                  If CallByName(Settings, "lTaskField" & i & "_Field", CallType.Get) > 0 Then
 38920:                      Dim oFieldValue As New clsTaskCustomFieldValues
 38930:                      oFieldValue.Gather(Settings, msTask, sFieldIDs(i - 1), CallByName(Settings, "sTaskField" & i & "_Field", CallType.Get), CallByName(Settings, "lTaskField" & i & "_Field", CallType.Get))
-38940:                      If oFieldValue.Value <> "" Then lstTaskFieldValues.Add(oFieldValue)
+38940:                      If oFieldValue.Value <> "" And oFieldValue.Value <> "NA" Then lstTaskFieldValues.Add(oFieldValue)
 38950:                  End If
 38960:              Next
 38970:          End If

@@ -5,10 +5,11 @@ Public Class IpmdarExportTests
 
     ''' <summary>Writes the profile as the settings form saves it (control name, value) and makes it the last used one.</summary>
     Private Shared Sub SaveProfile()
-        Dim values = {"cbSecurityMarking", "UNCLASSIFIED", "cbContractor_IDType", "None", "txtContractor_IDCode", "", "chkEVMS", "False",
+        Dim values = {"cbSecurityMarking", "UNCLASSIFIED", "cbContractor_IDType", "DUNS+4", "txtContractor_IDCode", "123456789-1234", "chkEVMS", "False",
                       "cbTaskSubtype", "Text10", "cbPlanningLevel", "Text9", "cbCriticalPath", "Flag1",
                       "txtTaskField1_Name", "Contract Group", "cbTaskField1_Field", "Text7", "txtTaskField1_Comments", "CLIN",
                       "txtTaskField2_Name", "EVT", "cbTaskField2_Field", "Text1", "chkTaskField2_Desc", "True", "txtTaskField2_Comments", "Task Field Comments",
+                      "txtTaskField3_Name", "Need Date", "cbTaskField3_Field", "Date1",
                       "txtProjField1_Name", "Program Code", "txtProjField1_Value", "PX-1", "txtProjField1_Comments", "Project Field Comments"}
         For i = 0 To values.Length - 1 Step 2
             SaveSetting("IPMDAR_Settings", "Profile: " & Profile, values(i), values(i + 1))
@@ -16,7 +17,7 @@ Public Class IpmdarExportTests
         SaveSetting("IPMDAR_Settings", "LastUsedProf", "LastUsedProf", Profile)
     End Sub
 
-    ''' <summary>Plan.json with early/late dates, planning levels (task 7 a planning package, which warns) and task 3 critical.</summary>
+    ''' <summary>Plan.json with early/late dates, planning levels (task 7 a planning package, which warns), task 3 critical and task 2's need date (Date1).</summary>
     Private Shared Sub Schedule(doc As JObject)
         For Each t As JObject In doc("Tasks")
             t("EarlyStart") = t("Start") : t("EarlyFinish") = t("Finish") : t("LateStart") = t("Start") : t("LateFinish") = t("Finish")
@@ -24,6 +25,7 @@ Public Class IpmdarExportTests
         Next
         doc("Tasks")(6)("Text9") = "PLANNING_PACKAGE"
         doc("Tasks")(2)("Flag1") = True
+        doc("Tasks")(1)("Date1") = "2026-02-10T17:00:00"
     End Sub
 
     ''' <summary>Opens the form as the ribbon handler does after activation, exports in hours into a new folder, and returns that folder.</summary>
@@ -82,7 +84,7 @@ Public Class IpmdarExportTests
             Next
             Dim row = Function(table As String, key As String, value As String) json(table).Single(Function(r) CStr(r(key)) = value)
 
-            Assert.That(CStr(json("DatasetMetadata")(0)("SecurityMarking")), [Is].EqualTo("UNCLASSIFIED"))
+            Assert.That(Cells(json("DatasetMetadata")(0), "SecurityMarking", "ContractorIDCodeTypeID"), [Is].EqualTo("UNCLASSIFIED DUNS_PLUS_4"))
             Assert.That(CStr(json("DatasetMetadata")(0)("ReportingPeriodEndDate")), [Is].EqualTo("2026-03-06"))
             Assert.That(CStr(json("SourceSoftwareMetadata")(0)("Data_SoftwareComments")), [Is].EqualTo("Plan.mpp"))
             Assert.That(CStr(json("ProjectScheduleData")(0)("DurationUnitsID")), [Is].EqualTo("HOURS"))
@@ -108,10 +110,22 @@ Public Class IpmdarExportTests
                         [Is].EqualTo({"2 3 FINISH_TO_START 0", "3 4 FINISH_TO_START 0", "4 6 FINISH_TO_START 8", "6 7 START_TO_START 80", "7 8 FINISH_TO_START 0"}))
 
             Assert.That(json("TaskCustomFieldDefinitions").ToString(Newtonsoft.Json.Formatting.None), [Is].EqualTo(
-                "[{""CustomFieldID"":""FIELD_01"",""Name"":""Contract Group"",""Comments"":""CLIN""},{""CustomFieldID"":""FIELD_02"",""Name"":""EVT"",""Comments"":null}]"))
-            Assert.That(json("TaskCustomFieldValues").Select(Function(v) CStr(v("Value"))), Has.Exactly(12).Items.And.None.Empty)
+                "[{""CustomFieldID"":""FIELD_01"",""Name"":""Contract Group"",""Comments"":""CLIN""},{""CustomFieldID"":""FIELD_02"",""Name"":""EVT"",""Comments"":null}," &
+                "{""CustomFieldID"":""FIELD_03"",""Name"":""Need Date"",""Comments"":null}]"))
+            Assert.That(json("TaskCustomFieldValues").Select(Function(v) CStr(v("Value"))), Has.Exactly(13).Items.And.None.Empty.And.None.EqualTo("NA"))
             Assert.That(json("TaskCustomFieldValues").Where(Function(v) CStr(v("TaskID")) = "2").Select(Function(v) Cells(v, "CustomFieldID", "Value")),
-                        [Is].EqualTo({"FIELD_01 CLIN1", "FIELD_02 Percent Complete"}))
+                        [Is].EqualTo({"FIELD_01 CLIN1", "FIELD_02 Percent Complete", "FIELD_03 2/10/26 5:00 PM"}))
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub ProfileWithoutTaskSubtypeIsRefusedNamingThatField()
+        SaveProfile()
+        SaveSetting("IPMDAR_Settings", "Profile: " & Profile, "cbTaskSubtype", "")
+        Using host As New TestHost(edit:=AddressOf Schedule)
+            Dim folder = Export(host)
+            Assert.That(host.Seen, Has.Some.Contains("does not have a Task Subtype field identified").And.None.Contains("Planning Level"))
+            Assert.That(Directory.GetFiles(folder), [Is].Empty)
         End Using
     End Sub
 
