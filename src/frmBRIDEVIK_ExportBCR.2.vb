@@ -113,7 +113,7 @@ Partial Public Class frmBRIDEVIK_ExportBCR
 330:     If Not iTask Is Nothing Then
           ' record progress
 340:       SetStat("Exporting activity [UID: " & CStr(iTask.UniqueID) & "]")
-350:       If iTask.OutlineNumber <> cURL And InStr(iTask.OutlineNumber, cURL & ".") = 0 Then
+350:       If iTask.OutlineNumber <> cURL And InStr(iTask.OutlineNumber, cURL & ".") <> 1 Then
 360:         cURL = iTask.OutlineNumber
 370:         l = iTask.OutlineLevel
 380:         tID = iTask.ID
@@ -130,6 +130,7 @@ Partial Public Class frmBRIDEVIK_ExportBCR
 470:           ElseIf objProject.ActiveProject.Tasks(tID) Is Nothing Then
 480:             Do Until Not objProject.ActiveProject.Tasks(tID) Is Nothing
 490:               tID = tID + 1
+                  If tID > objProject.ActiveProject.Tasks.Count Then Exit While
 500:             Loop
 510:           End If
 520:         End While
@@ -183,6 +184,11 @@ Partial Public Class frmBRIDEVIK_ExportBCR
 740:   SetStat("")
 
 750: Catch ex As Exception
+      ' The partly written file is closed and removed, so no unfinished BCR file is left behind.
+      If iFile IsNot Nothing Then
+        iFile.Close()
+        System.IO.File.Delete(csvFile)
+      End If
 760:   If Not ex.Data.Contains("Procedure") Then
 770:     ex.Data.Add("Procedure", "CreateCSV")
 780:     ex.Data.Add("ERL", Err.Erl.ToString())

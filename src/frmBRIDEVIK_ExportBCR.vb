@@ -193,8 +193,15 @@ Partial Public Class frmBRIDEVIK_ExportBCR
 1580:                                                       End If
 
                                                         'Loop through the detail activities of the summary
-1590:                                                       Do While InStr(objProject.ActiveProject.Tasks(lngSummaryLoopCounter).OutlineNumber, strOutlineNumber) > 0 _
-                                                            Or objProject.ActiveProject.Tasks(lngSummaryLoopCounter).OutlineNumber = strOutlineNumber
+1590:                                                       Do While objProject.ActiveProject.Tasks(lngSummaryLoopCounter) Is Nothing _
+                                                            OrElse InStr(objProject.ActiveProject.Tasks(lngSummaryLoopCounter).OutlineNumber, strOutlineNumber) > 0 _
+                                                            OrElse objProject.ActiveProject.Tasks(lngSummaryLoopCounter).OutlineNumber = strOutlineNumber
+                                                            'Skip blank rows.
+                                                            If objProject.ActiveProject.Tasks(lngSummaryLoopCounter) Is Nothing Then
+                                                                lngSummaryLoopCounter = lngSummaryLoopCounter + 1
+                                                                If lngSummaryLoopCounter > objProject.ActiveProject.Tasks.Count Then Exit Do
+                                                                Continue Do
+                                                            End If
 
                                                             'Check baseline start.
 1600:                                                           If Not IsDate(objProject.ActiveProject.Tasks(lngSummaryLoopCounter).BaselineStart) Then
@@ -233,7 +240,7 @@ Partial Public Class frmBRIDEVIK_ExportBCR
 1880:                                                                   End If
 1890:                                                               End If
 
-1900:                                                               If strMilestoneSummaryOutline <> "Unused" And strMilestoneSummaryOutline <> objProject.ActiveProject.Tasks(lngSummaryLoopCounter).OutlineNumber Then
+1900:                                                               If strMilestoneSummaryOutline <> "Unused" And InStr(objProject.ActiveProject.Tasks(lngSummaryLoopCounter).OutlineNumber, strMilestoneSummaryOutline & ".") = 1 Then
 1910:                                                                   lngSummaryLoopCounter = lngSummaryLoopCounter + 1
 1920:                                                                   If lngSummaryLoopCounter > objProject.ActiveProject.Tasks.Count Then Exit Do
 1930:                                                                   Continue Do
@@ -244,8 +251,9 @@ Partial Public Class frmBRIDEVIK_ExportBCR
 1970:                                                                   If IsMilestone(objProject.ActiveProject.Tasks(lngSummaryLoopCounter).ID) Then
 1980:                                                                       strMilestoneSummaryOutline = objProject.ActiveProject.Tasks(lngSummaryLoopCounter).OutlineNumber
 1990:                                                                       lngDetailTaskCounter = lngSummaryLoopCounter + 1
-2000:                                                                       Do While InStr(objProject.ActiveProject.Tasks(lngDetailTaskCounter).OutlineNumber, objProject.ActiveProject.Tasks(lngSummaryLoopCounter).OutlineNumber & ".") > 0
-2010:                                                                           If IsMilestone(objProject.ActiveProject.Tasks(lngDetailTaskCounter).ID) Then
+2000:                                                                       Do While objProject.ActiveProject.Tasks(lngDetailTaskCounter) Is Nothing _
+                                                                            OrElse InStr(objProject.ActiveProject.Tasks(lngDetailTaskCounter).OutlineNumber, objProject.ActiveProject.Tasks(lngSummaryLoopCounter).OutlineNumber & ".") > 0
+2010:                                                                           If objProject.ActiveProject.Tasks(lngDetailTaskCounter) IsNot Nothing AndAlso IsMilestone(objProject.ActiveProject.Tasks(lngDetailTaskCounter).ID) Then
 2020:                                                                               AddIssue(colLogicIssues, objProject.ActiveProject.Tasks(lngDetailTaskCounter), "Detail activities of a milestone summary cannot be milestones.", False)
 2030:                                                                           End If
 2040:                                                                           lngDetailTaskCounter = lngDetailTaskCounter + 1

@@ -103,6 +103,42 @@ Public Class BridevikSettingsBcrTests
     End Sub
 
     <Test>
+    Public Sub ExportBcrGivesATaskOutsideTheBranchBeforeItItsOwnLevel()
+        ' BCR-9 is task 1 ("1") and task 7, moved to "2.1.1".
+        Using host As New TestHost(edit:=Sub(doc)
+                                             TestHost.SetTask(doc, 1, "Text5", "BCR-9")
+                                             TestHost.SetTask(doc, 7, "Text5", "BCR-9")
+                                             TestHost.SetTask(doc, 7, "OutlineLevel", 3)
+                                         End Sub)
+            RunExportBCR(host, "BCR-9").Dispose()
+            Dim lines = File.ReadAllLines(Path.Combine(host.Folder, "Plan-BCR_BCR-9.csv"))
+            Assert.That(lines.Skip(1).Select(Function(l) l.Split(","c)(1) & l.Split(","c)(4)), [Is].EqualTo({"""0""""1""", """0""""7"""}))
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub ExportBcrCountsTheMilestonesOfAWeightedPackageAfterAMilestoneSummary()
+        ' Weighted packages 1 and 5 of all tasks; milestone 2 ("1.1") summarizes task 3, milestones 4 and 8 follow.
+        Using host As New TestHost(edit:=Sub(doc)
+                                             For Each t As JObject In doc("Tasks")
+                                                 t("Text1") = If(t.Value(Of Integer)("OutlineLevel") = 1, "MW", "")
+                                                 t("Text2") = t.Value(Of String)("Text6") & If(t.Value(Of Integer)("UniqueID") < 5, "-1", "-5")
+                                                 t("Text5") = "BCR-7"
+                                             Next
+                                             TestHost.SetTask(doc, 2, "Text3", "2")
+                                             TestHost.SetTask(doc, 2, "Number1", 50)
+                                             TestHost.SetTask(doc, 3, "OutlineLevel", 3)
+                                             TestHost.SetTask(doc, 3, "BaselineStart", "2026-02-02T08:00:00")
+                                             TestHost.SetTask(doc, 3, "BaselineFinish", "2026-02-06T17:00:00")
+                                         End Sub)
+            Using frm = RunExportBCR(host, "BCR-7")
+                Assert.That(TestHost.Ctl(Of DataGridView)(frm, "dgvIssues").Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Col_Cause").Value), [Is].Empty)
+            End Using
+            Assert.That(File.Exists(Path.Combine(host.Folder, "Plan-BCR_BCR-7.csv")), [Is].True)
+        End Using
+    End Sub
+
+    <Test>
     Public Sub ExportBcrListsAMilestoneWeightWithoutIdAndWritesNoFile()
         ' Task 3's EVT "P" is only a part of the allowed code "PP".
         Using host As New TestHost(edit:=Sub(doc)
