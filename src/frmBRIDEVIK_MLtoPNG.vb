@@ -118,7 +118,8 @@ Public Class frmBRIDEVIK_MLtoPNG
 59340:          For iCurrPg = 1 To iNumPgs
 59350:              SetStat("Exporting file [" & Path.GetFileName(sFilePath) & "]; Page " & iCurrPg & " of " & iNumPgs)
 59360:              vMlTemplt.SetCurrentPage(iCurrPg)
-59370:              sSaveFlName = Path.Combine(sSaveLoc, Replace(Path.GetFileName(sFilePath), Path.GetExtension(sFilePath), ".PNG"))
+                    ' A file of several pages gives one image per page: Alpha.mlx gives Alpha_1.PNG, Alpha_2.PNG...
+59370:              sSaveFlName = Path.Combine(sSaveLoc, Replace(Path.GetFileName(sFilePath), Path.GetExtension(sFilePath), If(iNumPgs > 1, "_" & iCurrPg, "") & ".PNG"))
 59380:              Try
 59390:                  vMlTemplt.SaveBitmap(sSaveFlName)
 59400:
@@ -130,7 +131,8 @@ Public Class frmBRIDEVIK_MLtoPNG
 59450:
                 Next iCurrPg
 
-59460:          vMlTemplt.Close("NoSave")     'Yes, we saved it to Temp first, so we need to Close this or it will be impossible to open again later versions of Miles Pro appear to be really buggy
+                ' A page that could not be saved has closed the file already and left the loop early.
+59460:          If iCurrPg > iNumPgs Then vMlTemplt.Close("NoSave")     'Yes, we saved it to Temp first, so we need to Close this or it will be impossible to open again later versions of Miles Pro appear to be really buggy
 59470:
             Next drDgv
 
@@ -321,12 +323,14 @@ Public Class frmBRIDEVIK_MLtoPNG
 60470:              sCpProf = rgkCpKey.GetValue("DefaultProfile")
 60480:
                 End If
+                If Not rgkCpKey Is Nothing Then rgkCpKey.Close()
 60490:          rgkCpKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\OPDEC\" & sCpVersion & "\Profiles\" & sCpProf)
 60500:          If rgkCpKey Is Nothing Then
 60510:              txtImportLoc.Text = "Select the folder you would like to save the images to"
 60520:
                 Else
 60530:              txtImportLoc.Text = rgkCpKey.GetValue("fldSaveLoc")
+                    rgkCpKey.Close()
 60540:
                 End If
 60550:

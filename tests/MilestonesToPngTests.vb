@@ -31,7 +31,27 @@ Public Class MilestonesToPngTests
             TestHost.Ctl(Of TextBox)(frm, "txtExportLoc").Text = export
             TestHost.Ctl(Of Button)(frm, "btnSaveFiles").PerformClick()
             Assert.That(host.Seen, Has.Some.EndsWith("Export process complete!"))
-            Assert.That(Directory.GetFiles(export).Select(AddressOf Path.GetFileName), [Is].EquivalentTo({"Alpha.PNG", "Charlie.PNG"}))
+            Assert.That(Directory.GetFiles(export).Select(AddressOf Path.GetFileName), [Is].EquivalentTo({"Alpha_1.PNG", "Alpha_2.PNG", "Charlie.PNG"}))
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub ExportSkipsAFileWhosePageCannotBeSavedAndGoesOn()
+        Using host As New TestHost()
+            Dim import = Directory.CreateDirectory(Path.Combine(host.Folder, "charts")).FullName
+            File.WriteAllLines(Path.Combine(import, "Alpha.mlx"), {"Summary"})
+            File.WriteAllLines(Path.Combine(import, "Bravo.mlx"), {"Summary"})
+            Dim export = Directory.CreateDirectory(Path.Combine(host.Folder, "png")).FullName
+            ' A folder of the image's name, so Alpha's page cannot be saved.
+            Directory.CreateDirectory(Path.Combine(export, "Alpha.PNG"))
+
+            Dim frm = Open(host)
+            TestHost.Ctl(Of TextBox)(frm, "txtImportLoc").Text = import
+            TestHost.Ctl(Of Button)(frm, "btnSearch").PerformClick()
+            TestHost.Ctl(Of TextBox)(frm, "txtExportLoc").Text = export
+            TestHost.Ctl(Of Button)(frm, "btnSaveFiles").PerformClick()
+            Assert.That(host.Seen, Has.Some.Contains("could not save the file").And.Some.EndsWith("Export process complete!"))
+            Assert.That(File.Exists(Path.Combine(export, "Bravo.PNG")), [Is].True)
         End Using
     End Sub
 

@@ -12,6 +12,7 @@ Namespace QuasaVia
 
     Public Class MilestonesDocument
         Private ReadOnly pages As String()
+        Private closed As Boolean
 
         Public Sub New(pathName As String)
             pages = IO.File.ReadAllLines(pathName)
@@ -37,7 +38,10 @@ Namespace QuasaVia
             End Using
         End Sub
 
+        ' Like the program's, a document closes once; closing it again fails.
         Public Sub Close(saveOption As String)
+            If closed Then Throw New System.Runtime.InteropServices.COMException("The document is already closed.")
+            closed = True
         End Sub
     End Class
 
