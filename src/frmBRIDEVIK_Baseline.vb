@@ -379,6 +379,7 @@ SUB_EXIT:
 ErrHandler:
 
 50050:
+		CheckSettings = False
 		MessageUser.ShowRuntimeError(Me, sApp, sProcedure, Err.Erl, Err.Number, Err.Description)
 
 50060:

@@ -263,7 +263,7 @@ ErrorHandler:
     ''' with the stored text, so the profile passes only while every field still carries the alias
     ''' it had when saved. A contract grouping stored as "Not Applicable" becomes "NA", its check is
     ''' skipped, and btnRun_Click then uses -1. The profile tag selects the registry section. The
-    ''' result starts True and only a mismatch clears it.
+    ''' result starts True and only a mismatch or a runtime error clears it.
     ''' </summary>
     Private Function CheckSettings() As Boolean
 20:     Dim sProfile(5) As String
@@ -337,6 +337,7 @@ ErrorHandler:
 
 610:    Exit Function
 ErrorHandler:
+        CheckSettings = False
 620:    ShowRuntimeError(Me, sApp, "CheckSettings", Err.Erl, Err.Number, Err.Description)
 630:    Me.Close()
 
@@ -665,6 +666,11 @@ ErrorHandler:
 
 1580:           End If
         Next
+
+            'The last MW/MWPC summary has no later one to trigger its check.
+            If bExportRec And Not oLastMilestone Is Nothing AndAlso IsDate(oLastMilestone.ActualFinish) AndAlso oLastMilestone.ActualFinish <> datLastFinish Then
+                AddIssue(Issues, ISSUETASK, oLastMilestone.UniqueID, "MW/MWPC Summary's Actual Finish doesn't match latest Actual Finish of its detail")
+            End If
 
 1590:       StatusBar("")
 
@@ -1223,7 +1229,7 @@ ErrorHandler:
 
     ''' <summary>
     ''' Array.Sort works on the array instance the caller passed, so the caller's array ends up
-    ''' sorted too. Rows are appended to whatever the grid already holds.
+    ''' sorted too. The grid is cleared first, so it shows only this run's issues.
     ''' </summary>
     Private Sub PopulateIssues(ByVal IssueList() As LogicIssue)
         Const sProcName As String = "PopulateIssues"
@@ -1233,6 +1239,7 @@ ErrorHandler:
 30:         Dim oRow As DataGridViewRow
             Dim iIssueIndex As Long
 
+            Me.dgvIssues.Rows.Clear()
 40:         Array.Sort(IssueList, AddressOf CompareIssueUID)
 
 50:         For iIssueIndex = LBound(IssueList) To UBound(IssueList)

@@ -125,6 +125,30 @@ Public Class ImportExportTests
     End Sub
 
     <Test>
+    Public Sub ExportStatusChecksTheActualFinishOfTheLastWeightedSummary()
+        ' Build (UID 5) weights milestone Delivery (UID 8), which finished a day before Build did.
+        Using host As New TestHost(edit:=Sub(doc)
+                                             Statused(doc)
+                                             For Each uid In {5, 8}
+                                                 TestHost.SetTask(doc, uid, "Text2", "WP-200")
+                                                 TestHost.SetTask(doc, uid, "ActualStart", If(uid = 5, "2026-02-23T08:00:00", "2026-03-05T17:00:00"))
+                                                 TestHost.SetTask(doc, uid, "ActualFinish", If(uid = 5, "2026-03-06T17:00:00", "2026-03-05T17:00:00"))
+                                             Next
+                                             TestHost.SetTask(doc, 5, "Text1", "MW")
+                                             TestHost.SetTask(doc, 8, "Text1", Nothing)
+                                             TestHost.SetTask(doc, 8, "Text3", "8")
+                                             TestHost.SetTask(doc, 8, "Number2", 100)
+                                         End Sub)
+            SaveSettings()
+            Dim frm As New frmBRIDEVIK_Status With {.StatusSwitch = "STATUS EXPORT"}
+            Run(host, frm, prepare:=Sub(f) TestHost.Ctl(Of ComboBox)(f, "cbExpFormat").SelectedIndex = 1)
+            Dim grid = TestHost.Ctl(Of DataGridView)(frm, "dgvIssues")
+            Assert.That(grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("colUID").Value & " " & r.Cells("colError").Value),
+                        [Is].EqualTo({"5 MW/MWPC Summary's Actual Finish doesn't match latest Actual Finish of its detail"}))
+        End Using
+    End Sub
+
+    <Test>
     Public Sub ExportStatusMpmWritesMilestonesAndBcwp()
         Using host As New TestHost(edit:=AddressOf Statused)
             SaveSettings()
