@@ -19,11 +19,12 @@ Partial Public Class frmInspectSched
         ' progress.
         Dim tskCurrent As MSP.Task
 20:     Dim lReturn As Long
-        ' This is a pipe-delimited list of the UniqueIDs tagged in the start pass. The finish pass
-        ' skips any ID it finds here, so it does not count a task a second time.
+        ' This is a pipe-delimited list of the UniqueIDs tagged in the start pass, each between
+        ' pipes ("|112|"). The finish pass skips any ID it finds here, so it does not count a task
+        ' a second time.
         Dim sListftdPreviously As String
 30:     lReturn = 0
-40:     sListftdPreviously = ""
+40:     sListftdPreviously = "|"
 50:     Dim lTasksCount As Long
         ' The status text is captured once so that each progress update appends to the original
         ' message instead of piling up. Updates happen every 50 tasks. For example, task 100 of
@@ -39,7 +40,7 @@ Partial Public Class frmInspectSched
 120:        vtskToInsp = objProject.ActiveSelection.Tasks
 130:        If Not vtskToInsp Is Nothing Then
 140:            objProject.CustomFieldSetFormula(FieldID:=objProject.FieldNameToFieldConstant(EmptyDateFLD), Formula:="[Baseline Start]")
-150:            objProject.CustomFieldPropertiesEx(FieldID:=objProject.FieldNameToFieldConstant(EmptyDateFLD), Attribute:=1, SummaryCalc:=Microsoft.Office.Interop.MSProject.PjSummaryCalc.pjCalcRollup, GraphicalIndicators:=False, AutomaticallyRolldownToAssn:=False)
+150:            objProject.CustomFieldPropertiesEx(FieldID:=objProject.FieldNameToFieldConstant(EmptyDateFLD), Attribute:=1, SummaryCalc:=Microsoft.Office.Interop.MSProject.PjSummaryCalc.pjCalcRollupMin, GraphicalIndicators:=False, AutomaticallyRolldownToAssn:=False)
 160:            objProject.CalculateProject()
 170:            For Each tskCurrent In vtskToInsp
 180:                If Not tskCurrent Is Nothing Then
@@ -69,7 +70,7 @@ Partial Public Class frmInspectSched
 360:                End If
                 Next
 370:            objProject.CustomFieldSetFormula(FieldID:=objProject.FieldNameToFieldConstant(EmptyDateFLD), Formula:="[Baseline Finish]")
-380:            objProject.CustomFieldPropertiesEx(FieldID:=objProject.FieldNameToFieldConstant(EmptyDateFLD), Attribute:=1, SummaryCalc:=Microsoft.Office.Interop.MSProject.PjSummaryCalc.pjCalcNone, GraphicalIndicators:=False, AutomaticallyRolldownToAssn:=False)
+380:            objProject.CustomFieldPropertiesEx(FieldID:=objProject.FieldNameToFieldConstant(EmptyDateFLD), Attribute:=1, SummaryCalc:=Microsoft.Office.Interop.MSProject.PjSummaryCalc.pjCalcRollupMax, GraphicalIndicators:=False, AutomaticallyRolldownToAssn:=False)
 390:            objProject.CalculateProject()
 400:            lTasksCount = 0
 410:            For Each tskCurrent In vtskToInsp
@@ -82,14 +83,14 @@ Partial Public Class frmInspectSched
 480:                    If IsDate(tskCurrent.BaselineFinish) And IsDate(tskCurrent.GetField(CType(objProject.FieldNameToFieldConstant(EmptyDateFLD), MSP.PjField))) Then
                             ' watch Short date versus Long date formats.  Need to match to compare
 490:                        If objProject.DateFormat(tskCurrent.BaselineFinish, objProject.DefaultDateFormat) <> objProject.DateFormat(tskCurrent.GetField(CType(objProject.FieldNameToFieldConstant(EmptyDateFLD), MSP.PjField)), objProject.DefaultDateFormat) Then
-500:                            If InStr(sListftdPreviously, tskCurrent.UniqueID & "|") = 0 Then
+500:                            If InStr(sListftdPreviously, "|" & tskCurrent.UniqueID & "|") = 0 Then
 510:                                lReturn = lReturn + 1
 520:                                Me.InsertCurrentTag(sKey, Nothing, tskCurrent)
 530:                            End If
 540:                        End If
 550:                    Else
 560:                        If CStr(tskCurrent.BaselineFinish) <> tskCurrent.GetField(CType(objProject.FieldNameToFieldConstant(EmptyDateFLD), MSP.PjField)) Then
-570:                            If InStr(sListftdPreviously, tskCurrent.UniqueID & "|") = 0 Then
+570:                            If InStr(sListftdPreviously, "|" & tskCurrent.UniqueID & "|") = 0 Then
 580:                                lReturn = lReturn + 1
 590:                                Me.InsertCurrentTag(sKey, Nothing, tskCurrent)
 600:                            End If
@@ -126,7 +127,7 @@ Partial Public Class frmInspectSched
                 objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, FieldName:="", NewFieldName:="Active", Test:="equals", Value:="Yes", Operation:="And", ShowSummaryTasks:=False)
             End If
 50:         objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, FieldName:="", NewFieldName:="Actual Finish", Test:="equals", Value:="NA", Operation:="And", ShowSummaryTasks:=False)
-60:         objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, FieldName:="", NewFieldName:="Total Slack", Test:="does not contain", Value:="d", Operation:="And", ShowSummaryTasks:=False)
+60:         objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, FieldName:="", NewFieldName:="Duration", Test:="does not contain", Value:="d", Operation:="And", ShowSummaryTasks:=False)
 70:         SafeFilter(FILTERNAME)
 80:         objProject.SelectSheet()
 90:         tasksCurrent = objProject.ActiveSelection.Tasks

@@ -171,12 +171,17 @@ Public Class InspectScheduleTests
 
     <Test>
     Public Sub AllChecksRunTogetherAndFiltersAddRowsByFieldName()
-        ' Fabrication (6) is a planning package with a zero baseline duration, Testing (7) one of five days;
-        ' Drawings (3) and Fabrication have resources.
+        ' Fabrication (6) is a planning package with a zero baseline duration, Testing (7) one of five days,
+        ' given in hours; Drawings (3) and Fabrication have resources. Build (5, made Unique ID 11) starts its
+        ' baseline a day after its first subtask's, Design (1) ends its baseline a week after its last's.
         Using host As New TestHost(edit:=Sub(doc)
                                              TestHost.SetTask(doc, 6, "Text1", "PP")
                                              TestHost.SetTask(doc, 6, "BaselineDuration", "0d")
                                              TestHost.SetTask(doc, 7, "Text1", "PP")
+                                             TestHost.SetTask(doc, 7, "Duration", "40h")
+                                             TestHost.SetTask(doc, 5, "BaselineStart", "2026-02-24T08:00:00")
+                                             TestHost.SetTask(doc, 5, "UniqueID", 11)
+                                             TestHost.SetTask(doc, 1, "BaselineFinish", "2026-02-27T17:00:00")
                                              TestHost.SetTask(doc, 3, "ResourceNames", "Engineer")
                                              TestHost.SetTask(doc, 6, "ResourceNames", "Welder")
                                          End Sub)
@@ -191,6 +196,8 @@ Public Class InspectScheduleTests
             Assert.That(Tagged(host, "DECM1"), [Is].EqualTo({6}))
             Assert.That(Cells(f, "Tasks with Resources Assigned")(0), [Is].EqualTo("2"))
             Assert.That(Tagged(host, "BRIDEVIK24"), [Is].EqualTo({3, 6}))
+            Assert.That({Cells(f, "Summary Baselines Not Aligned")(0), Cells(f, "Durations Not in Days")(0)}, [Is].EqualTo({"2", "1"}))
+            Assert.That({Tagged(host, "BRIDEVIK17"), Tagged(host, "BRIDEVIK26")}, [Is].EqualTo({({1, 11}), ({7})}))
         End Using
     End Sub
 

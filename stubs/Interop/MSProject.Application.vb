@@ -172,6 +172,12 @@ Namespace Microsoft.Office.Interop.MSProject
             For Each t In ActiveProject.AllTasks
                 t.Values(f.Key) = If(source Is Nothing, Nothing, t.Value(source))
             Next
+            If SummaryCalc <> PjSummaryCalc.pjCalcRollupMax AndAlso SummaryCalc <> PjSummaryCalc.pjCalcRollupMin Then Return
+            ' A rolled-up summary task takes the latest (Max) or earliest (Min) date of its subtasks, the lowest summaries first.
+            For Each t In Enumerable.Reverse(ActiveProject.AllTasks).Where(Function(x) x.Summary).ToList()
+                Dim dates = ActiveProject.AllTasks.Where(Function(c) c.OutlineParent Is t AndAlso IsDate(c.Raw(f.Key))).Select(Function(c) CDate(c.Raw(f.Key))).ToList()
+                t.Values(f.Key) = If(dates.Count = 0, Nothing, CObj(If(SummaryCalc = PjSummaryCalc.pjCalcRollupMax, dates.Max(), dates.Min())))
+            Next
         End Sub
 
         Private ReadOnly Formulas As New Dictionary(Of String, String)

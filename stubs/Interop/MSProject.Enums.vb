@@ -59,9 +59,10 @@ Namespace Microsoft.Office.Interop.MSProject
     End Enum
 
     Public Enum PjSummaryCalc
-        pjCalcNone = 0
-        pjCalcRollup = 1
-        pjCalcFormula = 2
+        pjCalcRollupMax = 0
+        pjCalcRollupMin = 1
+        pjCalcNone = 10
+        pjCalcFormula = 11
     End Enum
 
     Public Enum PjSaveType

@@ -94,6 +94,18 @@ Namespace Microsoft.Office.Interop.MSProject
             Return n.ToString(CultureInfo.InvariantCulture) & " " & unit & If(n = 1, "", "s")
         End Function
 
+        ''' <summary>A duration in the unit it was entered in, as Project shows it: "40h" as "40 hours", "2w" as "2 weeks", else in days.</summary>
+        Public Function FormatEntered(minutes As Double, entered As Object, minutesPerDay As Double) As String
+            Dim m = Text.RegularExpressions.Regex.Match(If(TypeOf entered Is String, CStr(entered), "").Trim().ToLowerInvariant(), "^-?[0-9.]+\s*(e?)(h|w|mo)")
+            If Not m.Success Then Return FormatDuration(minutes, minutesPerDay)
+            Dim e = m.Groups(1).Value, perDay = If(e = "e", 1440, minutesPerDay)
+            Select Case m.Groups(2).Value
+                Case "h" : Return FormatDuration(minutes, 60, e & "hour")
+                Case "w" : Return FormatDuration(minutes, perDay * If(e = "e", 7, 5), e & "week")
+            End Select
+            Return FormatDuration(minutes, perDay * If(e = "e", 30, 20), e & "month")
+        End Function
+
         ''' <summary>Parses "5d", "5 days", "40h", "2w", "3 edays", "1mo" or a plain number of days into minutes.</summary>
         Public Function ParseDuration(v As Object, minutesPerDay As Double) As Double
             If v Is Nothing Then Return 0

@@ -422,7 +422,7 @@ Namespace Microsoft.Office.Interop.MSProject
             Dim v = Value(f)
             Select Case f.Kind
                 Case FieldKind.DateTime : Return Fields.FormatDate(v, Parent.Application.DefaultDateFormat)
-                Case FieldKind.Duration : Return Fields.FormatDuration(CDbl(v), Parent.HoursPerDay * 60)
+                Case FieldKind.Duration : Return Fields.FormatEntered(CDbl(v), Raw(f.Key), Parent.HoursPerDay * 60)
                 Case FieldKind.Flag : Return If(CBool(v), "Yes", "No")
             End Select
             If TypeOf v Is Boolean Then Return If(CBool(v), "Yes", "No")
