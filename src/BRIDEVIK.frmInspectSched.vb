@@ -143,8 +143,8 @@ Partial Public Class frmInspectSched
                 ' not contain" criterion used above.
                 objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, Create:=True, OverwriteExisting:=True, FieldName:=EVTFLD, Test:="equals", Value:="LOE", ShowSummaryTasks:=False)
                 iErl = 480
-                ' This pass selects only exempt LOE tasks. It tallies their offences in fieldValue
-                ' and does not tag them.
+                ' This pass selects only exempt LOE tasks. It tallies their offences in fieldValue,
+                ' which becomes the Exempt count, and does not tag them.
                 objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, FieldName:="", NewFieldName:=ExemptFLD, Test:="contains", Value:=sExemptCode, Operation:="And", ShowSummaryTasks:=False)
 
                 iErl = 490
@@ -190,6 +190,7 @@ Partial Public Class frmInspectSched
                     Next
                     iErl = 660
                 End If
+                result.Exempt = fieldValue
                 iErl = 670
             End If
 
@@ -211,6 +212,7 @@ Partial Public Class frmInspectSched
             iErl = 730
 
         Catch ex As Exception
+            Dim iFailErl As Integer = iErl
             iErl = 740
             ' The procedure name is recorded only once, so the innermost procedure survives while
             ' the exception is rethrown through callers.
@@ -218,7 +220,7 @@ Partial Public Class frmInspectSched
                 iErl = 750
                 ex.Data.Add("Procedure", "check_DECM_LOESucc")
                 iErl = 760
-                ex.Data.Add("ERL", Err.Erl.ToString())
+                ex.Data.Add("ERL", iFailErl.ToString())
                 iErl = 770
             End If
             iErl = 780

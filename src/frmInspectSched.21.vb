@@ -124,7 +124,7 @@ Partial Public Class frmInspectSched
             If bUseExempt Then
                 'if NOT "" then USE IT.
                 'Task, Deliverable, or On-Off-Ramp = No. 
-                objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, FieldName:="", NewFieldName:=ExemptFLD, Test:="contains", Value:=sExemptCode, Operation:="And", ShowSummaryTasks:=False)
+                objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, FieldName:="", NewFieldName:=ExemptFLD, Test:="does not contain", Value:=sExemptCode, Operation:="And", ShowSummaryTasks:=False)
             End If
             nErrLine = 310
             SafeFilter(FILTERNAME)
@@ -217,6 +217,7 @@ Partial Public Class frmInspectSched
             check_DECM_InvalASAF.Score = (check_DECM_InvalASAF.Percentage <= nGoal)
             nErrLine = 610
         Catch ex As Exception
+            Dim nFailLine As Integer = nErrLine
             nErrLine = 620
             ' Exception.Data.Add throws on a duplicate key. Only the first procedure to catch the
             ' exception records its name and Erl; outer handlers leave them unchanged.
@@ -224,7 +225,7 @@ Partial Public Class frmInspectSched
                 nErrLine = 630
                 ex.Data.Add("Procedure", "check_DECM_InvalASAF")
                 nErrLine = 640
-                ex.Data.Add("ERL", Err.Erl.ToString)
+                ex.Data.Add("ERL", nFailLine.ToString)
                 nErrLine = 650
             End If
             nErrLine = 660

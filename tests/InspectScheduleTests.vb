@@ -97,7 +97,8 @@ Public Class InspectScheduleTests
     Public Sub DecmChecklistComparesThePriorSchedule()
         Dim prior As String = Nothing
         ' Current: Delivery (8) follows Testing start-to-finish; Requirements (2) is exempt from 06A504a;
-        ' Design Complete (4) has started, Fabrication (6) is forecast to start the working day after the status date.
+        ' Design Complete (4) has started, Fabrication (6) is forecast to start the working day after the status date;
+        ' Testing (7, LOE, driving Delivery) is exempt from 06A210a; Drawings (3) finished after the status date.
         ' Prior: Requirements and Drawings (3) started earlier than they now show, and Fabrication was due on 2026-02-23.
         Using host As New TestHost(edit:=Sub(doc)
                                              prior = doc.ToString()
@@ -105,6 +106,8 @@ Public Class InspectScheduleTests
                                              TestHost.SetTask(doc, 2, "Text4", "{06A504a}")
                                              TestHost.SetTask(doc, 4, "ActualStart", "2026-02-20T17:00:00")
                                              TestHost.SetTask(doc, 6, "Start", "2026-03-09T08:00:00")
+                                             TestHost.SetTask(doc, 7, "Text4", "{06A210a}")
+                                             TestHost.SetTask(doc, 3, "ActualFinish", "2026-03-09T17:00:00")
                                          End Sub)
             Dim p = JObject.Parse(prior)
             TestHost.SetTask(p, 2, "ActualStart", "2026-01-30T08:00:00")
@@ -115,12 +118,14 @@ Public Class InspectScheduleTests
             host.Answer = Function(w) TypeOf w Is frmInspectSched OrElse If(w.GetType().Name = "DialogForm", PickFile(w, priorPath), TestHost.Close(w, DialogResult.OK))
             TestHost.Ctl(Of CheckBox)(f, "chkExempt").Checked = True
             Assert.That(Rows(f).Items.Count, [Is].EqualTo(13))
-            Run(f, "(06A208a)", "(06A504a)", "(06A504b)", "(06A506c)")
+            Run(f, "(06A208a)", "(06A210a)", "(06A504a)", "(06A504b)", "(06A506a)", "(06A506c)")
             Assert.That(host.Seen, Has.Member("Other Utilities - Inspect Schedule: Process complete!"), String.Join(" | ", host.Seen))
             Assert.That(Cells(f, "(06A208a)"), [Is].EqualTo({"1", "NA", " <= 0", "0"}))
             Assert.That(Cells(f, "(06A504a)"), [Is].EqualTo({"1", "100", " <= 10", "1"}))
             Assert.That(Cells(f, "(06A504b)"), [Is].EqualTo({"0", "0", " <= 10", "0"}))
             Assert.That(Cells(f, "(06A506c)"), [Is].EqualTo({"1", "50", " <= 1", "0"}))
+            Assert.That(Cells(f, "(06A210a)"), [Is].EqualTo({"0", "0", "  = 0", "1"}))
+            Assert.That(Cells(f, "(06A506a)"), [Is].EqualTo({"1", "33.33", " <= 5", "0"}))
             Assert.That(Tagged(host, "DECM4"), [Is].EqualTo({8}))
             Assert.That(Tagged(host, "DECM10"), [Is].EqualTo({3}))
             Assert.That(Tagged(host, "DECM13"), [Is].EqualTo({6}))
