@@ -297,8 +297,8 @@ Optional ByVal sExemptCode As String = "") As String
         ' every failure or early exit leaves 2 stored. The test adds the same DaystoMins(600,
         ' HoursPerDay) minutes to one task and, through the project calendar's DateAdd, to the
         ' original finish. A pass therefore means the finish moved by exactly the added work time.
-        ' bCalcPass turns True only after the duration has changed, so the Catch handler subtracts
-        ' the minutes only when they were added.
+        ' bCalcPass is True only from the duration change until its restore, so the Catch handler
+        ' subtracts the minutes only while they are added.
         Const sPROC As String = "check_BRIDEVIK_DCMACritPath"
 
 10:     Dim t As MSP.Task
@@ -424,8 +424,13 @@ Optional ByVal sExemptCode As String = "") As String
 
 500:            check_BRIDEVIK_DCMACritPath = "FAIL"
 
-                ' Leaving here skips ResetMilestones, the recalculation and the final filter reset
-                ' below. Anything that must always run has to be placed before this jump as well.
+                'Reset my milestones
+                ResetMilestones(milestones)
+
+                objProject.CalculateProject()
+
+                ' Leaving here skips only the CPT_Date write and the final filter reset below.
+                ' Anything that must always run has to be placed before this jump as well.
                 GoTo NormalExit
 
             End If
@@ -453,6 +458,8 @@ Optional ByVal sExemptCode As String = "") As String
 620:        AddinModule.CurrentInstance.SetCustomDocumentProperty("CPT_Date", Format(objProject.ActiveProject.StatusDate, EXPDATEFMT), MsoDocProperties.msoPropertyTypeDate)
 
 630:        t.Duration = sDuration
+
+            bCalcPass = False
 
             'Reset my milestones
 640:        ResetMilestones(milestones)
@@ -483,6 +490,9 @@ Optional ByVal sExemptCode As String = "") As String
 
 740:
             End If
+
+            'Reset my milestones
+            If milestones IsNot Nothing Then ResetMilestones(milestones)
 
 750:        If Not ex.Data.Contains("Procedure") Then
 

@@ -105,22 +105,28 @@ Public Class DcmaChecksTests
 
     ' The test adds 600 days to the first unfinished zero-float task (task 3) and passes when the project
     ' finish moves by exactly that much: along an unbroken chain to the finish it does; with task 3 cut off
-    ' from the finish it does not. Either way the schedule is put back.
-    <TestCase(True)>
-    <TestCase(False)>
-    Public Sub CriticalPathTestPassesOnlyWhenTheFinishFollows(linked As Boolean)
+    ' from the finish it does not; with no unfinished zero-float task it fails at once. Either way the
+    ' schedule is put back, the milestones' constraint (task 4) and deadline (task 8) included.
+    <TestCase(True, "0d")>
+    <TestCase(False, "0d")>
+    <TestCase(True, "1d")>
+    Public Sub CriticalPathTestPassesOnlyWhenTheFinishFollows(linked As Boolean, float As String)
+        Dim pass = linked AndAlso float = "0d"
         Using host As New TestHost(edit:=Sub(doc)
                                               TestHost.SetTask(doc, 6, "Calendar", Nothing)
                                               TestHost.SetTask(doc, 7, "Predecessors", "6")
                                               If Not linked Then TestHost.SetTask(doc, 4, "Predecessors", Nothing)
+                                              For Each id In {3, 4, 7, 8}
+                                                  TestHost.SetTask(doc, id, "TotalSlack", float)
+                                              Next
                                           End Sub)
             Dim f = InspectScheduleTests.Open(host, "DCMA")
             InspectScheduleTests.Run(f, "12. Critical Path Test")
-            Assert.That(Result(f, "12. Critical Path Test"), [Is].EqualTo({"-", If(linked, "PASS", "FAIL"), "PASS", "NA", "", If(linked, "PaleGreen", "PaleVioletRed")}))
-            Assert.That(host.App.ActiveProject.CustomDocumentProperties("CPT_Result").Value, [Is].EqualTo(If(linked, 0, 2)))
-            Assert.That({host.App.ActiveProject.ProjectFinish, host.Task(3).Finish, host.Task(3).Duration},
-                        [Is].EqualTo({#2026-03-20 17:00#, #2026-02-20 17:00#, 9 * 480.0}))
-            Assert.That(host.Seen.Where(Function(s) Not s.StartsWith("frmInspectSched")), [Is].EqualTo({Done}))
+            Assert.That(Result(f, "12. Critical Path Test"), [Is].EqualTo({"-", If(pass, "PASS", "FAIL"), "PASS", "NA", "", If(pass, "PaleGreen", "PaleVioletRed")}))
+            Assert.That(host.App.ActiveProject.CustomDocumentProperties("CPT_Result").Value, [Is].EqualTo(If(pass, 0, 2)))
+            Assert.That({host.App.ActiveProject.ProjectFinish, host.Task(3).Finish, host.Task(3).Duration, host.Task(4).ConstraintType, host.Task(8).Deadline},
+                        [Is].EqualTo({#2026-03-20 17:00#, #2026-02-20 17:00#, 9 * 480.0, 6, #2026-03-27 17:00#}))
+            Assert.That(host.Seen.Where(Function(s) Not s.StartsWith("frmInspectSched") AndAlso Not s.EndsWith("no incomplete tasks with 0 Total Slack.")), [Is].EqualTo({Done}))
         End Using
     End Sub
 
