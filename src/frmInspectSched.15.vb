@@ -275,7 +275,8 @@ LabelCont:
             ' 10 and 90 percent, which meets the goal.
             check_DCMA_FSRels.Count = dRelSum - dDNSum
             check_DCMA_FSRels.Denom = dRelSum
-            check_DCMA_FSRels.Percentage = dDNSum / dRelSum * 100
+            ' With no links there is no non-FS link, so the share is taken as 100 instead of dividing by zero.
+            check_DCMA_FSRels.Percentage = If(dRelSum <> 0, dDNSum / dRelSum * 100, 100)
 
             check_DCMA_FSRels.Goal = " >= " & CStr(targ_nofs)
 

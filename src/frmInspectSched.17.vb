@@ -146,7 +146,7 @@ Partial Public Class frmInspectSched
 1300:	check_DECM_Dangling.Exempt = lExempt
 1310:	check_DECM_Dangling.Count = CLng(dCount)
 1320:	check_DECM_Dangling.Denom = CLng(dDenom)
-1330:	check_DECM_Dangling.Percentage = dCount / dDenom * 100
+1330:	If dDenom <> 0 Then check_DECM_Dangling.Percentage = dCount / dDenom * 100
 1340:	check_DECM_Dangling.Goal = " = " & lGoal
 1350:	check_DECM_Dangling.Score = check_DECM_Dangling.Percentage <= lGoal
 1360: Catch ex As Exception

@@ -114,13 +114,13 @@ Partial Public Class frmInspectSched
             If bUseExempt = True Then       'need to remove the exempt ones from the count
                 iStep = 280
                 ' The filter is rebuilt from scratch, then ANDed with "contains" the exempt code
-                ' and a baseline duration equal to 0. This pass only fills Exempt and does not
-                ' change Count or Denom.
+                ' and a baseline duration of one day or less. This pass only fills Exempt and does
+                ' not change Count or Denom.
                 objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, Create:=True, OverwriteExisting:=True, FieldName:=EVTFLD, Test:="equals", Value:="PP", Operation:="And", ShowSummaryTasks:=False)
                 iStep = 290
                 objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, FieldName:=ExemptFLD, NewFieldName:="", Test:="contains", Value:=sExemptCode, Operation:="And", ShowSummaryTasks:=False)
                 iStep = 300
-                objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, FieldName:="Baseline Duration", NewFieldName:="", Test:="equals", Value:="0", Operation:="And", ShowSummaryTasks:=False)
+                objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, FieldName:="Baseline Duration", NewFieldName:="", Test:="is less than or equal to", Value:="1", Operation:="And", ShowSummaryTasks:=False)
                 iStep = 310
                 SafeFilter(FILTERNAME)
                 iStep = 320
