@@ -84,7 +84,7 @@ Partial Public Class frmInspectSched
 370:                                Select Case .LagType
                                         ' Elapsed lag units, including the estimated variants, set
                                         ' IsSuccessor True. That routes the lag through plain VB
-                                        ' DateAdd in days (lag / MINSINHOUR / HoursPerDay), with
+                                        ' DateAdd in minutes of calendar time, with
                                         ' no working calendar applied. Every other unit goes
                                         ' through Project's calendar-aware DateAdd or
                                         ' DateSubtract, on the predecessor's calendar. When that
@@ -121,10 +121,8 @@ Partial Public Class frmInspectSched
                                         Case MSP.PjTaskLinkType.pjFinishToFinish
 440:                                        If lngTotalLagInHours Then
 450:                                            If IsSuccessor Then
-460:                                                newDate = DateAdd(DateInterval.Day, _
-                                                                             lngTotalLagInHours _
-                                                                             / MINSINHOUR _
-                                                                             / objProject.ActiveProject.HoursPerDay, _
+460:                                                newDate = DateAdd(DateInterval.Minute, _
+                                                                             lngTotalLagInHours, _
                                                                              CDate(.From.Finish))
 470:                                            Else
                                                     ' Get the calendar of the predecessor
@@ -152,10 +150,8 @@ Partial Public Class frmInspectSched
 640:                                    Case MSP.PjTaskLinkType.pjFinishToStart
 650:                                        If lngTotalLagInHours Then
 660:                                            If IsSuccessor Then
-670:                                                newDate = DateAdd(DateInterval.Day, _
-                                                                             lngTotalLagInHours _
-                                                                             / MINSINHOUR _
-                                                                             / objProject.ActiveProject.HoursPerDay, _
+670:                                                newDate = DateAdd(DateInterval.Minute, _
+                                                                             lngTotalLagInHours, _
                                                                              CDate(.From.Finish))
 680:                                            Else
                                                     ' Get the calendar of the predecessor
@@ -182,10 +178,8 @@ Partial Public Class frmInspectSched
 850:                                    Case MSP.PjTaskLinkType.pjStartToFinish
 860:                                        If lngTotalLagInHours Then
 870:                                            If IsSuccessor Then
-880:                                                newDate = DateAdd("d", _
-                                                                             lngTotalLagInHours _
-                                                                             / MINSINHOUR _
-                                                                             / objProject.ActiveProject.HoursPerDay, _
+880:                                                newDate = DateAdd("n", _
+                                                                             lngTotalLagInHours, _
                                                                              CDate(.From.Start))
 890:                                            Else
                                                     ' Get the calendar of the predecessor
@@ -212,10 +206,8 @@ Partial Public Class frmInspectSched
 1060:                                   Case MSP.PjTaskLinkType.pjStartToStart
 1070:                                       If lngTotalLagInHours Then
 1080:                                           If IsSuccessor Then
-1090:                                               newDate = DateAdd(DateInterval.Day, _
-                                                                             lngTotalLagInHours _
-                                                                             / MINSINHOUR _
-                                                                             / objProject.ActiveProject.HoursPerDay, _
+1090:                                               newDate = DateAdd(DateInterval.Minute, _
+                                                                             lngTotalLagInHours, _
                                                                              CDate(.From.Start))
 1100:                                           Else
                                                     ' Get the calendar of the predecessor

@@ -65,8 +65,7 @@ Partial Public Class frmInspectSched
                             'determine if in sequence
 310:                        Select Case CObj(td).LagType
                                 ' Elapsed lags run on calendar time, so the lag is added straight
-                                ' to the date as days. For example, with MINSINHOUR of 60 and 8
-                                ' hours per day, a lag of 960 gives 960 / 60 / 8 = 2 days. Both
+                                ' to the date in minutes: 2880 gives 2 days of 24 hours. Both
                                 ' branches set the flag, so no value carries over from the
                                 ' previous link.
                                 Case MSP.PjFormatUnit.pjElapsedDay, MSP.PjFormatUnit.pjElapsedHour, MSP.PjFormatUnit.pjElapsedMinute, MSP.PjFormatUnit.pjElapsedMonth, MSP.PjFormatUnit.pjElapsedWeek, MSP.PjFormatUnit.pjElapsedDayEstimated, MSP.PjFormatUnit.pjElapsedHourEstimated, MSP.PjFormatUnit.pjElapsedMinuteEstimated, MSP.PjFormatUnit.pjElapsedMonthEstimated, MSP.PjFormatUnit.pjElapsedWeekEstimated
@@ -89,7 +88,7 @@ Partial Public Class frmInspectSched
                                 Case 0 ' FF
 380:                                If lDurToUse <> 0 Then
 390:                                    If bUseAssignmentHours = True Then
-400:                                        dDateToUse = DateAdd(Microsoft.VisualBasic.DateInterval.Day, CDbl((lDurToUse / MINSINHOUR) / objProject.ActiveProject.HoursPerDay), CDate(td.From.Finish))
+400:                                        dDateToUse = DateAdd(Microsoft.VisualBasic.DateInterval.Minute, lDurToUse, CDate(td.From.Finish))
 410:
                                         Else
 420:                                        sTaskCalName = td.From.Calendar
@@ -120,7 +119,7 @@ Partial Public Class frmInspectSched
                                 Case 1 'FS
 590:                                If lDurToUse <> 0 Then
 600:                                    If bUseAssignmentHours = True Then
-610:                                        dDateToUse = DateAdd(Microsoft.VisualBasic.DateInterval.Day, CDbl((lDurToUse / MINSINHOUR) / objProject.ActiveProject.HoursPerDay), CDate(td.From.Finish))
+610:                                        dDateToUse = DateAdd(Microsoft.VisualBasic.DateInterval.Minute, lDurToUse, CDate(td.From.Finish))
 620:
                                         Else
 630:                                        sTaskCalName = td.From.Calendar
@@ -151,7 +150,7 @@ Partial Public Class frmInspectSched
                                 Case 2 'SF
 800:                                If lDurToUse <> 0 Then
 810:                                    If bUseAssignmentHours = True Then
-820:                                        dDateToUse = DateAdd("d", CDbl((lDurToUse / MINSINHOUR) / objProject.ActiveProject.HoursPerDay), CDate(td.From.Start))
+820:                                        dDateToUse = DateAdd("n", lDurToUse, CDate(td.From.Start))
 830:
                                         Else
 840:                                        sTaskCalName = td.From.Calendar
@@ -182,7 +181,7 @@ Partial Public Class frmInspectSched
                                 Case 3 'SS
 1010:                               If lDurToUse <> 0 Then
 1020:                                   If bUseAssignmentHours = True Then
-1030:                                       dDateToUse = DateAdd(Microsoft.VisualBasic.DateInterval.Day, CDbl((lDurToUse / MINSINHOUR) / objProject.ActiveProject.HoursPerDay), CDate(td.From.Start))
+1030:                                       dDateToUse = DateAdd(Microsoft.VisualBasic.DateInterval.Minute, lDurToUse, CDate(td.From.Start))
 1040:
                                         Else
 1050:                                       sTaskCalName = td.From.Calendar

@@ -56,10 +56,12 @@ Public Class InspectScheduleTests
 
     <Test>
     Public Sub BridevikChecklistCountsTagsAndFiltersOnRowClick()
-        ' Testing (7) loses its predecessor; Build (5) follows Design (1), so two summaries carry logic.
+        ' Testing (7) loses its predecessor; Build (5) follows Design (1), so two summaries carry logic;
+        ' Fabrication (6) starts in sequence, one elapsed day after Design Complete (4).
         Using host As New TestHost(edit:=Sub(doc)
                                              TestHost.SetTask(doc, 7, "Predecessors", Nothing)
                                              TestHost.SetTask(doc, 5, "Predecessors", "1")
+                                             TestHost.SetTask(doc, 6, "Predecessors", "4FS+1ed")
                                          End Sub)
             For Each caption In {"Inspect Schedule", "BRIDEVIK", "DCMA 14-Point", "DECM", "ALL"}
                 host.Click(caption)
@@ -71,9 +73,10 @@ Public Class InspectScheduleTests
             Assert.That(profiles.Items.Cast(Of String)().Select(Function(p) p.ToLowerInvariant()), [Is].EquivalentTo({"alpha", "default profile"}))
             Assert.That(profiles.Text, [Is].EqualTo("Default Profile").IgnoreCase)
             Assert.That(Rows(f).Items.Count, [Is].EqualTo(29))
-            Run(f, "Missing Predecessors", "Summary Tasks with Logic", "Tasks Not on the Project Calendar")
+            Run(f, "Missing Predecessors", "Summary Tasks with Logic", "Tasks Not on the Project Calendar", "Out of Sequence Tasks")
             Assert.That(host.Seen, Has.Member("Other Utilities - Inspect Schedule: Process complete!"))
             Assert.That(Cells(f, "Missing Predecessors")(0), [Is].EqualTo("1"))
+            Assert.That(Cells(f, "Out of Sequence Tasks")(0), [Is].EqualTo("0"))
             Assert.That(Cells(f, "Summary Tasks with Logic")(0), [Is].EqualTo("2"))
             Assert.That(Cells(f, "Tasks Not on the Project Calendar")(0), [Is].EqualTo("1"))
             Assert.That(Tagged(host, "BRIDEVIK1"), [Is].EqualTo({7}))
