@@ -100,9 +100,9 @@ Partial Public Class frmInspectSched
         ' Each FilterEdit with Create and OverwriteExisting starts the shared filter afresh, and
         ' each later call with Operation appends one criterion. The exclusions are OR'ed, so tasks
         ' tagged X-NAF always include those tagged X-TOT. The loop reads descendants into
-        ' objTasks2 so that objTasks, which it enumerates, is not replaced. The upper bound adds
-        ' one to the last outline segment: "3.2" gives "3.3", and "7" has no dot, so InStrRev is 0
-        ' and it gives "8".
+        ' objTasks2 so that objTasks, which it enumerates, is not replaced. Outline numbers compare
+        ' as text, so the upper bound is the number followed by "/", the character after ".": for
+        ' "3.1" the range holds "3.1.1" and "3.1.10" but not the sibling "3.10".
         Try
 
 100:        dTotTask = objProject.ActiveProject.Tasks.Count
@@ -186,7 +186,7 @@ Partial Public Class frmInspectSched
 
 
                     'culculate shared outline
-540:                sOutlineShared = Strings.Left(sOutlineNumber, InStrRev(sOutlineNumber, ".")) & (CLng(Strings.Right(sOutlineNumber, Len(sOutlineNumber) - InStrRev(sOutlineNumber, "."))) + 1)
+540:                sOutlineShared = sOutlineNumber & "/"
 
                     'create filter for current milestone
 550:                objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, Create:=True, OverwriteExisting:=True, FieldName:="Outline Number", Test:="is greater than", Value:=sOutlineNumber, ShowInMenu:=False, ShowSummaryTasks:=False)

@@ -124,4 +124,20 @@ Public Class DcmaChecksTests
         End Using
     End Sub
 
+    ' Design (1) made an LOE summary leaves out its own tasks (outline 1.1 to 1.3) and not the tenth
+    ' top-level task (outline 10) that follows eight added ones.
+    <Test>
+    Public Sub LoeSummaryLeavesOutOnlyItsOwnTasks()
+        Using host As New TestHost(edit:=Sub(doc)
+                                              TestHost.SetTask(doc, 1, "Text1", "LOE")
+                                              For uid = 9 To 16
+                                                  CType(doc("Tasks"), JArray).Add(New JObject From {{"UniqueID", uid}, {"Name", "Task " & uid}, {"OutlineLevel", 1}, {"BaselineDuration", "1d"}})
+                                              Next
+                                          End Sub)
+            Dim f = InspectScheduleTests.Open(host, "DCMA")
+            InspectScheduleTests.Run(f, "1. Logic")
+            Assert.That(Tags(host, "X-TOT"), [Is].EqualTo({"X-TOT:1,2,3,4,5,7,8"}))
+        End Using
+    End Sub
+
 End Class
