@@ -130,8 +130,12 @@ Partial Public Class frmInspectSched
             End Select
 
 450:
-            ' When bForceClose is already set, the run stops before any check is processed.
-            If bForceClose Then Exit Sub
+            ' When bForceClose is already set, the run stops before any check is processed and goes
+            ' straight to the cleanup, without the completion message.
+            If bForceClose Then
+                bPrjErrExit = True
+                GoTo 2080
+            End If
 
             '       PROCESS THE CHECKS
 460:

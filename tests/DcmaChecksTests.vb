@@ -140,4 +140,21 @@ Public Class DcmaChecksTests
         End Using
     End Sub
 
+    ' Answering No when nearly every task would be left out (tasks 3 and 6 made LOE) stops the run and
+    ' still puts back the date format, screen updating and calculation.
+    <Test>
+    Public Sub DecliningTheRunPutsProjectBack()
+        Using host As New TestHost(edit:=Sub(doc)
+                                              TestHost.SetTask(doc, 3, "Text1", "LOE")
+                                              TestHost.SetTask(doc, 6, "Text1", "LOE")
+                                          End Sub)
+            host.App.DefaultDateFormat = 20
+            Dim f = InspectScheduleTests.Open(host, "DCMA")
+            host.Answer = Function(w) TypeOf w Is frmInspectSched OrElse TestHost.Close(w, DialogResult.No)
+            InspectScheduleTests.Run(f, "1. Logic")
+            Assert.That({host.App.DefaultDateFormat, host.App.ScreenUpdating, host.App.Calculation}, [Is].EqualTo({20, True, -1}))
+            Assert.That(host.Seen.Last(), Does.Contain("More than 90% of the tasks"), "no error or completion message follows")
+        End Using
+    End Sub
+
 End Class
