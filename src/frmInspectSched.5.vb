@@ -262,10 +262,17 @@ Partial Public Class frmInspectSched
 930:
                                 rChecks = CallByName(Me, ItemArr(lvi.Index).Routine, CallType.Method, aPh)
 940:
-                                ' InStr returns a position, so the Or is nonzero when either
-                                ' code is found. These checks have no percentage, so the
+                                ' 06A401a is pass/fail only, as under the DECM configuration.
+                                ' InStr returns a position, so the Or below is nonzero when
+                                ' either code is found. These checks have no percentage, so the
                                 ' pass/fail colour goes on the count column.
-                                If InStr(lvi.Text, "06A208a") Or InStr(lvi.Text, "06A212a") Then
+                                If InStr(lvi.Text, "06A401a") > 0 Then
+                                    lvi.SubItems(1).Text = "-"
+                                    lvi.SubItems(2).Text = If(rChecks.Score, "PASS", "FAIL")
+                                    lvi.SubItems(3).Text = "PASS"
+                                    lvi.SubItems(4).Text = "NA"
+                                    lvi.SubItems(2).BackColor = If(rChecks.Score, Color.PaleGreen, Color.PaleVioletRed)
+                                ElseIf InStr(lvi.Text, "06A208a") Or InStr(lvi.Text, "06A212a") Then
 950:
                                     lvi.SubItems(1).Text = Replace(rChecks.Count, "-1", "-")
 960:
