@@ -240,11 +240,11 @@ Partial Public Class frmInspectSched
                 iERR = 90
             Catch errNum As COMException
                 iERR = 100
-                ' When the outline is already fully expanded, this exits before the user's filter
-                ' would be restored.
+                ' When the outline is already fully expanded, this leaves only the expansion, so the
+                ' user's filter is still restored below.
                 If Err.Number = 1100 Then ' 1100 means the outline is already expanded fully and MS Project generates an error
                     iERR = 110
-                    Exit Sub
+                    Exit Try
                 Else
                     iERR = 130
                 End If
