@@ -165,9 +165,11 @@ Module IPMDAR_Common
 					msShift = msWeekday.Shift1
 			End Select
 			' Unused shifts have no date in Start and add nothing. Example: shifts of 08:00 to
-			' 12:00 and 13:00 to 17:00 give 4 + 4 = 8 hours.
+			' 12:00 and 13:00 to 17:00 give 4 + 4 = 8 hours. A shift that ends at midnight has the
+			' finish 00:00 and runs to the end of the day: 20:00 to 00:00 gives 4 hours.
 			If IsDate(msShift.Start) Then
 				shiftWorkHrs = MinsToHrs(DateDiff(DateInterval.Minute, msShift.Start, msShift.Finish))
+				If shiftWorkHrs <= 0 Then shiftWorkHrs += 24
 				weekdayWorkHrs += shiftWorkHrs
 			End If
 		Next
@@ -197,6 +199,7 @@ Module IPMDAR_Common
 			' Shifts are summed by the same rule as in GetWeekdayWorkhours.
 			If IsDate(msShift.Start) Then
 				shiftWorkHrs = MinsToHrs(DateDiff(DateInterval.Minute, msShift.Start, msShift.Finish))
+				If shiftWorkHrs <= 0 Then shiftWorkHrs += 24
 				periodWorkHrs += shiftWorkHrs
 			End If
 		Next

@@ -119,6 +119,19 @@ Public Class IpmdarExportTests
     End Sub
 
     <Test>
+    Public Sub ShiftEndingAtMidnightCountsItsHoursOnWeekdaysAndDates()
+        SaveProfile()
+        Using host As New TestHost(edit:=Sub(doc)
+                                             Schedule(doc)
+                                             doc("Calendars")(1)("Shifts")(0)(1) = "00:00"
+                                         End Sub)
+            Dim folder = Export(host)
+            Assert.That(CDec(JArray.Parse(File.ReadAllText(Path.Combine(folder, "CalendarWorkshifts.json")))(1)("ThursdayWorkHours")), [Is].EqualTo(4D))
+            Assert.That(File.ReadAllText(Path.Combine(folder, "CalendarExceptions.json")), Does.Not.Contain("Night Shift"))
+        End Using
+    End Sub
+
+    <Test>
     Public Sub ProfileWithoutTaskSubtypeIsRefusedNamingThatField()
         SaveProfile()
         SaveSetting("IPMDAR_Settings", "Profile: " & Profile, "cbTaskSubtype", "")
