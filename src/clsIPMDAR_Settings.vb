@@ -24,8 +24,8 @@ Public Class clsIPMDAR_Settings
     ''' </summary>
     Dim sNoLongerLookupFields As String = ""
     ''' <summary>
-    ''' Keyed by the field name loaded from the profile. Add throws on a repeated name, so loading
-    ''' the same field twice on one instance ends the load through the Catch.
+    ''' Keyed by the field name loaded from the profile. A field named by two settings keeps the
+    ''' table of the one loaded last.
     ''' </summary>
     Public dictLookupFieldTables As New Dictionary(Of String, Dictionary(Of String, String))
     Public myProfileName As String
@@ -169,7 +169,8 @@ Public Class clsIPMDAR_Settings
     ''' Walks a container's controls and loads each control tagged with PROPTAG from the saved
     ''' profile into the property its tag names. Untagged controls that have children are searched
     ''' recursively. The values come from GetSetting under the section PROFTAG plus the profile
-    ''' name, keyed by the control's name. A missing key loads as an empty string.
+    ''' name, keyed by the control's name. A missing key loads as an empty string, or as False for
+    ''' bEVMS_Accepted.
     ''' </summary>
     Public Sub GetSettingsFromSave(ByVal sProfile As String, ByVal oCtrlContainer As Control)
         Dim sProp As String
@@ -203,7 +204,7 @@ Public Class clsIPMDAR_Settings
 1150:               m = t.GetProperty(sProp)
 1160:               If Not m Is Nothing Then
 1170:                   If m.Name = "bEVMS_Accepted" Then
-1180:                       m.SetValue(Me, CBool(sLoadVal), Nothing)
+1180:                       m.SetValue(Me, sLoadVal <> "" AndAlso CBool(sLoadVal), Nothing)
 1190:
                         Else
 1200:                       m.SetValue(Me, sLoadVal, Nothing)
@@ -218,7 +219,7 @@ Public Class clsIPMDAR_Settings
 1270:                           m.SetValue(Me, lFieldID, Nothing)
 1280:                           If IsLookupField(objProject, lFieldID) Then
 1290:                               Dim oLookupDict As Dictionary(Of String, String) = GetLookupTableDictionary(objProject, lFieldID, GetLookupToggleVal(sProfile, c))
-1300:                               dictLookupFieldTables.Add(sLoadVal, oLookupDict)
+1300:                               dictLookupFieldTables(sLoadVal) = oLookupDict
 1310:
                             ElseIf (GetLookupToggleVal(sProfile, c)) And Not IsLookupField(objProject, lFieldID) Then
 1320:                               sNoLongerLookupFields = sNoLongerLookupFields & sLoadVal & "|" 'Handle Edge Case where the field USED to be a Lookup Field but not anymore.

@@ -128,6 +128,16 @@ Public Class IpmdarSettingsTests
     End Sub
 
     <Test>
+    Public Sub ProfileWithoutTheEvmsChoiceAndWithALookupFieldMappedTwiceLoads()
+        SaveSetting(APP, "Profile: Gamma", "cbEVT", "Text1")
+        SaveSetting(APP, "Profile: Gamma", "cbTaskField2_Field", "Text1")
+        Dim s As New clsIPMDAR_Settings()
+        s.GetSettingsFromSave("Gamma", New frmIPMDAR_Settings())
+        Assert.That({s.sField_EVT, s.sTaskField2_Field, s.bEVMS_Accepted.ToString}, [Is].EqualTo({"Text1", "Text1", "False"}))
+        Assert.That(s.dictLookupFieldTables("Text1")("LOE"), [Is].EqualTo("LOE"))
+    End Sub
+
+    <Test>
     Public Sub UnsavedEditsAreOfferedForSavingAndTheLastProfileOpensAgain()
         Dim f = Open()
         names.Enqueue("Alpha")
