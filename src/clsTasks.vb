@@ -111,8 +111,8 @@ Public Class clsTasks
 3440:
                     ' The three fixed splits 25/75, 40/60 and 50/50 all collapse to FIXED_X_Y, and
                     ' BE becomes OTHER_DISCRETE. The split itself is lost here, so
-                    ' OtherEarnedValueTechnique re-reads the raw EVT field after the loop to keep
-                    ' it.
+                    ' OtherEarnedValueTechnique re-reads the EVT field, through its lookup table as
+                    ' here, after the loop to keep it.
                     Case 10
 3450:                   EarnedValueTechniqueID = GetEVTFromIPMEVT(sTheseFieldValues)
 3460:
@@ -121,7 +121,7 @@ Public Class clsTasks
             Next
 
 3470:       If EarnedValueTechniqueID = "OTHER_DISCRETE" Or EarnedValueTechniqueID = "FIXED_X_Y" Then
-3480:           OtherEarnedValueTechnique = GetOtherEVT(msTask.GetField(Settings.lField_EVT))
+3480:           OtherEarnedValueTechnique = GetOtherEVT(GetCoreField(Settings, msTask, Settings.sField_EVT, Settings.lField_EVT))
 3490:
             Else
 3500:           OtherEarnedValueTechnique = Nothing

@@ -5,6 +5,7 @@ Public Class IpmdarExportTests
 
     ''' <summary>Writes the profile as the settings form saves it (control name, value) and makes it the last used one.</summary>
     Private Shared Sub SaveProfile()
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\VB and VBA Program Settings\IPMDAR_Settings\Profile: " & Profile, False)
         Dim values = {"cbSecurityMarking", "UNCLASSIFIED", "cbContractor_IDType", "DUNS+4", "txtContractor_IDCode", "123456789-1234", "chkEVMS", "False",
                       "cbTaskSubtype", "Text10", "cbPlanningLevel", "Text9", "cbCriticalPath", "Flag1",
                       "txtTaskField1_Name", "Contract Group", "cbTaskField1_Field", "Text7", "txtTaskField1_Comments", "CLIN",
@@ -128,6 +129,21 @@ Public Class IpmdarExportTests
             Dim folder = Export(host)
             Assert.That(CDec(JArray.Parse(File.ReadAllText(Path.Combine(folder, "CalendarWorkshifts.json")))(1)("ThursdayWorkHours")), [Is].EqualTo(4D))
             Assert.That(File.ReadAllText(Path.Combine(folder, "CalendarExceptions.json")), Does.Not.Contain("Night Shift"))
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub SplitOfAnEvtFromALookupTableIsKept()
+        SaveProfile()
+        SaveSetting("IPMDAR_Settings", "Profile: " & Profile, "cbEVT", "Text11")
+        SaveSetting("IPMDAR_Settings", "Profile: " & Profile, "chkEVT_Desc", "True")
+        Using host As New TestHost(edit:=Sub(doc)
+                                             Schedule(doc)
+                                             doc("CustomFields")("Text11") = JObject.Parse("{""Name"": ""IPM EVT"", ""Values"": [[""5"", ""50/50""]]}")
+                                             TestHost.SetTask(doc, 6, "Text11", "5")
+                                         End Sub)
+            Dim tasks = JArray.Parse(File.ReadAllText(Path.Combine(Export(host), "Tasks.json")))
+            Assert.That(Cells(tasks.Single(Function(t) CStr(t("ID")) = "6"), "EarnedValueTechniqueID", "OtherEarnedValueTechnique"), [Is].EqualTo("FIXED_X_Y 50/50"))
         End Using
     End Sub
 
