@@ -104,7 +104,7 @@ Public Structure TaskConstraintType
 	Public Const MUST_START_ON As String = "MUST_START_ON"
 	Public Const MUST_FINISH_ON As String = "MUST_FINISH_ON"
 	Public Const AS_LATE_AS_POSSIBLE As String = "AS_LATE_AS_POSSIBLE"
-	Public Const SHOULD_START_NO_LATER_THAN As String = "Should Start No Later Than"
+	Public Const SHOULD_START_NO_LATER_THAN As String = "SHOULD_START_NO_LATER_THAN"
 	Public Const SHOULD_FINISH_NO_LATER_THAN As String = "SHOULD_FINISH_NO_LATER_THAN"
 	Public Const SHOULD_START_ON As String = "SHOULD_START_ON"
 	Public Const SHOULD_FINISH_ON As String = "SHOULD_FINISH_ON"

@@ -39,7 +39,7 @@ Public Class clsTaskScheduleData
     ''' </summary>
     Public Sub Gather(ByVal Settings As clsIPMDAR_Settings, msTask As Task, sDefaultCal As String, bShowDurationInDays As Boolean)
 
-        Const myMethodName As String = "clsTasks_Gather"
+        Const myMethodName As String = "clsTaskScheduleData_Gather"
 
         Dim lStep As Integer = 4450
         Dim pjUnits As PjFormatUnit
@@ -153,6 +153,7 @@ Public Class clsTaskScheduleData
 
             lStep = 4800
         Catch ex As Exception
+            Dim lFailedStep As Integer = lStep
             lStep = 4810
             ' Only the first handler to catch the exception tags it. The innermost procedure name
             ' therefore survives later rethrows.
@@ -160,7 +161,7 @@ Public Class clsTaskScheduleData
                 lStep = 4820
                 ex.Data.Add("Procedure", myMethodName)
                 lStep = 4830
-                ex.Data.Add("ERL", Err.Erl.ToString)
+                ex.Data.Add("ERL", lFailedStep.ToString)
             End If
             lStep = 4840
 

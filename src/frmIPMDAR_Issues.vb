@@ -148,6 +148,7 @@ Public Class frmIPMDAR_Issues
 
             intErl = 16390
         Catch ex As Exception
+            Dim intFailedErl As Integer = intErl
 
             intErl = 16400
             ' Exceptions tagged with a "Procedure" entry must also carry an "ERL" entry whose text
@@ -158,7 +159,7 @@ Public Class frmIPMDAR_Issues
                 intErl = 16420
             Else
                 intErl = 16430
-                MessageUser.ShowRuntimeError(Me, APPNAME, "frmIPMDAR_Load", Err.Erl, Err.Number, ex.Message)
+                MessageUser.ShowRuntimeError(Me, APPNAME, "PopulateIssues", intFailedErl, Err.Number, ex.Message)
                 intErl = 16440
             End If
             intErl = 16450

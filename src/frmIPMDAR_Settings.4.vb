@@ -239,7 +239,7 @@ Partial Public Class frmIPMDAR_Settings
     ''' <summary>
     ''' Snapshots each SAVETAG-tagged control with its value as a string. SaveSettings writes this
     ''' snapshot and CheckForChanges compares against it. Only the top-level call clears the array;
-    ''' recursive calls append after UBound.
+    ''' recursive calls append after UBound, and the caller goes on after what they added.
     ''' </summary>
     Private Sub GetSavedControls(ByVal oContainer As Control,
                                  Optional ByVal bKillCurrentSave As Boolean = False)
@@ -309,6 +309,7 @@ Partial Public Class frmIPMDAR_Settings
 18620:
                 ElseIf c.HasChildren Then 'Recur through containers
 18630:              GetSavedControls(c)
+                    If Not (mySavedControls Is Nothing) Then iArrayCount = UBound(mySavedControls) + 1
 18640:
                 End If
 18650:
