@@ -551,7 +551,8 @@ Public Class frmOthSettings
     End Sub
     ''' <summary>
     ''' bForceClose skips the unsaved-changes prompt after an error path has already reported a
-    ''' failure. The Finally block sets DialogResult to Abort, even if the prompt or the save throws,
+    ''' failure. A save refused for a blank or repeated field keeps the form open with the edits.
+    ''' The Finally block sets DialogResult to Abort, even if the prompt or the save throws,
     ''' but only when the Project object exists.
     ''' </summary>
     Private Sub frmOthSettings_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
@@ -566,7 +567,7 @@ Public Class frmOthSettings
 
 40:                 If MessageUser.GetYesNo(Me, "You have unsaved changes that will be lost upon exiting. Save your changes now?", Me.sApp) = Windows.Forms.DialogResult.Yes Then
 
-50:                     SaveSettings()
+50:                     If Not SaveSettings() AndAlso Not Me.bForceClose Then e.Cancel = True
 
 60:
                     End If

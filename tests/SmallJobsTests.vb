@@ -186,7 +186,16 @@ Public Class SmallJobsTests
                                              Assert.That(GetSetting(frmOthSettings.OTHSETTINGS_SAVE, "Profile: Beta", "cbCAMPC"), [Is].EqualTo("Number6"))
                                              menu("DeleteToolStripMenuItem")
                                          End Sub)
-            InOthSettings(host, replies, Sub(f, menu) Assert.That(Profiles(f), [Is].EqualTo({"default profile"})))
+            InOthSettings(host, replies, Sub(f, menu)
+                                             Assert.That(Profiles(f), [Is].EqualTo({"default profile"}))
+                                             ' Closing with a repeated field, and Yes to saving, keeps the form and the edits.
+                                             Dim cbTag = TestHost.Ctl(Of ComboBox)(f, "cbTag")
+                                             cbTag.SelectedIndex = TestHost.Ctl(Of ComboBox)(f, "cbEVT").SelectedIndex
+                                             f.Close()
+                                             Assert.That(f.Visible, [Is].True)
+                                             cbTag.SelectedIndex = 9
+                                         End Sub)
+            Assert.That(GetSetting(frmOthSettings.OTHSETTINGS_SAVE, "Profile: Default Profile", "cbTag"), [Is].EqualTo("Text10"))
             Assert.That(replies, [Is].Empty)
         End Using
     End Sub
