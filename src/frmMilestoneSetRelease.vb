@@ -268,9 +268,9 @@ ErrorHandler:
 
 23840:  Call StatusBar(sAction & " in progress")
 
-23850:  Call PrepFile
+23850:  If Not PrepFile() Then Exit Sub
 
-23860:  Call Mod_Milestones(sAction, sMSIDField, sMSIDFieldVal, sTargetFieldVal, sConstField)
+23860:  If Not Mod_Milestones(sAction, sMSIDField, sMSIDFieldVal, sTargetFieldVal, sConstField) Then Exit Sub
 
 
         ' Restore Original View, Table, and Filter
@@ -306,12 +306,12 @@ ErrorHandler:
     End Sub
 
     '*---------------------------------------------------*
-    '| SUB: PrepFile
+    '| FUNCTION: PrepFile
     '|
     '| Purpose: Preparing the view, filter, sort and table
-    '|     to be used by the primary process
+    '|     to be used by the primary process; True when done
     '*---------------------------------------------------*
-    Private Sub PrepFile()
+    Private Function PrepFile() As Boolean
 23980:  On Error GoTo ErrorHandler
 
         'Activate the top pane
@@ -336,15 +336,16 @@ ErrorHandler:
 
 24070:  On Error GoTo 0
 
-24080:  Exit Sub
+        PrepFile = True
+24080:  Exit Function
 
-' A failure here closes the form before Mod_Milestones runs.
+' A failure here returns False and closes the form before Mod_Milestones runs.
 ErrorHandler:
 24090:  MessageUser.ShowRuntimeError(Me, sApp, "PrepFile", Erl(), Err.Number, Err.Description)
 24100:  Me.Close()
-        Exit Sub
+        Exit Function
 
-    End Sub
+    End Function
 
     '*---------------------------------------------------*
     '| SUB: Do_OutlineShowAllTasks
@@ -361,9 +362,10 @@ ErrorHandler:
 
     ''' <summary>
     ''' Only tasks whose milestone text field is not empty pass the filter, and summary rows are
-    ''' hidden. Both actions rely on this: Release writes into every visible row.
+    ''' hidden. Both actions rely on this: Release writes into every visible row. False means a
+    ''' step failed and was reported.
     ''' </summary>
-    Public Sub Mod_Milestones(ByVal sAction As String, ByVal sMSIDField As String, ByVal sMSIDFieldVal As MSProject.PjField, ByVal sTargetDateFieldVal As MSProject.PjField, ByVal sConstField As String)
+    Public Function Mod_Milestones(ByVal sAction As String, ByVal sMSIDField As String, ByVal sMSIDFieldVal As MSProject.PjField, ByVal sTargetDateFieldVal As MSProject.PjField, ByVal sConstField As String) As Boolean
 24160:  On Error GoTo ErrorHandler
 
 24170:  objProject.FilterEdit(Name:=sMyFilter, TaskFilter:=True, Create:=True, OverwriteExisting:=True, FieldName:=sMSIDField, Test:="does not equal", Value:="", ShowInMenu:=False, ShowSummaryTasks:=False)
@@ -378,7 +380,8 @@ ErrorHandler:
 
 24210:  If oMilestones Is Nothing Then
 24220:      MessageUser.ShowInfo(Me, "No milestones have been identified", sApp)
-24230:      Exit Sub
+            Mod_Milestones = True
+24230:      Exit Function
         End If
 
 
@@ -427,14 +430,16 @@ ErrorHandler:
 24490:  End If
 
 24500:  On Error GoTo 0
-24510:  Exit Sub
+        Mod_Milestones = True
+24510:  Exit Function
 
-' Any failure while setting or releasing closes the form. Changes already written to tasks remain.
+' Any failure while setting or releasing returns False and closes the form. Changes already
+' written to tasks remain.
 ErrorHandler:
 24520:  MessageUser.ShowRuntimeError(Me, sApp, "Mod_Milestones", Erl(), Err.Number, Err.Description)
 24530:  Me.Close()
-        Exit Sub
-    End Sub
+        Exit Function
+    End Function
 
     ''' <summary>
     ''' Every close path, including load failures and completion, passes through here. The result
