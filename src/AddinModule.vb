@@ -1042,8 +1042,8 @@ Public Class AddinModule
 350:
             Next
 360:
-            ' Only this line closes the writer, so it is reached only when the loop finishes
-            ' without an exception.
+            ' Closes the writer before the message; the Finally below closes it when an exception
+            ' leaves the loop.
             oWriter.Close()
 370:
             ' Clears the per-day progress text left by the loop.
@@ -1069,6 +1069,8 @@ Public Class AddinModule
 
 440:
             Exit Sub
+        Finally
+            If oWriter IsNot Nothing Then oWriter.Close()
         End Try
     End Sub
 
