@@ -16,8 +16,8 @@ Public Class frmUID
         If e.KeyCode = Keys.Return Then FindUID()
     End Sub
     Private Sub frmUID_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        AddinModule.CurrentInstance.bUIDOpen = False
         If Not objProject Is Nothing Then
-            AddinModule.CurrentInstance.bUIDOpen = False
             Me.DialogResult = Windows.Forms.DialogResult.Abort
         End If
     End Sub
@@ -83,7 +83,7 @@ Public Class frmUID
             End If
 36750:
         Catch ex As Exception
-36760:
+36760:      MessageUser.ShowRuntimeError(Me, sApp, sProcName, Erl(), Err.Number, Err.Description)
         End Try
     End Sub
     Private Sub frmUID_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
