@@ -968,8 +968,8 @@ Public Class AddinModule
         Dim intCalDays As Integer, strCalendar As String, i As Integer
         Dim strExportFileName As String, oWriter As StreamWriter
         Dim CalBegin As Date, CalEnd As Date, CurDate As Date
-        Dim strNoCal As String
-        Dim OpenText As UTF8Encoding
+        Dim strQuote As String
+        Dim oEncoding As UTF8Encoding
 10:
 20:
 30:
@@ -984,7 +984,7 @@ Public Class AddinModule
 120:
 130:
         ' Passing False means no byte-order mark is written at the start of the file.
-        OpenText = New UTF8Encoding(False)
+        oEncoding = New UTF8Encoding(False)
 140:
         Try
 150:
@@ -992,7 +992,7 @@ Public Class AddinModule
             strTitle = HostApplication.activewindow.caption
 160:
             ' A double quote, used to wrap both fields of each row.
-            strNoCal = Chr(34)
+            strQuote = Chr(34)
 170:
             HostApplication.StatusBar = "Creating .csv file"
 180:
@@ -1002,7 +1002,7 @@ Public Class AddinModule
             ' empty file.
             If File.Exists(strExportFileName) Then Kill(strExportFileName)
 200:
-            oWriter = New StreamWriter(strExportFileName, True, OpenText)
+            oWriter = New StreamWriter(strExportFileName, True, oEncoding)
 210:
             HostApplication.statusbar = "Gathering necessary date information"
 220:
@@ -1034,7 +1034,7 @@ Public Class AddinModule
                     If HostCal.Period(CurDate).Working = False Then
 320:
                         ' Row layout is "yyyy-MM-dd","calendar name".
-                        oWriter.WriteLine(strNoCal & Format(CurDate, "yyyy-MM-dd") & strNoCal & "," & strNoCal & strCalendar & strNoCal)
+                        oWriter.WriteLine(strQuote & Format(CurDate, "yyyy-MM-dd") & strQuote & "," & strQuote & strCalendar & strQuote)
 330:
                     End If
 340:
