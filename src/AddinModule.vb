@@ -1613,7 +1613,7 @@ Public Class AddinModule
         End If
     End Sub
 
-    Private Sub rbnbtn_BRIDEVIK_MLtoPNGTest_OnClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles rbnbtn_BRIDEVIK_MLtoPNG.OnClick
+    Private Sub rbnbtn_BRIDEVIK_MLtoPNG_OnClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles rbnbtn_BRIDEVIK_MLtoPNG.OnClick
         Dim frm As New frmBRIDEVIK_MLtoPNG
 
         If bActivated = True Then
@@ -1791,7 +1791,7 @@ Public Class AddinModule
             End If
         End If
     End Sub
-    Private Sub rbnbtn_OPD_InspSched_EVAS_OnClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles rbnbtn_OPD_InspSched_DECM.OnClick
+    Private Sub rbnbtn_OPD_InspSched_DECM_OnClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles rbnbtn_OPD_InspSched_DECM.OnClick
 
         If bActivated = False Then
             CheckActivation()
