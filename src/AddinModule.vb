@@ -1505,7 +1505,7 @@ Public Class AddinModule
     Private Sub rbnbtn_BRIDEVIK_NavTasks_OnClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles rbnbtn_OPD_NavTasks.OnClick
 
         ' Navigate Tasks utility
-        Dim strLastUsedProf As String = "", strProfTag As String = "", blIsPrimary As Boolean = False
+        Dim strLastUsedProf As String = "", strProfTag As String = "", blAlwaysDisplay As Boolean = False
 
         ' The profile comes from the last-used registry value unless the project's profile tag
         ' names an existing profile, in which case the tag wins.
@@ -1525,14 +1525,14 @@ Public Class AddinModule
 
         ' The stored text is converted to Boolean implicitly, so a value that is not Boolean text
         ' throws here.
-        blIsPrimary = GetSetting(frmOthSettings.OTHSETTINGS_SAVE, frmOthSettings.PROFTAG & strLastUsedProf, "ckAlwaysDisplayNavTasks", "False")
+        blAlwaysDisplay = GetSetting(frmOthSettings.OTHSETTINGS_SAVE, frmOthSettings.PROFTAG & strLastUsedProf, "ckAlwaysDisplayNavTasks", "False")
 
         If bActivated = True Then
             If Me.bNavTaskOpen = False Then
                 oNavForm = New frmNavTasks
                 ' When the profile option is set, the navigator is shown modally and blocks
                 ' Project until it is closed.
-                If blIsPrimary = True Then
+                If blAlwaysDisplay = True Then
                     oNavForm.ShowDialog()
                 Else
                     oNavForm.Show()
@@ -1545,7 +1545,7 @@ Public Class AddinModule
             If bActivated = True Then
                 If Me.bNavTaskOpen = False Then
                     oNavForm = New frmNavTasks
-                    If blIsPrimary = True Then
+                    If blAlwaysDisplay = True Then
                         oNavForm.ShowDialog()
                     Else
                         oNavForm.Show()
