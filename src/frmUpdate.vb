@@ -60,11 +60,9 @@ Public Class frmUpdate
 37070:
         Catch ex As Exception
 37080:
-            Dim frm As Form = Me
-
             ' Err.Erl reports the last numeric label reached, so the labels here locate the
             ' failing step.
-            ShowRuntimeError(frm, sApp, THIS_PROC, Err.Erl, Err.Number, Err.Description)
+            ShowRuntimeError(Me, sApp, THIS_PROC, Err.Erl, Err.Number, Err.Description)
 37090:
         Finally
 37100:
@@ -150,9 +148,7 @@ Public Class frmUpdate
 37350:
         Catch ex As Exception
 37360:
-            Dim frm As Form = Me
-
-            ShowRuntimeError(frm, sApp, THIS_PROC, Err.Erl, Err.Number, Err.Description)
+            ShowRuntimeError(Me, sApp, THIS_PROC, Err.Erl, Err.Number, Err.Description)
 37370:
         End Try
     End Sub
@@ -170,9 +166,7 @@ Public Class frmUpdate
 
         Catch ex As Exception
 37420:
-            Dim frm As Form = Me
-
-            ShowRuntimeError(frm, sApp, THIS_PROC, Err.Erl, Err.Number, Err.Description)
+            ShowRuntimeError(Me, sApp, THIS_PROC, Err.Erl, Err.Number, Err.Description)
 37430:
 
         Finally
