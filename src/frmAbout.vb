@@ -2,7 +2,7 @@ Imports System.Windows
 Public Class frmAbout
 
     Private EMAIL As String = "mailto:"
-    Private sApp As Object = "About BRIDEVIK Utilities"
+    Private sApp As String = "About BRIDEVIK Utilities"
 
     Private Sub frmAboutHelp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         lblVersion.Text = _
