@@ -470,7 +470,7 @@ ErrorHandler:
     ''' </summary>
     Private Function CheckView() As Boolean
 24660:  Try
-24670:      If objProject.ActiveWindow.TopPane.View.Screen = 5 Or objProject.ActiveWindow.TopPane.View.Screen = 1 Then
+24670:      If objProject.ActiveWindow.TopPane.View.Screen = MSProject.PjViewScreen.pjTaskSheet Or objProject.ActiveWindow.TopPane.View.Screen = MSProject.PjViewScreen.pjGantt Then
 24680:          objProject.WindowActivate(TopPane:=True)
 24690:          objProject.SelectRow(Row:=0)
 24700:          CheckView = True
