@@ -26,8 +26,8 @@ Public Class frmMilestoneSetRelease
     ''' The field names hold the bare field, e.g. "Text5" taken from "Text5 (Milestone)" by
     ''' splitting at " (". The matching Val members hold the constant from FieldNameToFieldConstant.
     ''' </summary>
-    Dim sMSIDField As String, sMSIDFieldVal As Long, _
-        sTargetField As String, sTargetFieldVal As Long, sConstField As String
+    Dim sMSIDField As String, lMSIDFieldVal As Long, _
+        sTargetField As String, lTargetFieldVal As Long, sConstField As String
     Dim sVersion As String
 
     '*---------------------------------------------------*
@@ -176,7 +176,7 @@ ErrorHandler:
 23470:  If cbMSIDField.Text <> "" Then
 23480:      SaveSetting(sApp, "Options", "cbMSIDField", cbMSIDField.Text)
 23490:      sMSIDField = Split(cbMSIDField.Text, " " & "(")(0)
-23500:      sMSIDFieldVal = objProject.FieldNameToFieldConstant(sMSIDField)
+23500:      lMSIDFieldVal = objProject.FieldNameToFieldConstant(sMSIDField)
         Else
             ' Goes to InvalidSettings with SaveSettings still False, so the caller skips
             ' processing.
@@ -187,7 +187,7 @@ ErrorHandler:
 23520:      If cbTargetField.Text <> "" Then
 23530:          SaveSetting(sApp, "Options", "cbTargetField", cbTargetField.Text)
 23540:          sTargetField = Split(cbTargetField.Text, " (")(0)
-23550:          sTargetFieldVal = objProject.FieldNameToFieldConstant(sTargetField)
+23550:          lTargetFieldVal = objProject.FieldNameToFieldConstant(sTargetField)
             Else
                 GoTo InvalidSettings
             End If
@@ -270,7 +270,7 @@ ErrorHandler:
 
 23850:  If Not PrepFile() Then Exit Sub
 
-23860:  If Not Mod_Milestones(sAction, sMSIDField, sMSIDFieldVal, sTargetFieldVal, sConstField) Then Exit Sub
+23860:  If Not Mod_Milestones(sAction, sMSIDField, lMSIDFieldVal, lTargetFieldVal, sConstField) Then Exit Sub
 
 
         ' Restore Original View, Table, and Filter
@@ -365,7 +365,7 @@ ErrorHandler:
     ''' hidden. Both actions rely on this: Release writes into every visible row. False means a
     ''' step failed and was reported.
     ''' </summary>
-    Public Function Mod_Milestones(ByVal sAction As String, ByVal sMSIDField As String, ByVal sMSIDFieldVal As MSProject.PjField, ByVal sTargetDateFieldVal As MSProject.PjField, ByVal sConstField As String) As Boolean
+    Public Function Mod_Milestones(ByVal sAction As String, ByVal sMSIDField As String, ByVal lMSIDFieldVal As MSProject.PjField, ByVal lTargetDateFieldVal As MSProject.PjField, ByVal sConstField As String) As Boolean
 24160:  On Error GoTo ErrorHandler
 
 24170:  objProject.FilterEdit(Name:=sMyFilter, TaskFilter:=True, Create:=True, OverwriteExisting:=True, FieldName:=sMSIDField, Test:="does not equal", Value:="", ShowInMenu:=False, ShowSummaryTasks:=False)
@@ -399,10 +399,10 @@ ErrorHandler:
 24300:              If oMilestone.Summary Then
 24310:                  MessageUser.ShowError(Me, "You cannot constrain a summary task. Task ID '" & oMilestone.ID & "' is a Summary and will be skipped." & vbCrLf & "Please ensure you have the right Text field listed as the Milestone Field.", sApp)
 24320:              Else
-24340:                  If IsDate(oMilestone.GetField((sTargetDateFieldVal))) = True Then
+24340:                  If IsDate(oMilestone.GetField((lTargetDateFieldVal))) = True Then
 24350:                      oMilestone.ConstraintType = sConstField
 
-24360:                      oMilestone.ConstraintDate = oMilestone.GetField((sTargetDateFieldVal))
+24360:                      oMilestone.ConstraintDate = oMilestone.GetField((lTargetDateFieldVal))
 24370:                  Else
 24380:                      MessageUser.ShowError(Me, "Activity ID " & iMSID & " does not have a target date defined", sApp)
 24390:                  End If
