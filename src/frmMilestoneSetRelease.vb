@@ -44,7 +44,7 @@ Public Class frmMilestoneSetRelease
     '*---------------------------------------------------*
     '| SUB: PopulateDropdowns
     '|
-    '| Pupose: Populates the various dropdowns with lists
+    '| Purpose: Populates the various dropdowns with lists
     '|     of fields
     '*---------------------------------------------------*
     Private Sub PopulateDropdowns()
@@ -175,7 +175,7 @@ ErrorHandler:
 
 23470:  If cbMSIDField.Text <> "" Then
 23480:      SaveSetting(sApp, "Options", "cbMSIDField", cbMSIDField.Text)
-23490:      sMSIDField = Split(cbMSIDField.Text, " " & "(")(0)
+23490:      sMSIDField = Split(cbMSIDField.Text, " (")(0)
 23500:      lMSIDFieldVal = objProject.FieldNameToFieldConstant(sMSIDField)
         Else
             ' Goes to InvalidSettings with SaveSettings still False, so the caller skips
@@ -399,10 +399,10 @@ ErrorHandler:
 24300:              If oMilestone.Summary Then
 24310:                  MessageUser.ShowError(Me, "You cannot constrain a summary task. Task ID '" & oMilestone.ID & "' is a Summary and will be skipped." & vbCrLf & "Please ensure you have the right Text field listed as the Milestone Field.", sApp)
 24320:              Else
-24340:                  If IsDate(oMilestone.GetField((lTargetDateFieldVal))) = True Then
+24340:                  If IsDate(oMilestone.GetField(lTargetDateFieldVal)) = True Then
 24350:                      oMilestone.ConstraintType = sConstField
 
-24360:                      oMilestone.ConstraintDate = oMilestone.GetField((lTargetDateFieldVal))
+24360:                      oMilestone.ConstraintDate = oMilestone.GetField(lTargetDateFieldVal)
 24370:                  Else
 24380:                      MessageUser.ShowError(Me, "Activity ID " & iMSID & " does not have a target date defined", sApp)
 24390:                  End If
