@@ -116,7 +116,7 @@ Public Class frmOthSettings
         'This procedure's job is to save the indexes of all dropdowns and checkboxes in the array inxIndexes so they can be tested against
         'later to see if changes have occured.
 
-        Dim cbTemp As Control 'Object variable for each control in the Controls array
+        Dim ctlTemp As Control 'Object variable for each control in the Controls array
         Dim cbCurr As ComboBox 'Object variable for dropdown control
         Dim icCount As Integer 'Counter for index in the array to be populated, incremented within the looping of the combobox
 
@@ -131,13 +131,13 @@ Public Class frmOthSettings
         ' loop.
         Try
 
-50:         For Each cbTemp In Me.Controls
+50:         For Each ctlTemp In Me.Controls
 
-60:             If cbTemp.Tag = "SaveIndex" Then
+60:             If ctlTemp.Tag = "SaveIndex" Then
                     'For each instance of a control that has a tag of saveindex, typecast into a combobox and set the index
                     'equal to the the control's index and increment the count for the index in the array to be populated
 
-70:                 cbCurr = CType(cbTemp, ComboBox)
+70:                 cbCurr = CType(ctlTemp, ComboBox)
 
 80:                 icCount += 1
 
@@ -149,7 +149,7 @@ Public Class frmOthSettings
                 End If
 
 120:
-            Next cbTemp
+            Next ctlTemp
 
 130:        icCount += 1
 
