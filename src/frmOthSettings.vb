@@ -517,7 +517,7 @@ Public Class frmOthSettings
 40:         If sTemp <> "" Then
                 'If the user has entered a custom name, then this section will display the 
                 'custom name.
-50:             GetFieldDisplayText = sField & " " & "(" & sTemp & ")"
+50:             GetFieldDisplayText = sField & " (" & sTemp & ")"
 60:
             Else
 70:             GetFieldDisplayText = sField
