@@ -968,8 +968,8 @@ Public Class AddinModule
         Dim intCalDays As Integer, strCalendar As String, i As Integer
         Dim strExportFileName As String, oWriter As StreamWriter
         Dim CalBegin As Date, CalEnd As Date, CurDate As Date
-        Dim strNoCal As String
-        Dim OpenText As UTF8Encoding
+        Dim strQuote As String
+        Dim oEncoding As UTF8Encoding
 10:
 20:
 30:
@@ -984,7 +984,7 @@ Public Class AddinModule
 120:
 130:
         ' Passing False means no byte-order mark is written at the start of the file.
-        OpenText = New UTF8Encoding(False)
+        oEncoding = New UTF8Encoding(False)
 140:
         Try
 150:
@@ -992,7 +992,7 @@ Public Class AddinModule
             strTitle = HostApplication.activewindow.caption
 160:
             ' A double quote, used to wrap both fields of each row.
-            strNoCal = Chr(34)
+            strQuote = Chr(34)
 170:
             HostApplication.StatusBar = "Creating .csv file"
 180:
@@ -1002,7 +1002,7 @@ Public Class AddinModule
             ' empty file.
             If File.Exists(strExportFileName) Then Kill(strExportFileName)
 200:
-            oWriter = New StreamWriter(strExportFileName, True, OpenText)
+            oWriter = New StreamWriter(strExportFileName, True, oEncoding)
 210:
             HostApplication.statusbar = "Gathering necessary date information"
 220:
@@ -1034,7 +1034,7 @@ Public Class AddinModule
                     If HostCal.Period(CurDate).Working = False Then
 320:
                         ' Row layout is "yyyy-MM-dd","calendar name".
-                        oWriter.WriteLine(strNoCal & Format(CurDate, "yyyy-MM-dd") & strNoCal & "," & strNoCal & strCalendar & strNoCal)
+                        oWriter.WriteLine(strQuote & Format(CurDate, "yyyy-MM-dd") & strQuote & "," & strQuote & strCalendar & strQuote)
 330:
                     End If
 340:
@@ -1505,7 +1505,7 @@ Public Class AddinModule
     Private Sub rbnbtn_BRIDEVIK_NavTasks_OnClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles rbnbtn_OPD_NavTasks.OnClick
 
         ' Navigate Tasks utility
-        Dim strLastUsedProf As String = "", strProfTag As String = "", blIsPrimary As Boolean = False
+        Dim strLastUsedProf As String = "", strProfTag As String = "", blAlwaysDisplay As Boolean = False
 
         ' The profile comes from the last-used registry value unless the project's profile tag
         ' names an existing profile, in which case the tag wins.
@@ -1525,14 +1525,14 @@ Public Class AddinModule
 
         ' The stored text is converted to Boolean implicitly, so a value that is not Boolean text
         ' throws here.
-        blIsPrimary = GetSetting(frmOthSettings.OTHSETTINGS_SAVE, frmOthSettings.PROFTAG & strLastUsedProf, "ckAlwaysDisplayNavTasks", "False")
+        blAlwaysDisplay = GetSetting(frmOthSettings.OTHSETTINGS_SAVE, frmOthSettings.PROFTAG & strLastUsedProf, "ckAlwaysDisplayNavTasks", "False")
 
         If bActivated = True Then
             If Me.bNavTaskOpen = False Then
                 oNavForm = New frmNavTasks
                 ' When the profile option is set, the navigator is shown modally and blocks
                 ' Project until it is closed.
-                If blIsPrimary = True Then
+                If blAlwaysDisplay = True Then
                     oNavForm.ShowDialog()
                 Else
                     oNavForm.Show()
@@ -1545,7 +1545,7 @@ Public Class AddinModule
             If bActivated = True Then
                 If Me.bNavTaskOpen = False Then
                     oNavForm = New frmNavTasks
-                    If blIsPrimary = True Then
+                    If blAlwaysDisplay = True Then
                         oNavForm.ShowDialog()
                     Else
                         oNavForm.Show()
@@ -1613,7 +1613,7 @@ Public Class AddinModule
         End If
     End Sub
 
-    Private Sub rbnbtn_BRIDEVIK_MLtoPNGTest_OnClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles rbnbtn_BRIDEVIK_MLtoPNG.OnClick
+    Private Sub rbnbtn_BRIDEVIK_MLtoPNG_OnClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles rbnbtn_BRIDEVIK_MLtoPNG.OnClick
         Dim frm As New frmBRIDEVIK_MLtoPNG
 
         If bActivated = True Then
@@ -1791,7 +1791,7 @@ Public Class AddinModule
             End If
         End If
     End Sub
-    Private Sub rbnbtn_OPD_InspSched_EVAS_OnClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles rbnbtn_OPD_InspSched_DECM.OnClick
+    Private Sub rbnbtn_OPD_InspSched_DECM_OnClick(ByVal sender As System.Object, ByVal control As AddinExpress.MSO.IRibbonControl, ByVal pressed As Boolean) Handles rbnbtn_OPD_InspSched_DECM.OnClick
 
         If bActivated = False Then
             CheckActivation()
