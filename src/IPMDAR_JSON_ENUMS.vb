@@ -81,7 +81,7 @@ Public Structure JSONFileNames
 
 	'PROJECT FILES
 	Public Const PROJECTSCHEDULEDATA As String = "ProjectScheduleData.json"
-	Public Const PROJECTCUSTOMFIELDEFINITIONS As String = "ProjectCustomFieldDefinitions.json"
+	Public Const PROJECTCUSTOMFIELDDEFINITIONS As String = "ProjectCustomFieldDefinitions.json"
 	Public Const PROJECTCUSTOMFIELDVALUES As String = "ProjectCustomFieldValues.json"
 
 	'METADATA FILES

@@ -228,7 +228,7 @@ Public Class frmIPMDAR
 39240:      dictFiles.Add(JSONFileNames.DATASETMETADATA, {oDataset})
 39250:      dictFiles.Add(JSONFileNames.SOURCESOFTWAREMETADATA, {oSoftware})
 39260:      dictFiles.Add(JSONFileNames.PROJECTSCHEDULEDATA, {oProjectData})
-39270:      dictFiles.Add(JSONFileNames.PROJECTCUSTOMFIELDEFINITIONS, lstProjFieldDefs)
+39270:      dictFiles.Add(JSONFileNames.PROJECTCUSTOMFIELDDEFINITIONS, lstProjFieldDefs)
 39280:      dictFiles.Add(JSONFileNames.PROJECTCUSTOMFIELDVALUES, lstProjFieldValues)
 39290:      dictFiles.Add(JSONFileNames.CALENDARS, lstCalendars)
 39300:      dictFiles.Add(JSONFileNames.CALENDARWORKSHIFTS, lstWorkshifts)
