@@ -392,8 +392,8 @@ Public Class clsIPMDAR_Settings
         Dim sNoLookupFields() As String = Nothing
         Dim sValidName As String
         Dim sValidValue As String
-        Dim bHasNameErr As Boolean
-        Dim bHasValueErr As Boolean
+        Dim bHasName As Boolean
+        Dim bHasValue As Boolean
         Dim sValidateMessage As String = ""
         Dim iErrorCounter As Integer = 0
         'Validate Report End Date
@@ -417,11 +417,11 @@ Public Class clsIPMDAR_Settings
             sValidName = ppTaskName.GetValue(Me)
             sValidValue = ppTaskValue.GetValue(Me)
 
-            ' bHasNameErr and bHasValueErr are True when a real entry is present. The placeholder
+            ' bHasName and bHasValue are True when a real entry is present. The placeholder
             ' texts count as empty. An error is raised when exactly one of the pair is present.
-            bHasNameErr = sValidName <> "" And sValidName <> Nothing And sValidName <> "Task Field Name"
-            bHasValueErr = sValidValue <> "(Not Applicable)" And sValidValue <> ""
-            If (bHasNameErr And Not bHasValueErr) Or (Not bHasNameErr And bHasValueErr) Then
+            bHasName = sValidName <> "" And sValidName <> Nothing And sValidName <> "Task Field Name"
+            bHasValue = sValidValue <> "(Not Applicable)" And sValidValue <> ""
+            If (bHasName And Not bHasValue) Or (Not bHasName And bHasValue) Then
                 iErrorCounter += 1
                 sValidateMessage = sValidateMessage & iErrorCounter & ") All custom Task and/or Project fields must have both a name and value if either a name or value is provided." & vbCrLf & vbCrLf
                 Exit For
@@ -433,9 +433,9 @@ Public Class clsIPMDAR_Settings
                 sValidName = ppProjName.GetValue(Me)
                 sValidValue = ppProjValue.GetValue(Me)
 
-                bHasNameErr = sValidName <> "Project Field Name" And sValidName <> "" And sValidName <> Nothing
-                bHasValueErr = sValidValue <> "Project Field Value" And sValidValue <> "" And sValidValue <> Nothing
-                If (bHasNameErr And Not bHasValueErr) Or (Not bHasNameErr And bHasValueErr) Then
+                bHasName = sValidName <> "Project Field Name" And sValidName <> "" And sValidName <> Nothing
+                bHasValue = sValidValue <> "Project Field Value" And sValidValue <> "" And sValidValue <> Nothing
+                If (bHasName And Not bHasValue) Or (Not bHasName And bHasValue) Then
                     iErrorCounter += 1
                     sValidateMessage = sValidateMessage & iErrorCounter & ") All custom Task and/or Project fields must have both a name and value if either a name or value is provided." & vbCrLf & vbCrLf
                     Exit For
