@@ -155,15 +155,15 @@ Public Class clsTasks
         Try
 
 3610:       Dim myErr As clsIPMDAR_Error = Nothing
-3620:       Dim bSubtype1 As Boolean
-            Dim bSubtype2 As Boolean
+3620:       Dim bValidSubtype As Boolean
+            Dim bValidPlanningLevel As Boolean
             ' This starts empty, so a planning package gets the PP warning when no EVT field is
             ' set up or its value is missing from the lookup table.
             Dim sThisFieldValue As String = ""
 
 3630:       If TaskSubtypeID IsNot Nothing Then
-3640:           bSubtype1 = (TaskSubtypeID = "CONTRACTUAL_MILESTONE") Or (TaskSubtypeID = "RISK_MITIGATION_TASK") Or (TaskSubtypeID = "SCHEDULE_MARGIN") Or (TaskSubtypeID = "SCHEDULE_VISIBILITY_TASK")
-3650:           If Not bSubtype1 Then
+3640:           bValidSubtype = (TaskSubtypeID = "CONTRACTUAL_MILESTONE") Or (TaskSubtypeID = "RISK_MITIGATION_TASK") Or (TaskSubtypeID = "SCHEDULE_MARGIN") Or (TaskSubtypeID = "SCHEDULE_VISIBILITY_TASK")
+3650:           If Not bValidSubtype Then
 3660:               myErr = New clsIPMDAR_Error("Error", "[UID " & msTask.UniqueID & "] Invalid Task Subtype - Value must match predetermined list", myFileName)
 3670:               ErrorList.Add(myErr)
 3680:
@@ -181,8 +181,8 @@ Public Class clsTasks
             End If
 
 3760:       If TaskPlanningLevelID IsNot Nothing Then
-3770:           bSubtype2 = (TaskPlanningLevelID = "ACTIVITY") Or (TaskPlanningLevelID = "CONTROL_ACCOUNT") Or (TaskPlanningLevelID = "PLANNING_PACKAGE") Or (TaskPlanningLevelID = "WORK_PACKAGE") Or (TaskPlanningLevelID = "SUMMARY_LEVEL_PLANNING_PACKAGE")
-3780:           If Not bSubtype2 Then
+3770:           bValidPlanningLevel = (TaskPlanningLevelID = "ACTIVITY") Or (TaskPlanningLevelID = "CONTROL_ACCOUNT") Or (TaskPlanningLevelID = "PLANNING_PACKAGE") Or (TaskPlanningLevelID = "WORK_PACKAGE") Or (TaskPlanningLevelID = "SUMMARY_LEVEL_PLANNING_PACKAGE")
+3780:           If Not bValidPlanningLevel Then
 3790:               myErr = New clsIPMDAR_Error("Error", "[UID " & msTask.UniqueID & "] Invalid Task Planning Level - Value must match predetermined list", myFileName)
 3800:               ErrorList.Add(myErr)
 3810:
