@@ -199,13 +199,13 @@ Public Class clsTaskScheduleData
     Public Sub Validate(ByVal msTask As Task)
 
         '* Verify that the required dates are all provided
-        Dim blnCurrentFinishDateProvided = (CurrentStartDate <> Nothing) And (CurrentFinishDate <> Nothing)
-        Dim blnEarlyStartDateProvided = (EarlyStartDate <> Nothing) And (EarlyFinishDate <> Nothing)
-        Dim blnLateStartDateProvided = (LateStartDate <> Nothing) And (LateFinishDate <> Nothing)
+        Dim blnCurrentDatesProvided = (CurrentStartDate <> Nothing) And (CurrentFinishDate <> Nothing)
+        Dim blnEarlyDatesProvided = (EarlyStartDate <> Nothing) And (EarlyFinishDate <> Nothing)
+        Dim blnLateDatesProvided = (LateStartDate <> Nothing) And (LateFinishDate <> Nothing)
 
-        Dim blnRequiredPropertiesProvided = blnCurrentFinishDateProvided And
-                                            blnEarlyStartDateProvided And
-                                            blnLateStartDateProvided
+        Dim blnRequiredPropertiesProvided = blnCurrentDatesProvided And
+                                            blnEarlyDatesProvided And
+                                            blnLateDatesProvided
 
         If Not blnRequiredPropertiesProvided Then
             Dim newError_DatesMustBeProvided As New clsIPMDAR_Error("Error",
