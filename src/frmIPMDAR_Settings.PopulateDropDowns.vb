@@ -8,17 +8,17 @@ Partial Public Class frmIPMDAR_Settings
     Private Const ComboBoxesWoNA As String = "cbTaskSubtype|cbPlanningLevel|cbCriticalPath"
 
     Private Sub PopulateDropDowns()
-        Dim lTask As Integer
+        Dim lIndex As Integer
         Dim lField As Integer
-        Dim lFolderKey As Microsoft.Win32.RegistryKey
+        Dim rkFolderKey As Microsoft.Win32.RegistryKey
         Dim sProfName As String
         Dim tempCB As ComboBox
-        Dim lAllFieldTransfer As Integer
+        Dim lFieldNumber As Integer
         Dim sTemp() As String
         Dim sTransfer() As String 'this is used as variable name elsewhere
 
 16600:
-        lTask = 0
+        lIndex = 0
 16610:
         lField = 0
 16620:
@@ -33,9 +33,9 @@ Partial Public Class frmIPMDAR_Settings
 16690:
             ' sAvailableFieldTypes, dictAvailableFields and cbToPopulate must be set before this
             ' runs.
-            For lTask = 0 To UBound(sAvailableFieldTypes)
+            For lIndex = 0 To UBound(sAvailableFieldTypes)
 16700:
-                lAllFieldTransfer = 1
+                lFieldNumber = 1
 16710:
                 ' Cleared so names from the previous type don't carry over.
                 sTemp = Nothing
@@ -43,15 +43,15 @@ Partial Public Class frmIPMDAR_Settings
                 ' Probes numbered fields of this type from 1 upward and stops at the first number
                 ' that doesn't exist, so fields after a gap are never listed. For example, with
                 ' Text1 to Text3 present and Text4 missing, three names are collected.
-                Do While IPMDAR_Common.ProjectFieldExists(objProject, sAvailableFieldTypes(lTask) & lAllFieldTransfer)
+                Do While IPMDAR_Common.ProjectFieldExists(objProject, sAvailableFieldTypes(lIndex) & lFieldNumber)
 16730:
                     ' The array grows by one slot each pass, so slot n-1 holds the display name of
                     ' field n.
-                    ReDim Preserve sTemp(0 To lAllFieldTransfer - 1)
+                    ReDim Preserve sTemp(0 To lFieldNumber - 1)
 16740:
-                    sTemp(lAllFieldTransfer - 1) = GetFieldDisplayText(sAvailableFieldTypes(lTask) & lAllFieldTransfer)
+                    sTemp(lFieldNumber - 1) = GetFieldDisplayText(sAvailableFieldTypes(lIndex) & lFieldNumber)
 16750:
-                    lAllFieldTransfer = lAllFieldTransfer + 1
+                    lFieldNumber = lFieldNumber + 1
 16760:
                 Loop
 16770:
@@ -60,17 +60,17 @@ Partial Public Class frmIPMDAR_Settings
 16780:
                     ' Add throws if this type is already a key, which sends control to the Catch
                     ' below.
-                    dictAvailableFields.Add(sAvailableFieldTypes(lTask), sTemp)
+                    dictAvailableFields.Add(sAvailableFieldTypes(lIndex), sTemp)
 16790:
                 End If
 16800:
-            Next lTask
+            Next lIndex
 
 16810:
             'take cue from the tag field for the overall population control
-            For lTask = LBound(cbToPopulate) To UBound(cbToPopulate)
+            For lIndex = LBound(cbToPopulate) To UBound(cbToPopulate)
 16820:
-                tempCB = cbToPopulate(lTask)
+                tempCB = cbToPopulate(lIndex)
 16830:
                 ' A Tag of Nothing also compares equal to "" here, so untagged boxes are skipped.
                 If tempCB.Tag = "" Then   'only want boxes that are explicit about containing text
@@ -116,25 +116,25 @@ Partial Public Class frmIPMDAR_Settings
 17000:
                     End If
                 End If
-            Next lTask
+            Next lIndex
 
             'loop through existing registry entries to populate combos
 17010:
             ' This is the per-user branch used by VB's SaveSetting and GetSetting. OpenSubKey
             ' returns Nothing when the key doesn't exist.
-            lFolderKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\VB and VBA Program Settings\IPMDAR_Settings")
+            rkFolderKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\VB and VBA Program Settings\IPMDAR_Settings")
 17020:
-            If lFolderKey Is Nothing Then
+            If rkFolderKey Is Nothing Then
 17030:
                 Call CreateDefaultProfile(Me) 'to avoid compiling error due to ambiguity of form control type, passed the form which invoked the function
 17040:
                 ' If the key is still missing after this, the loop below fails and the Catch
                 ' closes the form.
-                lFolderKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\VB and VBA Program Settings\IPMDAR_Settings")
+                rkFolderKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\VB and VBA Program Settings\IPMDAR_Settings")
 17050:
             End If
 17060:
-            For Each sProfName In lFolderKey.GetSubKeyNames
+            For Each sProfName In rkFolderKey.GetSubKeyNames
 17070:
                 ' Keeps names containing the tag anywhere, as long as text remains once every
                 ' occurrence is removed. For example, "Profile: Alpha" is listed as "Alpha". The tag is
@@ -147,7 +147,7 @@ Partial Public Class frmIPMDAR_Settings
 17100:
             Next sProfName
 17110:
-            lFolderKey.Close()
+            rkFolderKey.Close()
 17120:
         Catch ex As Exception
 17130:
