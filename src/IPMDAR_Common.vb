@@ -85,23 +85,23 @@ Module IPMDAR_Common
 	Public Function ProfExists(ByVal sProfileName As String) As Boolean
 		Dim bExists As Boolean = False
 
-		Dim oBRIDEVIKSetsKey As RegistryKey
+		Dim oIPMDARSetsKey As RegistryKey
 		Dim arrSubkeyNames() As String
 		Dim sSubkey As String
 
 		' Profile subkeys are named PROFTAG plus the profile name. If the settings key is missing
 		' there are no profiles, and the result is False.
-		oBRIDEVIKSetsKey = Registry.CurrentUser.OpenSubKey(SETTINGS_SUBKEY & DARSETTINGS_SAVE)
-		If Not oBRIDEVIKSetsKey Is Nothing Then
-			arrSubkeyNames = oBRIDEVIKSetsKey.GetSubKeyNames
+		oIPMDARSetsKey = Registry.CurrentUser.OpenSubKey(SETTINGS_SUBKEY & DARSETTINGS_SAVE)
+		If Not oIPMDARSetsKey Is Nothing Then
+			arrSubkeyNames = oIPMDARSetsKey.GetSubKeyNames
 			For Each sSubkey In arrSubkeyNames
 				If StrComp(PROFTAG & sProfileName, sSubkey, CompareMethod.Text) = 0 Then
 					bExists = True
-					oBRIDEVIKSetsKey.Close()
+					oIPMDARSetsKey.Close()
 					Return bExists
 				End If
 			Next
-			oBRIDEVIKSetsKey.Close()
+			oIPMDARSetsKey.Close()
 		End If
 
 		Return bExists
