@@ -36,7 +36,7 @@ Public Class clsTasks
 
 2920:   Dim sCoreFields(10) As String
 2930:   Dim lCoreFields(10) As Long
-2940:   Dim sTheseFieldValues As String
+2940:   Dim sFieldValue As String
 2950:   Dim myCount As Integer = 0
 2960:
         ' The procedure name and Erl are added only if an inner call has not already set them, so
@@ -77,44 +77,44 @@ Public Class clsTasks
             ' field means growing both arrays, filling the same index in each, and adding a Case.
             For i As Integer = 0 To myCount
 
-3230:           sTheseFieldValues = GetCoreField(Settings, msTask, sCoreFields(i), lCoreFields(i))
+3230:           sFieldValue = GetCoreField(Settings, msTask, sCoreFields(i), lCoreFields(i))
 3240:           Select Case i
                     Case 0
-3250:                   TaskSubtypeID = sTheseFieldValues
+3250:                   TaskSubtypeID = sFieldValue
 3260:
                     Case 1
-3270:                   TaskPlanningLevelID = sTheseFieldValues
+3270:                   TaskPlanningLevelID = sFieldValue
 3280:
                     Case 2
-3290:                   WBSElementID = sTheseFieldValues
+3290:                   WBSElementID = sFieldValue
 3300:
                     Case 3
-3310:                   OBSElementID = sTheseFieldValues
+3310:                   OBSElementID = sFieldValue
 3320:
                     Case 4
-3330:                   ControlAccountID = sTheseFieldValues
+3330:                   ControlAccountID = sFieldValue
 3340:
                     Case 5
-3350:                   WorkPackageID = sTheseFieldValues
+3350:                   WorkPackageID = sFieldValue
 3360:
                     Case 6
-3370:                   IMPElementID = sTheseFieldValues
+3370:                   IMPElementID = sFieldValue
 3380:
                     Case 7
-3390:                   SOWReference = sTheseFieldValues
+3390:                   SOWReference = sFieldValue
 3400:
                     Case 8
-3410:                   SubcontractorReference = sTheseFieldValues
+3410:                   SubcontractorReference = sFieldValue
 3420:
                     Case 9
-3430:                   Comments = sTheseFieldValues
+3430:                   Comments = sFieldValue
 3440:
                     ' The three fixed splits 25/75, 40/60 and 50/50 all collapse to FIXED_X_Y, and
                     ' BE becomes OTHER_DISCRETE. The split itself is lost here, so
                     ' OtherEarnedValueTechnique re-reads the EVT field, through its lookup table as
                     ' here, after the loop to keep it.
                     Case 10
-3450:                   EarnedValueTechniqueID = GetEVTFromIPMEVT(sTheseFieldValues)
+3450:                   EarnedValueTechniqueID = GetEVTFromIPMEVT(sFieldValue)
 3460:
                 End Select
 
