@@ -112,7 +112,7 @@ Module IPMDAR_Common
 		Dim lErrLine As Integer = 37930
 		Try
 			lErrLine = 37940
-			Dim lngFieldValue As Long = Nothing
+			Dim lngFieldConstant As Long = Nothing
 
 			lErrLine = 37950
 			' The result stays True unless the lookup throws, and any exception counts as not
@@ -120,7 +120,7 @@ Module IPMDAR_Common
 			ProjectFieldExists = True
 
 			lErrLine = 37960
-			lngFieldValue = objProject.FieldNameToFieldConstant(sFieldName, MSProject.PjFieldType.pjProject)
+			lngFieldConstant = objProject.FieldNameToFieldConstant(sFieldName, MSProject.PjFieldType.pjProject)
 
 			lErrLine = 37970
 		Catch ex As Exception
