@@ -44,23 +44,23 @@ Partial Public Class frmBRIDEVIK_ExportBCR
   ''' BCR 42 gives "Alpha-BCR_42.csv". Blank rows come back as Nothing and are skipped. Level is
   ''' relative: on reaching a task outside the current branch, the rows after it are scanned for the
   ''' lowest outline level, so an exported task 3.2 at level 2 gets 0 and its child 3.2.1 gets 1.
-  ''' cURL starts as "READY" so the first task always opens a branch. CAM %C is divided by 100 and
+  ''' sBranchOutline starts as "READY" so the first task always opens a branch. CAM %C is divided by 100 and
   ''' rounded to four places, 33.33333 giving 0.3333. "Standard" or "None" calendars export as the
   ''' project calendar's name. A risk ID of "0" exports blank. Errors are tagged with the procedure
   ''' and line label only when no inner procedure has tagged them yet, then rethrown.
   ''' </summary>
   Private Sub CreateCSV(ByRef csvFile As String)
-10: Dim l As Integer
-20: Dim iTasks As MSP.Tasks
-30: Dim iTask As MSP.Task
+10: Dim iTopLevel As Integer
+20: Dim oTasks As MSP.Tasks
+30: Dim oTask As MSP.Task
 40: Dim tID As Long
-50: Dim txtline As String
-60: Dim cURL As String
-70: Dim pWBS As String
-80: Dim bWBS As String
-90: Dim RID As String
-100: Dim iFile As System.IO.StreamWriter
-110: Dim UF8 As New System.Text.UTF8Encoding(False)
+50: Dim sLine As String
+60: Dim sBranchOutline As String
+70: Dim sCalendar As String
+80: Dim sBaseWBS As String
+90: Dim sRiskID As String
+100: Dim oFile As System.IO.StreamWriter
+110: Dim oUTF8 As New System.Text.UTF8Encoding(False)
 
 120: Try
 130:   SetStat("Creating .csv file output")
@@ -72,7 +72,7 @@ Partial Public Class frmBRIDEVIK_ExportBCR
 180:     csvFile = csvFile & objProject.ActiveProject.Name
 190:   End If
 200:   csvFile = csvFile & "-BCR_" & txtBCRNum.Text & ".csv"
-210:   iFile = My.Computer.FileSystem.OpenTextFileWriter(csvFile, False, UF8)
+210:   oFile = My.Computer.FileSystem.OpenTextFileWriter(csvFile, False, oUTF8)
 
       ' do SELECT to pick out all the tasks that we need to export
 220:   objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, Create:=True, OverwriteExisting:=True, _
@@ -80,9 +80,9 @@ Partial Public Class frmBRIDEVIK_ExportBCR
 230:   SafeFilter(FILTERNAME)
 240:   objProject.SelectSheet()
       ' Now, let's collect the tasks
-250:   iTasks = objProject.ActiveSelection.Tasks
+250:   oTasks = objProject.ActiveSelection.Tasks
 
-260:   txtline = "" & Chr(34) & "BCR Number" & Chr(34) & "," _
+260:   sLine = "" & Chr(34) & "BCR Number" & Chr(34) & "," _
                     & Chr(34) & "Level" & Chr(34) & "," _
                     & Chr(34) & "Control Account" & Chr(34) & "," _
                     & Chr(34) & "ID" & Chr(34) & "," _
@@ -103,27 +103,27 @@ Partial Public Class frmBRIDEVIK_ExportBCR
                     & Chr(34) & "Exemption" & Chr(34) & "," _
                     & Chr(34) & "Task Calendar" & Chr(34) & "," _
                     & Chr(34) & "Risk ID" & Chr(34)
-270:   iFile.WriteLine(txtline)
-280:   txtline = ""
-290:   bWBS = ""
-300:   RID = ""
-310:   cURL = "READY"
+270:   oFile.WriteLine(sLine)
+280:   sLine = ""
+290:   sBaseWBS = ""
+300:   sRiskID = ""
+310:   sBranchOutline = "READY"
 
-320:   For Each iTask In iTasks
-330:     If Not iTask Is Nothing Then
+320:   For Each oTask In oTasks
+330:     If Not oTask Is Nothing Then
           ' record progress
-340:       SetStat("Exporting activity [UID: " & CStr(iTask.UniqueID) & "]")
-350:       If iTask.OutlineNumber <> cURL And InStr(iTask.OutlineNumber, cURL & ".") <> 1 Then
-360:         cURL = iTask.OutlineNumber
-370:         l = iTask.OutlineLevel
-380:         tID = iTask.ID
+340:       SetStat("Exporting activity [UID: " & CStr(oTask.UniqueID) & "]")
+350:       If oTask.OutlineNumber <> sBranchOutline And InStr(oTask.OutlineNumber, sBranchOutline & ".") <> 1 Then
+360:         sBranchOutline = oTask.OutlineNumber
+370:         iTopLevel = oTask.OutlineLevel
+380:         tID = oTask.ID
             ' don't want to use condition err operator (check MS advice on performance issues).
-390:         While InStr(objProject.ActiveProject.Tasks(tID).OutlineNumber, cURL) > 0 Or _
-                  objProject.ActiveProject.Tasks(tID).OutlineNumber() = cURL
-400:           If objProject.ActiveProject.tasks(tID).OutlineLevel < l Then
-410:             l = objProject.ActiveProject.Tasks(tID).OutlineLevel
+390:         While InStr(objProject.ActiveProject.Tasks(tID).OutlineNumber, sBranchOutline) > 0 Or _
+                  objProject.ActiveProject.Tasks(tID).OutlineNumber() = sBranchOutline
+400:           If objProject.ActiveProject.tasks(tID).OutlineLevel < iTopLevel Then
+410:             iTopLevel = objProject.ActiveProject.Tasks(tID).OutlineLevel
 420:           End If
-430:           SetStat("Exporting activity [UID: " & CStr(iTask.UniqueID) & "] ; Step " & CStr(tID - iTask.ID))
+430:           SetStat("Exporting activity [UID: " & CStr(oTask.UniqueID) & "] ; Step " & CStr(tID - oTask.ID))
 440:           tID = tID + 1
 450:           If tID > objProject.ActiveProject.Tasks.Count Then
 460:             Exit While
@@ -136,57 +136,57 @@ Partial Public Class frmBRIDEVIK_ExportBCR
 520:         End While
 530:       End If
 
-540:       If iTask.Calendar = "Standard" Or iTask.Calendar = "None" Then
-550:         pWBS = objProject.ActiveProject.Calendar.Name
+540:       If oTask.Calendar = "Standard" Or oTask.Calendar = "None" Then
+550:         sCalendar = objProject.ActiveProject.Calendar.Name
 560:       Else
-570:         pWBS = iTask.Calendar
+570:         sCalendar = oTask.Calendar
 580:       End If
 
 590:       If BaseWBSFLD = "Not" Then
-600:         bWBS = ""
+600:         sBaseWBS = ""
 610:       Else
-620:         bWBS = EscapeChars(iTask.GetField(objProject.FieldNametoFieldConstant(BaseWBSFLD)))
+620:         sBaseWBS = EscapeChars(oTask.GetField(objProject.FieldNametoFieldConstant(BaseWBSFLD)))
 630:       End If
 
 640:       If RISKFLD = "Not" Then
-650:         RID = "NA"
+650:         sRiskID = "NA"
 660:       Else
-670:         RID = EscapeChars(iTask.GetField(objProject.FieldNametoFieldConstant(RISKFLD)))
-680:         If RID = "0" Then RID = ""
+670:         sRiskID = EscapeChars(oTask.GetField(objProject.FieldNametoFieldConstant(RISKFLD)))
+680:         If sRiskID = "0" Then sRiskID = ""
 690:       End If
 
-700:       txtline = Chr(34) & Trim(EscapeChars(txtBCRNum.Text)) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(CStr(iTask.OutlineLevel - l))) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(iTask.GetField(objProject.FieldNametoFieldConstant(CAFLD)))) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(CStr(iTask.ID))) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(CStr(iTask.UniqueID))) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(iTask.GetField(objProject.FieldNametoFieldConstant(WPFLD)))) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(iTask.Name)) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(iTask.GetField(objProject.FieldNametoFieldConstant(EVTFLD)))) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(CStr(Math.Round(iTask.GetField(objProject.FieldNametoFieldConstant(CAMPCFLD)) / 100, 4)))) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(bWBS)) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(iTask.GetField(objProject.FieldNametoFieldConstant(MSIDFLD)))) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(iTask.GetField(objProject.FieldNametoFieldConstant(MSWtFLD)))) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(Format(iTask.BaselineStart, EXPDATEFMT))) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(Format(iTask.BaselineFinish, EXPDATEFMT))) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(Format(iTask.ActualStart, EXPDATEFMT))) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(Format(iTask.ActualFinish, EXPDATEFMT))) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(iTask.UniqueIDPredecessors)) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(iTask.UniqueIDSuccessors)) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(iTask.GetField(objProject.FieldNametoFieldConstant(EXMPFLD)))) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(pWBS)) & Chr(34) & "," _
-                & Chr(34) & Trim(EscapeChars(RID)) & Chr(34)
-710:       iFile.WriteLine(txtline)
+700:       sLine = Chr(34) & Trim(EscapeChars(txtBCRNum.Text)) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(CStr(oTask.OutlineLevel - iTopLevel))) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(oTask.GetField(objProject.FieldNametoFieldConstant(CAFLD)))) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(CStr(oTask.ID))) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(CStr(oTask.UniqueID))) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(oTask.GetField(objProject.FieldNametoFieldConstant(WPFLD)))) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(oTask.Name)) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(oTask.GetField(objProject.FieldNametoFieldConstant(EVTFLD)))) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(CStr(Math.Round(oTask.GetField(objProject.FieldNametoFieldConstant(CAMPCFLD)) / 100, 4)))) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(sBaseWBS)) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(oTask.GetField(objProject.FieldNametoFieldConstant(MSIDFLD)))) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(oTask.GetField(objProject.FieldNametoFieldConstant(MSWtFLD)))) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(Format(oTask.BaselineStart, EXPDATEFMT))) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(Format(oTask.BaselineFinish, EXPDATEFMT))) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(Format(oTask.ActualStart, EXPDATEFMT))) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(Format(oTask.ActualFinish, EXPDATEFMT))) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(oTask.UniqueIDPredecessors)) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(oTask.UniqueIDSuccessors)) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(oTask.GetField(objProject.FieldNametoFieldConstant(EXMPFLD)))) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(sCalendar)) & Chr(34) & "," _
+                & Chr(34) & Trim(EscapeChars(sRiskID)) & Chr(34)
+710:       oFile.WriteLine(sLine)
 720:     End If
       Next
-730:   iFile.Close()
+730:   oFile.Close()
 
 740:   SetStat("")
 
 750: Catch ex As Exception
       ' The partly written file is closed and removed, so no unfinished BCR file is left behind.
-      If iFile IsNot Nothing Then
-        iFile.Close()
+      If oFile IsNot Nothing Then
+        oFile.Close()
         System.IO.File.Delete(csvFile)
       End If
 760:   If Not ex.Data.Contains("Procedure") Then
