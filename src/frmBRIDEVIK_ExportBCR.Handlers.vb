@@ -270,14 +270,14 @@ Partial Public Class frmBRIDEVIK_ExportBCR
     Private Sub SelectTaskUID(sUID As String)
 10:
 20:
-        Dim sTask As MSP.Task
+        Dim oTask As MSP.Task
         Try
 30:
             Try
 40:
                 ' This lookup only proves the UID exists; a non-numeric UID also fails in CLng and
                 ' gets the same message.
-                sTask = objProject.ActiveProject.Tasks.UniqueID(CLng(sUID))
+                oTask = objProject.ActiveProject.Tasks.UniqueID(CLng(sUID))
 50:
 
             Catch ex As Exception

@@ -21,11 +21,11 @@ Partial Public Class frmBRIDEVIK_ExportBCR
 110:        Dim strMilestoneSummaryOutline As String = "Unused"
 120:        Dim dctPackIDtoEVTMap As New Dictionary(Of String, String)
 130:        Dim colMilestoneIDs As New HashSet(Of String)
-140:        Dim strPackCounter As String = ""
-150:        Dim strPackTempString As String
+140:        Dim strPackagesReported As String = ""
+150:        Dim strPackageID As String
 160:        Dim strEVT As String
-170:        Dim strSumMWPC As String
-180:        Dim strTestMilestoneIDWeight As String
+170:        Dim strDetailPackageID As String
+180:        Dim strDetailMilestoneID As String
 190:        Dim dtSumBaseStart As Date
 200:        Dim dtSumBaseFinish As Date
 210:        Dim dtTestBaseStart As Date
@@ -49,21 +49,21 @@ Partial Public Class frmBRIDEVIK_ExportBCR
 340:                Else
 350:                    SetStat("Validating BCR activities - [UID: " & oTask.UniqueID & "]")
 
-360:                    strPackTempString = oTask.GetField(objProject.FieldNameToFieldConstant(WPFLD))
+360:                    strPackageID = oTask.GetField(objProject.FieldNameToFieldConstant(WPFLD))
 370:                    strEVT = UCase(oTask.GetField(objProject.FieldNameToFieldConstant(EVTFLD)))
 
                     'Verify EVTs assigned to packages
-380:                    If strEVT <> "" And strPackTempString = "" Then
+380:                    If strEVT <> "" And strPackageID = "" Then
 390:                        AddIssue(colLogicIssues, oTask, "Task has EVT but no Package defined.", False)
 400:                    Else
-420:                        If strPackTempString <> "" And Not dctPackIDtoEVTMap.ContainsKey(strPackTempString) Then
-430:                            dctPackIDtoEVTMap.Add(strPackTempString, strEVT)
-440:                        ElseIf (dctPackIDtoEVTMap.ContainsKey(strPackTempString) AndAlso dctPackIDtoEVTMap(strPackTempString) = "") And strEVT <> "" Then
-450:                            dctPackIDtoEVTMap(strPackTempString) = strEVT
-460:                        ElseIf (dctPackIDtoEVTMap.ContainsKey(strPackTempString) AndAlso dctPackIDtoEVTMap(strPackTempString) <> "") And strEVT <> "" Then
-470:                            If InStr(strPackCounter, strPackTempString & "|") = 0 Then
-480:                                AddIssue(colLogicIssues, Nothing, "Package ID [" & strPackTempString & "] has multiple EVTs assigned.", False)
-490:                                strPackCounter = strPackCounter & strPackTempString & "|"
+420:                        If strPackageID <> "" And Not dctPackIDtoEVTMap.ContainsKey(strPackageID) Then
+430:                            dctPackIDtoEVTMap.Add(strPackageID, strEVT)
+440:                        ElseIf (dctPackIDtoEVTMap.ContainsKey(strPackageID) AndAlso dctPackIDtoEVTMap(strPackageID) = "") And strEVT <> "" Then
+450:                            dctPackIDtoEVTMap(strPackageID) = strEVT
+460:                        ElseIf (dctPackIDtoEVTMap.ContainsKey(strPackageID) AndAlso dctPackIDtoEVTMap(strPackageID) <> "") And strEVT <> "" Then
+470:                            If InStr(strPackagesReported, strPackageID & "|") = 0 Then
+480:                                AddIssue(colLogicIssues, Nothing, "Package ID [" & strPackageID & "] has multiple EVTs assigned.", False)
+490:                                strPackagesReported = strPackagesReported & strPackageID & "|"
 500:                            End If
 510:                        End If
 
@@ -169,7 +169,7 @@ Partial Public Class frmBRIDEVIK_ExportBCR
 1340:                                                           If oTask.GetField(objProject.FieldNametoFieldConstant(BaseWBSFLD)) = "" Then
 1350:                                                               AddIssue(colLogicIssues, oTask, "Activity with 'AE' EVT must have a a value in the Base WBS field.", False)
 1360:                                                               Continue For
-                                                            ElseIf oTask.GetField(objProject.FieldNametoFieldCOnstant(BaseWBSFLD)) = strPackTempString Then
+                                                            ElseIf oTask.GetField(objProject.FieldNametoFieldCOnstant(BaseWBSFLD)) = strPackageID Then
 1380:                                                               AddIssue(colLogicIssues, oTask, "Base WBS on 'AE' EVTs cannot be itself.", False)
 1390:                                                               Continue For
 1400:                                                           End If
@@ -230,13 +230,13 @@ Partial Public Class frmBRIDEVIK_ExportBCR
 1790:                                                           End If
 
 1800:                                                           If strSumEVT = "MWPC" Or strSumEVT = "MW" Then
-1810:                                                               strSumMWPC = objProject.ActiveProject.Tasks(lngSummaryLoopCounter).GetField(objProject.FieldNameToFieldConstant(WPFLD))
-1820:                                                               strTestMilestoneIDWeight = objProject.ActiveProject.Tasks(lngSummaryLoopCounter).GetField(objProject.FieldNameToFieldConstant(MSIDFLD))
-1830:                                                               If strSumMWPC <> "" And strTestMilestoneIDWeight <> "" Then
-1840:                                                                   If Not colMilestoneIDs.Contains(strSumMWPC & "|" & strTestMilestoneIDWeight) Then
-1850:                                                                       colMilestoneIDs.Add(strSumMWPC & "|" & strTestMilestoneIDWeight)
+1810:                                                               strDetailPackageID = objProject.ActiveProject.Tasks(lngSummaryLoopCounter).GetField(objProject.FieldNameToFieldConstant(WPFLD))
+1820:                                                               strDetailMilestoneID = objProject.ActiveProject.Tasks(lngSummaryLoopCounter).GetField(objProject.FieldNameToFieldConstant(MSIDFLD))
+1830:                                                               If strDetailPackageID <> "" And strDetailMilestoneID <> "" Then
+1840:                                                                   If Not colMilestoneIDs.Contains(strDetailPackageID & "|" & strDetailMilestoneID) Then
+1850:                                                                       colMilestoneIDs.Add(strDetailPackageID & "|" & strDetailMilestoneID)
 1860:                                                                   Else
-1870:                                                                       AddIssue(colLogicIssues, Nothing, "Package ID [" & strPackTempString & "] has duplicate Milestone IDs assigned.", False)
+1870:                                                                       AddIssue(colLogicIssues, Nothing, "Package ID [" & strPackageID & "] has duplicate Milestone IDs assigned.", False)
 1880:                                                                   End If
 1890:                                                               End If
 
