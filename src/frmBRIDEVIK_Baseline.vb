@@ -239,7 +239,7 @@ ErrHandler:
 		Const sProcedure As String = "CheckSettings"
 
 49440:
-		Dim iFields(5) As String
+		Dim sFields(5) As String
 
 49450:
 		Dim j As Integer
@@ -283,26 +283,26 @@ ErrHandler:
 49610:
 		sExemptionFld = Split(GetSetting(IPMSETTINGS_SAVE, sOption, "cbExemptions", ""), " ")(0)
 49620:
-		iFields(0) = sWorkPackageFld
+		sFields(0) = sWorkPackageFld
 49630:
-		iFields(1) = sEVMFld
+		sFields(1) = sEVMFld
 49640:
-		iFields(2) = sMileWgtFld
+		sFields(2) = sMileWgtFld
 49650:
-		iFields(3) = sMileIDFld
+		sFields(3) = sMileIDFld
 49660:
-		iFields(4) = sBaseWBSFld
+		sFields(4) = sBaseWBSFld
 49670:
-		iFields(5) = sExemptionFld
+		sFields(5) = sExemptionFld
 49680:
 		' Each field is rebuilt as display text and compared with the exact saved string, so any
 		' alias change since saving fails validation.
-		For j = LBound(iFields) To UBound(iFields)
+		For j = LBound(sFields) To UBound(sFields)
 49690:
 			Select Case j
 				Case 0
 49700:
-					If (GetFieldDisplayText(iFields(j)) <> GetSetting(IPMSETTINGS_SAVE, sOption, "cbWorkPackage", "")) Then
+					If (GetFieldDisplayText(sFields(j)) <> GetSetting(IPMSETTINGS_SAVE, sOption, "cbWorkPackage", "")) Then
 49710:
 						CheckSettings = False
 49720:
@@ -312,7 +312,7 @@ ErrHandler:
 49740:
 				Case 1
 49750:
-					If (GetFieldDisplayText(iFields(j)) <> GetSetting(IPMSETTINGS_SAVE, sOption, "cbEVT", "")) Then
+					If (GetFieldDisplayText(sFields(j)) <> GetSetting(IPMSETTINGS_SAVE, sOption, "cbEVT", "")) Then
 49760:
 						CheckSettings = False
 49770:
@@ -322,7 +322,7 @@ ErrHandler:
 49790:
 				Case 2
 49800:
-					If (GetFieldDisplayText(iFields(j)) <> GetSetting(IPMSETTINGS_SAVE, sOption, "cbMileWgt", "")) Then
+					If (GetFieldDisplayText(sFields(j)) <> GetSetting(IPMSETTINGS_SAVE, sOption, "cbMileWgt", "")) Then
 49810:
 						CheckSettings = False
 49820:
@@ -332,7 +332,7 @@ ErrHandler:
 49840:
 				Case 3
 49850:
-					If (GetFieldDisplayText(iFields(j)) <> GetSetting(IPMSETTINGS_SAVE, sOption, "cbMileID", "")) Then
+					If (GetFieldDisplayText(sFields(j)) <> GetSetting(IPMSETTINGS_SAVE, sOption, "cbMileID", "")) Then
 49860:
 						CheckSettings = False
 49870:
@@ -345,7 +345,7 @@ ErrHandler:
 					' An unmapped baseline WBS field is skipped rather than looked up.
 					If sBaseWBSFld <> "NA" Then
 49910:
-						If (GetFieldDisplayText(iFields(j)) <> GetSetting(IPMSETTINGS_SAVE, sOption, "cbBaseWBS", "")) Then
+						If (GetFieldDisplayText(sFields(j)) <> GetSetting(IPMSETTINGS_SAVE, sOption, "cbBaseWBS", "")) Then
 49920:
 							CheckSettings = False
 49930:
@@ -357,7 +357,7 @@ ErrHandler:
 49960:
 				Case 5
 49970:
-					If (GetFieldDisplayText(iFields(j)) <> GetSetting(IPMSETTINGS_SAVE, sOption, "cbExemptions", "")) Then
+					If (GetFieldDisplayText(sFields(j)) <> GetSetting(IPMSETTINGS_SAVE, sOption, "cbExemptions", "")) Then
 49980:
 						CheckSettings = False
 49990:

@@ -266,68 +266,68 @@ ErrorHandler:
     ''' result starts True and only a mismatch or a runtime error clears it.
     ''' </summary>
     Private Function CheckSettings() As Boolean
-20:     Dim sProfile(5) As String
+20:     Dim sFields(5) As String
 30:     Dim iElement As Integer = 0
-40:     Dim sTempSetting As String
+40:     Dim sProfile As String
 
 60:     On Error GoTo ErrorHandler
 70:     CheckSettings = True
 
 80:     StatusBar("Checking Settings")
 
-90:     sTempSetting = AddinModule.CurrentInstance.GetProfileTag()
+90:     sProfile = AddinModule.CurrentInstance.GetProfileTag()
 
-100:    sWorkPackageFld = Split(GetSetting(IPMSETTINGS_SAVE, sTempSetting, "cbWorkPackage", ""))(0)
-110:    sEVMFld = Split(GetSetting(IPMSETTINGS_SAVE, sTempSetting, "cbEVT", ""))(0)
-120:    sMileWgtFld = Split(GetSetting(IPMSETTINGS_SAVE, sTempSetting, "cbMileWgt", ""))(0)
-130:    sMileIDFld = Split(GetSetting(IPMSETTINGS_SAVE, sTempSetting, "cbMileID", ""))(0)
-140:    sCAMPCFld = Split(GetSetting(IPMSETTINGS_SAVE, sTempSetting, "cbCAMPC", ""))(0)
+100:    sWorkPackageFld = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbWorkPackage", ""))(0)
+110:    sEVMFld = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbEVT", ""))(0)
+120:    sMileWgtFld = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbMileWgt", ""))(0)
+130:    sMileIDFld = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbMileID", ""))(0)
+140:    sCAMPCFld = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbCAMPC", ""))(0)
 
-150:    If GetSetting(IPMSETTINGS_SAVE, sTempSetting, "cbCONTGRPING", "") = "Not Applicable" Then
+150:    If GetSetting(IPMSETTINGS_SAVE, sProfile, "cbCONTGRPING", "") = "Not Applicable" Then
 160:        sCONTGRPINGFld = "NA"
 170:    Else
-180:        sCONTGRPINGFld = Split(GetSetting(IPMSETTINGS_SAVE, sTempSetting, "cbCONTGRPING", ""))(0)
+180:        sCONTGRPINGFld = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbCONTGRPING", ""))(0)
 190:    End If
 
-200:    sProfile(0) = sWorkPackageFld
-210:    sProfile(1) = sEVMFld
-220:    sProfile(2) = sMileWgtFld
-230:    sProfile(3) = sMileIDFld
-240:    sProfile(4) = sCAMPCFld
-250:    sProfile(5) = sCONTGRPINGFld
+200:    sFields(0) = sWorkPackageFld
+210:    sFields(1) = sEVMFld
+220:    sFields(2) = sMileWgtFld
+230:    sFields(3) = sMileIDFld
+240:    sFields(4) = sCAMPCFld
+250:    sFields(5) = sCONTGRPINGFld
 
-260:    For iElement = LBound(sProfile) To UBound(sProfile)
+260:    For iElement = LBound(sFields) To UBound(sFields)
 270:        Select Case iElement
-                ' Case numbers must stay matched to the slot order of sProfile and to the registry
+                ' Case numbers must stay matched to the slot order of sFields and to the registry
                 ' key each case reads.
                 Case 0
-280:                If GetFieldDisplayText(sProfile(iElement)) <> GetSetting(IPMSETTINGS_SAVE, sTempSetting, "cbWorkPackage", "") Then
+280:                If GetFieldDisplayText(sFields(iElement)) <> GetSetting(IPMSETTINGS_SAVE, sProfile, "cbWorkPackage", "") Then
 290:                    CheckSettings = False
 300:                    Exit Function
 310:                End If
 320:            Case 1
-330:                If GetFieldDisplayText(sProfile(iElement)) <> GetSetting(IPMSETTINGS_SAVE, sTempSetting, "cbEVT", "") Then
+330:                If GetFieldDisplayText(sFields(iElement)) <> GetSetting(IPMSETTINGS_SAVE, sProfile, "cbEVT", "") Then
 340:                    CheckSettings = False
 350:                    Exit Function
 360:                End If
 370:            Case 2
-380:                If GetFieldDisplayText(sProfile(iElement)) <> GetSetting(IPMSETTINGS_SAVE, sTempSetting, "cbMileWgt", "") Then
+380:                If GetFieldDisplayText(sFields(iElement)) <> GetSetting(IPMSETTINGS_SAVE, sProfile, "cbMileWgt", "") Then
 390:                    CheckSettings = False
 400:                    Exit Function
 410:                End If
 420:            Case 3
-430:                If GetFieldDisplayText(sProfile(iElement)) <> GetSetting(IPMSETTINGS_SAVE, sTempSetting, "cbMileID", "") Then
+430:                If GetFieldDisplayText(sFields(iElement)) <> GetSetting(IPMSETTINGS_SAVE, sProfile, "cbMileID", "") Then
 440:                    CheckSettings = False
 450:                    Exit Function
 460:                End If
 470:            Case 4
-480:                If GetFieldDisplayText(sProfile(iElement)) <> GetSetting(IPMSETTINGS_SAVE, sTempSetting, "cbCAMPC", "") Then
+480:                If GetFieldDisplayText(sFields(iElement)) <> GetSetting(IPMSETTINGS_SAVE, sProfile, "cbCAMPC", "") Then
 490:                    CheckSettings = False
 500:                    Exit Function
 510:                End If
 520:            Case 5
 530:                If sCONTGRPINGFld <> "NA" Then
-540:                    If GetFieldDisplayText(sProfile(iElement)) <> GetSetting(IPMSETTINGS_SAVE, sTempSetting, "cbCONTGRPING", "") Then
+540:                    If GetFieldDisplayText(sFields(iElement)) <> GetSetting(IPMSETTINGS_SAVE, sProfile, "cbCONTGRPING", "") Then
 550:                        CheckSettings = False
 560:                        Exit Function
 570:                    End If
