@@ -58,7 +58,7 @@ Public Class frmBRIDEVIK_Status
     ''' Bare Project field names taken from the first word of each stored setting by CheckSettings.
     ''' </summary>
     Private sWorkPackageFld As String
-    Private sEVMFld As String
+    Private sEVTFld As String
     Private sMileIDFld As String
     Private sCAMPCFld As String
     Private sMileWgtFld As String
@@ -80,7 +80,7 @@ Public Class frmBRIDEVIK_Status
     Private lCONTGRPINGFld As Long
     Private lNWMilestoneFld As Long
 
-    Private Const sOpenTest As String = "Please select the Excel status file"
+    Private Const sOpenPrompt As String = "Please select the Excel status file"
     ''' <summary>
     ''' Set True by a run that found issues so btnRun_Click keeps the form open with the grid;
     ''' reset to False before each run.
@@ -206,7 +206,7 @@ Public Class frmBRIDEVIK_Status
 90:                 lCONTGRPINGFld = objProject.FieldNameToFieldConstant(sCONTGRPINGFld)
 100:            End If
 
-110:            lEVTFld = objProject.FieldNameToFieldConstant(sEVMFld)
+110:            lEVTFld = objProject.FieldNameToFieldConstant(sEVTFld)
 120:            lWorkPackageFld = objProject.FieldNameToFieldConstant(sWorkPackageFld)
 130:            lMileIDFld = objProject.FieldNameToFieldConstant(sMileIDFld)
 140:            lMileWgtFld = objProject.FieldNameToFieldConstant(sMileWgtFld)
@@ -278,7 +278,7 @@ ErrorHandler:
 90:     sProfile = AddinModule.CurrentInstance.GetProfileTag()
 
 100:    sWorkPackageFld = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbWorkPackage", ""))(0)
-110:    sEVMFld = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbEVT", ""))(0)
+110:    sEVTFld = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbEVT", ""))(0)
 120:    sMileWgtFld = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbMileWgt", ""))(0)
 130:    sMileIDFld = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbMileID", ""))(0)
 140:    sCAMPCFld = Split(GetSetting(IPMSETTINGS_SAVE, sProfile, "cbCAMPC", ""))(0)
@@ -290,7 +290,7 @@ ErrorHandler:
 190:    End If
 
 200:    sFields(0) = sWorkPackageFld
-210:    sFields(1) = sEVMFld
+210:    sFields(1) = sEVTFld
 220:    sFields(2) = sMileWgtFld
 230:    sFields(3) = sMileIDFld
 240:    sFields(4) = sCAMPCFld
@@ -376,7 +376,7 @@ ErrorHandler:
 100:    Dim iRow As Integer
 
 110:    Try
-120:        sFile = GetUserFile(Me, sOpenTest, "Excel Files (*.xlsx;*.xlsm;*.xls)|*.xlsx;*.xlsm;*.xls", 1)
+120:        sFile = GetUserFile(Me, sOpenPrompt, "Excel Files (*.xlsx;*.xlsm;*.xls)|*.xlsx;*.xlsm;*.xls", 1)
 130:        If sFile = "" Then Exit Sub
 
 140:        StatusBar("Opening " & sFile)
@@ -506,7 +506,7 @@ ErrorHandler:
                     'Skip the header rows
 250:            ElseIf Trim(oTask.GetField(lEVTFld)) = "AE" Or Trim(oTask.GetField(lEVTFld)) = "BE" Then
                     'Skip Budgets
-270:            ElseIf Not CObj(oTask).Active Then
+270:            ElseIf Not oTask.Active Then
                     'Skip inactive tasks
 290:            Else
 300:                System.Windows.Forms.Application.DoEvents()
@@ -696,7 +696,7 @@ ErrorHandler:
     Private Sub ExportStatus_MPM()
 10:     Dim Issues() As LogicIssue = Nothing
 20:     Dim oTask As Object
-30:     Dim oProject As Object
+30:     Dim oTasks As Object
 40:     Dim iTask As Integer
 50:     Dim sEVTValue As String
 60:     Dim sWorkPackageValue As String
@@ -740,9 +740,9 @@ ErrorHandler:
 
 440:    ReDim sResult(lTaskCount * 2, iCLINIndexToExport)
 
-450:    oProject = objProject.ActiveProject.Tasks
+450:    oTasks = objProject.ActiveProject.Tasks
 
-460:    For Each oTask In oProject
+460:    For Each oTask In oTasks
 470:        iTask = iTask + 1
 
 480:        If Not oTask Is Nothing Then
