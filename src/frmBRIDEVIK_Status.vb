@@ -704,33 +704,33 @@ ErrorHandler:
 80:     Dim lMileIDNumberValue As Long
 90:     Dim dCAMPCValue As Double
 100:    Dim iRow As Integer
-110:    Dim sTask1Str As String
-120:    Dim sTask2Str As String
+110:    Dim sStartMilestone As String
+120:    Dim sFinishMilestone As String
 130:    Dim iWPIDIndex As Integer
-140:    Dim iTask1WPIDIndex As Integer
-150:    Dim iTask2WPIDIndex As Integer
-160:    Dim iStartIndex As Integer
-170:    Dim iFinishIndex As Integer
-180:    Dim iCLINIndex As Integer
-190:    Dim iNWMilestoneIndex As Integer
-200:    Dim iCLINIndexToExport As Integer
-210:    Dim iPCIndex As Integer
+140:    Dim iMilestoneIndex As Integer
+150:    Dim iDateIndex As Integer
+160:    Dim iAchievedIndex As Integer
+170:    Dim iPercentIndex As Integer
+180:    Dim iBCWPIndex As Integer
+190:    Dim iCLINIndex As Integer
+200:    Dim iLastIndex As Integer
+210:    Dim iEVTIndex As Integer
 220:    Dim sResult As Object
 230:    Dim sCLINStr As String = ""
 250:    Dim sCLINStrToExport As String = ""
-260:    Dim sCLINStrToExport2 As String = ""
+260:    Dim sCLINStrToExportBCWP As String = ""
 290:    Dim oEncoder As New System.Text.UTF8Encoding(False)
 
 300:    On Error GoTo ErrorHandler
 310:    iWPIDIndex = 0
-320:    iTask1WPIDIndex = 1
-330:    iTask2WPIDIndex = 2
-340:    iStartIndex = 3
-350:    iFinishIndex = 4
-360:    iCLINIndex = 5
-370:    iNWMilestoneIndex = 6
-380:    iPCIndex = 7
-390:    iCLINIndexToExport = 7
+320:    iMilestoneIndex = 1
+330:    iDateIndex = 2
+340:    iAchievedIndex = 3
+350:    iPercentIndex = 4
+360:    iBCWPIndex = 5
+370:    iCLINIndex = 6
+380:    iEVTIndex = 7
+390:    iLastIndex = 7
 400:    Dim bLookingForNW As Boolean = False
 410:    iRow = 0
 
@@ -738,7 +738,7 @@ ErrorHandler:
 
 430:    Dim lTaskCount As Integer = objProject.ActiveProject.Tasks.Count
 
-440:    ReDim sResult(lTaskCount * 2, iCLINIndexToExport)
+440:    ReDim sResult(lTaskCount * 2, iLastIndex)
 
 450:    oTasks = objProject.ActiveProject.Tasks
 
@@ -824,8 +824,8 @@ ErrorHandler:
 1040:               End If
 
                     'We need two milestones
-1050:               sTask1Str = sWorkPackageNum & "-S"
-1060:               sTask2Str = sWorkPackageNum & "-C"
+1050:               sStartMilestone = sWorkPackageNum & "-S"
+1060:               sFinishMilestone = sWorkPackageNum & "-C"
 
 1070:               If sEVTValue = "PC" Then bLookingForNW = True
 
@@ -837,21 +837,21 @@ ErrorHandler:
 
                     'MILESTONE 1
                     '--------------
-1120:               sResult(iRow, iPCIndex) = sEVTValue
+1120:               sResult(iRow, iEVTIndex) = sEVTValue
 1130:               sResult(iRow, iWPIDIndex) = sWorkPackageValue
-1140:               sResult(iRow, iTask1WPIDIndex) = sTask1Str
-1150:               sResult(iRow, iTask2WPIDIndex) = objProject.DateFormat(oTask.Start.Date, 20)
+1140:               sResult(iRow, iMilestoneIndex) = sStartMilestone
+1150:               sResult(iRow, iDateIndex) = objProject.DateFormat(oTask.Start.Date, 20)
 
 1160:               If lCONTGRPINGFld <> -1 Then
-1170:                   sResult(iRow, iNWMilestoneIndex) = sCLINStr
+1170:                   sResult(iRow, iCLINIndex) = sCLINStr
 1180:               End If
 
 1190:               If IsDate(oTask.ActualStart) Then
-1200:                   sResult(iRow, iStartIndex) = "Y"
-1210:                   sResult(iRow, iFinishIndex) = 100
+1200:                   sResult(iRow, iAchievedIndex) = "Y"
+1210:                   sResult(iRow, iPercentIndex) = 100
 1220:               Else
-1230:                   sResult(iRow, iStartIndex) = "N"
-1240:                   sResult(iRow, iFinishIndex) = 0
+1230:                   sResult(iRow, iAchievedIndex) = "N"
+1240:                   sResult(iRow, iPercentIndex) = 0
 
 1250:                   If dCAMPCValue > 0 Then
 1260:                       AddIssue(Issues, ISSUETASK, oTask.UniqueID, "Task has a CAM %C > 0 but not Actual Start date.")
@@ -863,23 +863,23 @@ ErrorHandler:
 1290:               iRow = iRow + 1
 
 1300:               sResult(iRow, iWPIDIndex) = sWorkPackageValue
-1310:               sResult(iRow, iTask1WPIDIndex) = sTask2Str
-1320:               sResult(iRow, iTask2WPIDIndex) = objProject.DateFormat(oTask.Finish.Date, 20)
+1310:               sResult(iRow, iMilestoneIndex) = sFinishMilestone
+1320:               sResult(iRow, iDateIndex) = objProject.DateFormat(oTask.Finish.Date, 20)
 
 1330:               If lCONTGRPINGFld <> -1 Then
-1340:                   sResult(iRow, iNWMilestoneIndex) = sCLINStr
+1340:                   sResult(iRow, iCLINIndex) = sCLINStr
 1350:               End If
 
 1360:               If IsDate(oTask.ActualFinish) Then
-1370:                   sResult(iRow, iStartIndex) = "Y"
-1380:                   sResult(iRow, iFinishIndex) = 100
+1370:                   sResult(iRow, iAchievedIndex) = "Y"
+1380:                   sResult(iRow, iPercentIndex) = 100
 
 1390:                   If dCAMPCValue <> 100 Then
 1400:                       AddIssue(Issues, ISSUETASK, oTask.UniqueID, "Task has an Actual Finish yet CAM %C is not 100.")
 1410:                   End If
 1420:               Else
-1430:                   sResult(iRow, iStartIndex) = "N"
-1440:                   sResult(iRow, iFinishIndex) = 0
+1430:                   sResult(iRow, iAchievedIndex) = "N"
+1440:                   sResult(iRow, iPercentIndex) = 0
 
 1450:                   If dCAMPCValue >= 100 Then
 1460:                       AddIssue(Issues, ISSUETASK, oTask.UniqueID, "Task has a CAM %C of 100 but not Actual Finish date.")
@@ -893,11 +893,11 @@ ErrorHandler:
 1530:               End If
 
 1540:               If sEVTValue = "PC" Then
-1550:                   sResult(iRow, iCLINIndex) = dCAMPCValue
+1550:                   sResult(iRow, iBCWPIndex) = dCAMPCValue
 
 1560:                   If lCONTGRPINGFld <> -1 Then
-1570:                       If InStr(sCLINStrToExport2, "[" & sCLINStr & "]") = 0 Then
-1580:                           sCLINStrToExport2 = sCLINStrToExport2 & "[" & sCLINStr & "]"
+1570:                       If InStr(sCLINStrToExportBCWP, "[" & sCLINStr & "]") = 0 Then
+1580:                           sCLINStrToExportBCWP = sCLINStrToExportBCWP & "[" & sCLINStr & "]"
 1590:                       End If
 1600:                   End If
 1610:               End If
@@ -911,28 +911,28 @@ ErrorHandler:
 1680:               iRow = iRow + 1
 
 1690:               sResult(iRow, iWPIDIndex) = sWorkPackageValue
-1700:               sResult(iRow, iTask1WPIDIndex) = lMileIDNumberValue
-1710:               sResult(iRow, iTask2WPIDIndex) = objProject.DateFormat(oTask.Finish.Date, 20)
+1700:               sResult(iRow, iMilestoneIndex) = lMileIDNumberValue
+1710:               sResult(iRow, iDateIndex) = objProject.DateFormat(oTask.Finish.Date, 20)
 
 1720:               If lCONTGRPINGFld <> -1 Then
-1730:                   sResult(iRow, iNWMilestoneIndex) = sCLINStr
+1730:                   sResult(iRow, iCLINIndex) = sCLINStr
 1740:               End If
 
 1750:               If IsDate(oTask.ActualFinish) Then
-1760:                   sResult(iRow, iStartIndex) = "Y"
-1770:                   sResult(iRow, iFinishIndex) = 100
+1760:                   sResult(iRow, iAchievedIndex) = "Y"
+1770:                   sResult(iRow, iPercentIndex) = 100
 
 1780:                   If dCAMPCValue <> 100 Then
 1790:                       AddIssue(Issues, ISSUETASK, oTask.UniqueID, "Task has an Actual Finish yet CAM %C is not 100.")
 1800:                   End If
 1810:               Else
-1820:                   sResult(iRow, iStartIndex) = "N"
+1820:                   sResult(iRow, iAchievedIndex) = "N"
 
 1830:                   If sEVTValue = "MW" Then
 1840:                       dCAMPCValue = 0
 1850:                   End If
 
-1860:                   sResult(iRow, iFinishIndex) = dCAMPCValue
+1860:                   sResult(iRow, iPercentIndex) = dCAMPCValue
 
 1870:                   If dCAMPCValue >= 100 Then
 1880:                       AddIssue(Issues, ISSUETASK, oTask.UniqueID, "Task has a CAM %C of 100 but not Actual Finish date.")
@@ -949,7 +949,7 @@ ErrorHandler:
 1980:       Dim sFileName As String
 1990:       Dim iCLINRowIndex As Integer
 2000:       Dim sCLIN As String
-2010:       Dim sCLINStr2 As String
+2010:       Dim sCLINPrefix As String
 2020:       Dim nStartIndex As Integer
 2040:       Dim sQuote As String = """"
 
@@ -973,23 +973,23 @@ ErrorHandler:
 2130:           sCLIN = Microsoft.VisualBasic.Left(sCLIN, Len(sCLIN) - 1)
 
 2140:           If lCONTGRPINGFld <> -1 Then
-2150:               sCLINStr2 = "{" & sCLIN & "} "
+2150:               sCLINPrefix = "{" & sCLIN & "} "
 2160:           Else
-2170:               sCLINStr2 = sCLIN
+2170:               sCLINPrefix = sCLIN
 2180:           End If
 
-2190:           sFileName = objProject.ActiveProject.path & "\" & sCLINStr2 & System.IO.Path.GetFileNameWithoutExtension(objProject.ActiveProject.name) & "-MST_STATUS.csv"
+2190:           sFileName = objProject.ActiveProject.path & "\" & sCLINPrefix & System.IO.Path.GetFileNameWithoutExtension(objProject.ActiveProject.name) & "-MST_STATUS.csv"
 
 2200:           For iCLINRowIndex = 1 To iRow
 2210:               StatusBar("Exporting Milestones to CSV ; Step " & CStr(iCLINRowIndex))
 
-2220:               If lCONTGRPINGFld = -1 Or sResult(iCLINRowIndex, iNWMilestoneIndex) = sCLIN Then
+2220:               If lCONTGRPINGFld = -1 Or sResult(iCLINRowIndex, iCLINIndex) = sCLIN Then
 2230:                   sText = sText & sQuote & sResult(iCLINRowIndex, iWPIDIndex) & sQuote & ","
-2240:                   sText = sText & sQuote & sResult(iCLINRowIndex, iTask1WPIDIndex) & sQuote & ","
+2240:                   sText = sText & sQuote & sResult(iCLINRowIndex, iMilestoneIndex) & sQuote & ","
 2250:                   sText = sText & ",,,,"
-2260:                   sText = sText & sQuote & sResult(iCLINRowIndex, iTask2WPIDIndex) & sQuote & ","
-2270:                   sText = sText & sQuote & sResult(iCLINRowIndex, iStartIndex) & sQuote & ","
-2280:                   sText = sText & sResult(iCLINRowIndex, iFinishIndex) & vbCrLf
+2260:                   sText = sText & sQuote & sResult(iCLINRowIndex, iDateIndex) & sQuote & ","
+2270:                   sText = sText & sQuote & sResult(iCLINRowIndex, iAchievedIndex) & sQuote & ","
+2280:                   sText = sText & sResult(iCLINRowIndex, iPercentIndex) & vbCrLf
 2290:               End If
 2300:           Next
 
@@ -1017,38 +1017,38 @@ ErrorHandler:
 
 2480:           If IsNumeric(sPer) And Len(sPer) = 6 Then
 2490:               If lCONTGRPINGFld = -1 Then
-2500:                   sCLINStrToExport2 = "[]"
+2500:                   sCLINStrToExportBCWP = "[]"
 2510:               End If
 
-2520:               Do While Len(sCLINStrToExport2) > 0
+2520:               Do While Len(sCLINStrToExportBCWP) > 0
                     ' Same peeling as the milestone loop. Only rows with column 5 set are written,
                     ' which are completion rows of PC tasks, each as "WP","period","percent" plus
                     ' a trailing comma, into "{A} <project>-BCWP_STATUS.csv". This runs only when
                     ' a PC task was seen and the typed period passes IsNumeric and is six
                     ' characters long.
                     sText = ""
-2530:                   nStartIndex = (InStr(sCLINStrToExport2, "]"))
-2540:                   sCLIN = Microsoft.VisualBasic.Left(sCLINStrToExport2, nStartIndex)
-2550:                   sCLINStrToExport2 = Replace(sCLINStrToExport2, sCLIN, "")
+2530:                   nStartIndex = (InStr(sCLINStrToExportBCWP, "]"))
+2540:                   sCLIN = Microsoft.VisualBasic.Left(sCLINStrToExportBCWP, nStartIndex)
+2550:                   sCLINStrToExportBCWP = Replace(sCLINStrToExportBCWP, sCLIN, "")
 2560:                   sCLIN = Microsoft.VisualBasic.Right(sCLIN, Len(sCLIN) - 1)
 2570:                   sCLIN = Microsoft.VisualBasic.Left(sCLIN, Len(sCLIN) - 1)
 
 2580:                   If lCONTGRPINGFld <> -1 Then
-2590:                       sCLINStr2 = "{" & sCLIN & "} "
+2590:                       sCLINPrefix = "{" & sCLIN & "} "
 2600:                   Else
-2610:                       sCLINStr2 = sCLIN
+2610:                       sCLINPrefix = sCLIN
 2620:                   End If
 
-2630:                   sFileName = objProject.ActiveProject.path & "\" & sCLINStr2 & System.IO.Path.GetFileNameWithoutExtension(objProject.ActiveProject.Name) & "-BCWP_STATUS.csv"
+2630:                   sFileName = objProject.ActiveProject.path & "\" & sCLINPrefix & System.IO.Path.GetFileNameWithoutExtension(objProject.ActiveProject.Name) & "-BCWP_STATUS.csv"
 
 2640:                   For iCLINRowIndex = 1 To iRow
 2650:                       StatusBar("Exporting BCWP to CSV ; Step " & CStr(iCLINRowIndex))
 
-2660:                       If Not IsNothing(sResult(iCLINRowIndex, iCLINIndex)) Then
-2670:                           If lCONTGRPINGFld = -1 Or sResult(iCLINRowIndex, iNWMilestoneIndex) = sCLIN Then
+2660:                       If Not IsNothing(sResult(iCLINRowIndex, iBCWPIndex)) Then
+2670:                           If lCONTGRPINGFld = -1 Or sResult(iCLINRowIndex, iCLINIndex) = sCLIN Then
 2680:                               sText = sText & sQuote & sResult(iCLINRowIndex, iWPIDIndex) & sQuote & ","
 2690:                               sText = sText & sQuote & sPer & sQuote & ","
-2700:                               sText = sText & sQuote & sResult(iCLINRowIndex, iCLINIndex) & sQuote
+2700:                               sText = sText & sQuote & sResult(iCLINRowIndex, iBCWPIndex) & sQuote
 2710:                               sText = sText & "," & vbCrLf
 2720:                           End If
 2730:                       End If
