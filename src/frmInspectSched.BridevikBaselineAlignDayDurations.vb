@@ -5,7 +5,7 @@ Partial Public Class frmInspectSched
 
 #Region "----------- Schedule Metrics Inspection -----------"
 
-#Region "Inpections which examine selected tasks"
+#Region "Inspections which examine selected tasks"
 
     ''' <summary>
     ''' Counts selected summary tasks whose baseline start or finish differs from the value the

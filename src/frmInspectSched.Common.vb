@@ -132,7 +132,7 @@ Partial Public Class frmInspectSched
         Catch Excep As NullReferenceException
             'An unhandleable null becomes possible when the user has not selected view pane when the Object Model is called
             'Use of an If statement to preempt does not work consistently for this particular condition, so we will use a try catch.
-            'Note that it is the expection we are expecting, and object is not null in other situations
+            'Note that it is the exception we are expecting, and object is not null in other situations
             iERR = 100
             ' Screen updating, alerts and controls are returned to normal even though the filter
             ' was not applied.
@@ -391,7 +391,7 @@ Partial Public Class frmInspectSched
             ' selected before filtering.
             If objProject.ActiveWindow.TopPane.View.Screen = 5 Or objProject.ActiveWindow.TopPane.View.Screen = 1 Then
                 iERR = 30
-                objProject.WindowActivate(TopPane:=True) 'Return focous to the top table
+                objProject.WindowActivate(TopPane:=True) 'Return focus to the top table
                 iERR = 40
                 objProject.SelectRow(Row:=0)
                 iERR = 50

@@ -185,7 +185,7 @@ Partial Public Class frmInspectSched
 530:                sOutlineNumber = objTask.OutlineNumber
 
 
-                    'culculate shared outline
+                    'calculate shared outline
 540:                sOutlineShared = sOutlineNumber & "/"
 
                     'create filter for current milestone

@@ -12,7 +12,7 @@ Partial Public Class frmInspectSched
 #Region "Module Variables"
 
 #End Region
-#Region "Schedule Critterion functions return Count, Denom and Score"
+#Region "Schedule Criterion functions return Count, Denom and Score"
 
 #Region "Missed Predecessors/Successors"
 
