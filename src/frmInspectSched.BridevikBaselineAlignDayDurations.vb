@@ -40,7 +40,7 @@ Partial Public Class frmInspectSched
 120:        vtskToInsp = objProject.ActiveSelection.Tasks
 130:        If Not vtskToInsp Is Nothing Then
 140:            objProject.CustomFieldSetFormula(FieldID:=objProject.FieldNameToFieldConstant(EmptyDateFLD), Formula:="[Baseline Start]")
-150:            objProject.CustomFieldPropertiesEx(FieldID:=objProject.FieldNameToFieldConstant(EmptyDateFLD), Attribute:=1, SummaryCalc:=Microsoft.Office.Interop.MSProject.PjSummaryCalc.pjCalcRollupMin, GraphicalIndicators:=False, AutomaticallyRolldownToAssn:=False)
+150:            objProject.CustomFieldPropertiesEx(FieldID:=objProject.FieldNameToFieldConstant(EmptyDateFLD), Attribute:=MSP.PjFieldAttributes.pjFieldAttributeFormula, SummaryCalc:=Microsoft.Office.Interop.MSProject.PjSummaryCalc.pjCalcRollupMin, GraphicalIndicators:=False, AutomaticallyRolldownToAssn:=False)
 160:            objProject.CalculateProject()
 170:            For Each tskCurrent In vtskToInsp
 180:                If Not tskCurrent Is Nothing Then
@@ -70,7 +70,7 @@ Partial Public Class frmInspectSched
 360:                End If
                 Next
 370:            objProject.CustomFieldSetFormula(FieldID:=objProject.FieldNameToFieldConstant(EmptyDateFLD), Formula:="[Baseline Finish]")
-380:            objProject.CustomFieldPropertiesEx(FieldID:=objProject.FieldNameToFieldConstant(EmptyDateFLD), Attribute:=1, SummaryCalc:=Microsoft.Office.Interop.MSProject.PjSummaryCalc.pjCalcRollupMax, GraphicalIndicators:=False, AutomaticallyRolldownToAssn:=False)
+380:            objProject.CustomFieldPropertiesEx(FieldID:=objProject.FieldNameToFieldConstant(EmptyDateFLD), Attribute:=MSP.PjFieldAttributes.pjFieldAttributeFormula, SummaryCalc:=Microsoft.Office.Interop.MSProject.PjSummaryCalc.pjCalcRollupMax, GraphicalIndicators:=False, AutomaticallyRolldownToAssn:=False)
 390:            objProject.CalculateProject()
 400:            lTasksCount = 0
 410:            For Each tskCurrent In vtskToInsp

@@ -85,7 +85,7 @@ Partial Public Class frmInspectSched
                                 ' FF: the predecessor finish plus lag must not fall after this
                                 ' task's finish. The first broken link tags and counts the task
                                 ' once, then skips its remaining links.
-                                Case 0 ' FF
+                                Case MSP.PjTaskLinkType.pjFinishToFinish ' FF
 380:                                If lDurToUse <> 0 Then
 390:                                    If bUseAssignmentHours = True Then
 400:                                        dDateToUse = DateAdd(Microsoft.VisualBasic.DateInterval.Minute, lDurToUse, CDate(td.From.Finish))
@@ -116,7 +116,7 @@ Partial Public Class frmInspectSched
 
                                 ' FS: the predecessor finish plus lag must not fall after this
                                 ' task's start.
-                                Case 1 'FS
+                                Case MSP.PjTaskLinkType.pjFinishToStart 'FS
 590:                                If lDurToUse <> 0 Then
 600:                                    If bUseAssignmentHours = True Then
 610:                                        dDateToUse = DateAdd(Microsoft.VisualBasic.DateInterval.Minute, lDurToUse, CDate(td.From.Finish))
@@ -147,7 +147,7 @@ Partial Public Class frmInspectSched
 
                                 ' SF: the predecessor start plus lag must not fall after this
                                 ' task's finish.
-                                Case 2 'SF
+                                Case MSP.PjTaskLinkType.pjStartToFinish 'SF
 800:                                If lDurToUse <> 0 Then
 810:                                    If bUseAssignmentHours = True Then
 820:                                        dDateToUse = DateAdd("n", lDurToUse, CDate(td.From.Start))
@@ -178,7 +178,7 @@ Partial Public Class frmInspectSched
 
                                 ' SS: the predecessor start plus lag must not fall after this
                                 ' task's start. Any other link type is left unchecked.
-                                Case 3 'SS
+                                Case MSP.PjTaskLinkType.pjStartToStart 'SS
 1010:                               If lDurToUse <> 0 Then
 1020:                                   If bUseAssignmentHours = True Then
 1030:                                       dDateToUse = DateAdd(Microsoft.VisualBasic.DateInterval.Minute, lDurToUse, CDate(td.From.Start))

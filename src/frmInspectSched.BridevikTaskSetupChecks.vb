@@ -243,8 +243,8 @@ Partial Public Class frmInspectSched
 30:         If CLng(objProject.Version) >= 14 Then
 40:             objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, Create:=True, OverwriteExisting:=True,
                     FieldName:="Task Mode", Test:="equals", Value:="Manually Scheduled", ShowInMenu:=False, ShowSummaryTasks:=False)
-50:             If objProject.Edition = 1 Then
-                    ' Here the Active criterion depends on Edition = 1 rather than bProj10Pro.
+50:             If objProject.Edition = PjEditionType.pjEditionProfessional Then
+                    ' Here the Active criterion depends on Edition = pjEditionProfessional rather than bProj10Pro.
                     objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, FieldName:="", NewFieldName:="Active",
                         Test:="equals", Value:="Yes", Operation:="And", ShowSummaryTasks:=False)
                 End If

@@ -389,7 +389,7 @@ Partial Public Class frmInspectSched
             iERR = 20
             ' For these two screen types, focus is moved to the top pane and the first row is
             ' selected before filtering.
-            If objProject.ActiveWindow.TopPane.View.Screen = 5 Or objProject.ActiveWindow.TopPane.View.Screen = 1 Then
+            If objProject.ActiveWindow.TopPane.View.Screen = MSP.PjViewScreen.pjTaskSheet Or objProject.ActiveWindow.TopPane.View.Screen = MSP.PjViewScreen.pjGantt Then
                 iERR = 30
                 objProject.WindowActivate(TopPane:=True) 'Return focus to the top table
                 iERR = 40
@@ -423,15 +423,15 @@ Partial Public Class frmInspectSched
     ''' </summary>
     Private Function GetDurationDisplay(lConstant As Long) As String
         Select Case lConstant
-            Case 3
+            Case MSP.PjFormatUnit.pjMinute
                 GetDurationDisplay = "minutes"
-            Case 5
+            Case MSP.PjFormatUnit.pjHour
                 GetDurationDisplay = "hours"
-            Case 7
+            Case MSP.PjFormatUnit.pjDay
                 GetDurationDisplay = "days"
-            Case 9
+            Case MSP.PjFormatUnit.pjWeek
                 GetDurationDisplay = "weeks"
-            Case 11
+            Case MSP.PjFormatUnit.pjMonthUnit
                 GetDurationDisplay = "months"
             Case Else
                 GetDurationDisplay = ""

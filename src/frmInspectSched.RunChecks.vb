@@ -92,7 +92,7 @@ Partial Public Class frmInspectSched
                     ' The colour of the result column is reset as well.
                     For Each lvi As ListViewItem In lvwChecks.CheckedItems
 290:
-                        If lvi.Index >= 0 And lvi.Index <= 13 Then
+                        If lvi.Index >= ALLCFG_DCMA And lvi.Index <= 13 Then
 300:
                             bDCMA = True
 310:
@@ -178,7 +178,7 @@ Partial Public Class frmInspectSched
                     Case "ALL"
 590:
                         Select Case lvi.Index
-                            Case 0 To 13
+                            Case ALLCFG_DCMA To 13
 
 600:
                                 ' Routine must name a method of this form that takes the
