@@ -361,7 +361,7 @@ Partial Public Class frmInspectSched
                                     proc = 630
                                     ' With no date set, the text must equal the value's string
                                     ' form.
-                                    If CStr(tSk.BaselineStartText) <> CStr(tSk.BaselineStart) Then
+                                    If tSk.BaselineStartText <> CStr(tSk.BaselineStart) Then
                                         proc = 640
                                         lngBadTaskCount = lngBadTaskCount + 1
                                         proc = 650
@@ -386,7 +386,7 @@ Partial Public Class frmInspectSched
                                     proc = 750
                                 Else
                                     proc = 760
-                                    If CStr(tSk.BaselineFinishText) <> CStr(tSk.BaselineFinish) Then
+                                    If tSk.BaselineFinishText <> CStr(tSk.BaselineFinish) Then
                                         proc = 770
                                         lngBadTaskCount = lngBadTaskCount + 1
                                         proc = 780

@@ -122,7 +122,7 @@ Partial Public Class frmInspectSched
         Try
             iERR = 60
             'Search for the flag inserted into the Tag field
-            objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, Create:=True, OverwriteExisting:=True, FieldName:=TagFLD, Test:="contains", Value:=sField & CStr(sKey) & sField, ShowInMenu:=False, ShowSummaryTasks:=False)
+            objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, Create:=True, OverwriteExisting:=True, FieldName:=TagFLD, Test:="contains", Value:=sField & sKey & sField, ShowInMenu:=False, ShowSummaryTasks:=False)
             iERR = 70
             'Apply the filter for the selected ListView check
             SafeFilter(FILTERNAME)
