@@ -22,9 +22,9 @@ Partial Public Class frmInspectSched
         ' This is a pipe-delimited list of the UniqueIDs tagged in the start pass, each between
         ' pipes ("|112|"). The finish pass skips any ID it finds here, so it does not count a task
         ' a second time.
-        Dim sListftdPreviously As String
+        Dim sListTaggedPreviously As String
 30:     lReturn = 0
-40:     sListftdPreviously = "|"
+40:     sListTaggedPreviously = "|"
 50:     Dim lTasksCount As Long
         ' The status text is captured once so that each progress update appends to the original
         ' message instead of piling up. Updates happen every 50 tasks. For example, task 100 of
@@ -53,7 +53,7 @@ Partial Public Class frmInspectSched
                             ' watch Short date versus Long date formats.  Need to match to compare
 250:                        If objProject.DateFormat(tskCurrent.BaselineStart, objProject.DefaultDateFormat) <> objProject.DateFormat(tskCurrent.GetField(CType(objProject.FieldNameToFieldConstant(EmptyDateFLD), MSP.PjField)), objProject.DefaultDateFormat) Then
 260:                            lReturn = lReturn + 1
-270:                            sListftdPreviously = sListftdPreviously & tskCurrent.UniqueID & "|"
+270:                            sListTaggedPreviously = sListTaggedPreviously & tskCurrent.UniqueID & "|"
 280:                            Me.InsertCurrentTag(sKey, Nothing, tskCurrent)
 290:                        End If
 300:                    Else
@@ -63,7 +63,7 @@ Partial Public Class frmInspectSched
                             ' counts as a mismatch.
                             If CStr(tskCurrent.BaselineStart) <> tskCurrent.GetField(CType(objProject.FieldNameToFieldConstant(EmptyDateFLD), MSP.PjField)) Then
 310:                            lReturn = lReturn + 1
-320:                            sListftdPreviously = sListftdPreviously & tskCurrent.UniqueID & "|"
+320:                            sListTaggedPreviously = sListTaggedPreviously & tskCurrent.UniqueID & "|"
 330:                            Me.InsertCurrentTag(sKey, Nothing, tskCurrent)
 340:                        End If
 350:                    End If
@@ -83,14 +83,14 @@ Partial Public Class frmInspectSched
 480:                    If IsDate(tskCurrent.BaselineFinish) And IsDate(tskCurrent.GetField(CType(objProject.FieldNameToFieldConstant(EmptyDateFLD), MSP.PjField))) Then
                             ' watch Short date versus Long date formats.  Need to match to compare
 490:                        If objProject.DateFormat(tskCurrent.BaselineFinish, objProject.DefaultDateFormat) <> objProject.DateFormat(tskCurrent.GetField(CType(objProject.FieldNameToFieldConstant(EmptyDateFLD), MSP.PjField)), objProject.DefaultDateFormat) Then
-500:                            If InStr(sListftdPreviously, "|" & tskCurrent.UniqueID & "|") = 0 Then
+500:                            If InStr(sListTaggedPreviously, "|" & tskCurrent.UniqueID & "|") = 0 Then
 510:                                lReturn = lReturn + 1
 520:                                Me.InsertCurrentTag(sKey, Nothing, tskCurrent)
 530:                            End If
 540:                        End If
 550:                    Else
 560:                        If CStr(tskCurrent.BaselineFinish) <> tskCurrent.GetField(CType(objProject.FieldNameToFieldConstant(EmptyDateFLD), MSP.PjField)) Then
-570:                            If InStr(sListftdPreviously, "|" & tskCurrent.UniqueID & "|") = 0 Then
+570:                            If InStr(sListTaggedPreviously, "|" & tskCurrent.UniqueID & "|") = 0 Then
 580:                                lReturn = lReturn + 1
 590:                                Me.InsertCurrentTag(sKey, Nothing, tskCurrent)
 600:                            End If
