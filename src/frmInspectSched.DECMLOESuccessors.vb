@@ -15,11 +15,11 @@ Partial Public Class frmInspectSched
         Dim iErl As Integer = 10
 
         Dim result As DCMACheck = Nothing
-        Dim count As Double = 0.0
+        Dim dDenom As Double = 0.0
         iErl = 20
-        Dim total As Double = 0.0
+        Dim dCount As Double = 0.0
         iErl = 30
-        Dim violations As MSProject.Tasks = Nothing 'list of filtered tasks
+        Dim oLOETasks As MSProject.Tasks = Nothing 'list of filtered tasks
         iErl = 40
         Dim suctasks As MSProject.Tasks = Nothing 'successor tasks
         iErl = 50
@@ -27,9 +27,9 @@ Partial Public Class frmInspectSched
         iErl = 60
         Dim oSuc As MSProject.Task = Nothing 'successor task
         iErl = 70
-        Dim fieldValue As Double = 0.0
+        Dim dExempt As Double = 0.0
         iErl = 80
-        Dim LOEFldConst As Long = 0
+        Dim lGoal As Long = 0
         iErl = 90
         Dim fldVal As String = ""
         iErl = 100
@@ -68,20 +68,20 @@ Partial Public Class frmInspectSched
             objProject.SelectSheet()
 
             iErl = 210
-            violations = objProject.ActiveSelection.Tasks
+            oLOETasks = objProject.ActiveSelection.Tasks
             iErl = 220
-            If Not violations Is Nothing Then
+            If Not oLOETasks Is Nothing Then
                 iErl = 230
                 ' The count is taken before the Successors criterion is added. The denominator
-                ' therefore includes LOE tasks with no successors, while total counts only those
+                ' therefore includes LOE tasks with no successors, while dCount counts only those
                 ' that have one.
-                count = violations.Count
+                dDenom = oLOETasks.Count
                 iErl = 240
             Else
                 iErl = 250
                 ' When no task passes the filter, the denominator falls back to 1 so the division
                 ' below stays finite.
-                count = 1.0
+                dDenom = 1.0
                 iErl = 260
             End If
 
@@ -96,13 +96,13 @@ Partial Public Class frmInspectSched
             objProject.SelectSheet()
 
             iErl = 300
-            violations = objProject.ActiveSelection.Tasks
+            oLOETasks = objProject.ActiveSelection.Tasks
 
             iErl = 310
-            If Not violations Is Nothing Then
+            If Not oLOETasks Is Nothing Then
                 iErl = 320
                 'loop over tasks and see if any of their successors are not LOE tasks
-                For Each oTask In violations
+                For Each oTask In oLOETasks
                     iErl = 330
 
                     suctasks = oTask.SuccessorTasks
@@ -118,7 +118,7 @@ Partial Public Class frmInspectSched
                             ' Successors that are themselves LOE never count as violations.
                             If fldVal <> "LOE" Then
                                 iErl = 380
-                                total += 1.0
+                                dCount += 1.0
                                 iErl = 390
                                 InsertCurrentTag(sKey, , oTask)
                                 iErl = 400
@@ -143,7 +143,7 @@ Partial Public Class frmInspectSched
                 ' not contain" criterion used above.
                 objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, Create:=True, OverwriteExisting:=True, FieldName:=EVTFLD, Test:="equals", Value:="LOE", ShowSummaryTasks:=False)
                 iErl = 480
-                ' This pass selects only exempt LOE tasks. It tallies their offences in fieldValue,
+                ' This pass selects only exempt LOE tasks. It tallies their offences in dExempt,
                 ' which becomes the Exempt count, and does not tag them.
                 objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, FieldName:="", NewFieldName:=ExemptFLD, Test:="contains", Value:=sExemptCode, Operation:="And", ShowSummaryTasks:=False)
 
@@ -157,13 +157,13 @@ Partial Public Class frmInspectSched
                 objProject.SelectSheet()
 
                 iErl = 520
-                violations = objProject.ActiveSelection.Tasks
+                oLOETasks = objProject.ActiveSelection.Tasks
 
                 iErl = 530
-                If Not violations Is Nothing Then
+                If Not oLOETasks Is Nothing Then
                     iErl = 540
                     'loop over tasks and see if any of their successors are not LOE tasks
-                    For Each oTask In violations
+                    For Each oTask In oLOETasks
                         iErl = 550
 
                         suctasks = oTask.SuccessorTasks
@@ -178,7 +178,7 @@ Partial Public Class frmInspectSched
                                 iErl = 590
                                 If fldVal <> "LOE" Then
                                     iErl = 600
-                                    fieldValue += 1
+                                    dExempt += 1
                                     iErl = 610
                                     Exit For
                                 End If
@@ -190,7 +190,7 @@ Partial Public Class frmInspectSched
                     Next
                     iErl = 660
                 End If
-                result.Exempt = fieldValue
+                result.Exempt = dExempt
                 iErl = 670
             End If
 
@@ -198,17 +198,17 @@ Partial Public Class frmInspectSched
 
             iErl = 680
 
-            result.Count = total
+            result.Count = dCount
             iErl = 690
-            result.Denom = count
+            result.Denom = dDenom
             iErl = 700
-            ' LOEFldConst is never reassigned, so Goal always reads "  = 0" and Score is True only
+            ' lGoal is never reassigned, so Goal always reads "  = 0" and Score is True only
             ' when no offender was found.
-            result.Percentage = ((total) / (count)) * 100.0
+            result.Percentage = ((dCount) / (dDenom)) * 100.0
             iErl = 710
-            result.Goal = "  = " & LOEFldConst
+            result.Goal = "  = " & lGoal
             iErl = 720
-            result.Score = result.Percentage = LOEFldConst
+            result.Score = result.Percentage = lGoal
             iErl = 730
 
         Catch ex As Exception
