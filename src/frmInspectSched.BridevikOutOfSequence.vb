@@ -16,13 +16,13 @@ Partial Public Class frmInspectSched
 50:     Dim sTaskCalName As String
 60:     Dim dDateToUse As Date
         Dim lDurToUse As Long
-        Dim bUseAssignmentHours As Boolean
+        Dim bElapsedLag As Boolean
         Dim returnVal As Long
         ' This is stored in the exception's Data along with the label reported by Err.Erl.
         Const ThisProc = "check_BRIDEVIK_OutOfSeq"
 70:     iOutofSeqCount = 0
 80:
-90:     bUseAssignmentHours = False
+90:     bElapsedLag = False
 100:    sTaskCalName = ""
 110:    dDateToUse = #1/1/1900#
 120:    lDurToUse = 0
@@ -38,9 +38,9 @@ Partial Public Class frmInspectSched
             End If
 170:        SafeFilter(FILTERNAME)
 180:        objProject.SelectSheet()
-190:        Dim tskPredsAndSuccs As MSP.Tasks = objProject.ActiveSelection.Tasks
-200:        If Not tskPredsAndSuccs Is Nothing Then
-210:            For Each Task In tskPredsAndSuccs
+190:        Dim tskSel As MSP.Tasks = objProject.ActiveSelection.Tasks
+200:        If Not tskSel Is Nothing Then
+210:            For Each Task In tskSel
 220:                If Task Is Nothing OrElse Not CObj(Task).active Then ' if task is not active
                         ' Blank rows come back as Nothing. Active is read late-bound, and inactive
                         ' tasks are skipped here even when the filter has no Active condition.
@@ -52,7 +52,7 @@ Partial Public Class frmInspectSched
                     ' during long scans. The percentage divides by every selected task, including
                     ' the skipped ones.
                     If iHitCount Mod 50 = 0 Then
-250:                    StatusBar(sCurrentStatus & " ... " & CStr(Math.Round(iHitCount / tskPredsAndSuccs.Count * 100, 0)) & "% Complete")
+250:                    StatusBar(sCurrentStatus & " ... " & CStr(Math.Round(iHitCount / tskSel.Count * 100, 0)) & "% Complete")
 260:                    System.Windows.Forms.Application.DoEvents()
 270:
                     End If
@@ -69,14 +69,14 @@ Partial Public Class frmInspectSched
                                 ' branches set the flag, so no value carries over from the
                                 ' previous link.
                                 Case MSP.PjFormatUnit.pjElapsedDay, MSP.PjFormatUnit.pjElapsedHour, MSP.PjFormatUnit.pjElapsedMinute, MSP.PjFormatUnit.pjElapsedMonth, MSP.PjFormatUnit.pjElapsedWeek, MSP.PjFormatUnit.pjElapsedDayEstimated, MSP.PjFormatUnit.pjElapsedHourEstimated, MSP.PjFormatUnit.pjElapsedMinuteEstimated, MSP.PjFormatUnit.pjElapsedMonthEstimated, MSP.PjFormatUnit.pjElapsedWeekEstimated
-320:                                bUseAssignmentHours = True
+320:                                bElapsedLag = True
 330:
                                 ' Working-time lags are measured on the predecessor's calendar,
                                 ' falling back to the project calendar when it has none. A
                                 ' negative lag (lead) goes through DateSubtract with its absolute
                                 ' value.
                                 Case Else
-340:                                bUseAssignmentHours = False
+340:                                bElapsedLag = False
 350:
                             End Select
 
@@ -87,7 +87,7 @@ Partial Public Class frmInspectSched
                                 ' once, then skips its remaining links.
                                 Case MSP.PjTaskLinkType.pjFinishToFinish ' FF
 380:                                If lDurToUse <> 0 Then
-390:                                    If bUseAssignmentHours = True Then
+390:                                    If bElapsedLag = True Then
 400:                                        dDateToUse = DateAdd(Microsoft.VisualBasic.DateInterval.Minute, lDurToUse, CDate(td.From.Finish))
 410:
                                         Else
@@ -118,7 +118,7 @@ Partial Public Class frmInspectSched
                                 ' task's start.
                                 Case MSP.PjTaskLinkType.pjFinishToStart 'FS
 590:                                If lDurToUse <> 0 Then
-600:                                    If bUseAssignmentHours = True Then
+600:                                    If bElapsedLag = True Then
 610:                                        dDateToUse = DateAdd(Microsoft.VisualBasic.DateInterval.Minute, lDurToUse, CDate(td.From.Finish))
 620:
                                         Else
@@ -149,7 +149,7 @@ Partial Public Class frmInspectSched
                                 ' task's finish.
                                 Case MSP.PjTaskLinkType.pjStartToFinish 'SF
 800:                                If lDurToUse <> 0 Then
-810:                                    If bUseAssignmentHours = True Then
+810:                                    If bElapsedLag = True Then
 820:                                        dDateToUse = DateAdd("n", lDurToUse, CDate(td.From.Start))
 830:
                                         Else
@@ -180,7 +180,7 @@ Partial Public Class frmInspectSched
                                 ' task's start. Any other link type is left unchecked.
                                 Case MSP.PjTaskLinkType.pjStartToStart 'SS
 1010:                               If lDurToUse <> 0 Then
-1020:                                   If bUseAssignmentHours = True Then
+1020:                                   If bElapsedLag = True Then
 1030:                                       dDateToUse = DateAdd(Microsoft.VisualBasic.DateInterval.Minute, lDurToUse, CDate(td.From.Start))
 1040:
                                         Else

@@ -35,13 +35,13 @@ Partial Public Class frmInspectSched
 30:     Dim newDate As Date
 40:     Dim sOldStatus As String
 50:     Dim tsks As MSP.Tasks
-60:     Dim LagType As Integer
+60:     Dim iLinkType As Integer
 70:     Dim lngCount As Long = 0
 80:     Dim lngExempt As Long = 0
 120:    Dim lngInvalid As Long = 0
 130:    Dim lngTaskRP As Long = 0
-140:    Dim IsSuccessor As Boolean = False
-150:    Dim lngTotalLagInHours As Long = 0
+140:    Dim bElapsedLag As Boolean = False
+150:    Dim lngLagInMinutes As Long = 0
 170:    Dim sCalName As String = ""
 
 180:    Try
@@ -75,15 +75,15 @@ Partial Public Class frmInspectSched
                         ' TaskDependencies holds links in both directions. Links whose From is
                         ' this task are its successor links and are skipped. Predecessors with an
                         ' ActualFinish are done and cannot push the task, so only unfinished ones
-                        ' are tested. Note that LagType below holds the link Type, while .LagType
+                        ' are tested. Note that iLinkType below holds the link Type, while .LagType
                         ' is the lag's format unit.
                         With Pred_Link
 340:                        If Not IsDate(.From.ActualFinish) Then
 350:                            If Not .From.ID = objTask.ID Then ' Not a successor link
-360:                                LagType = .Type
+360:                                iLinkType = .Type
 370:                                Select Case .LagType
                                         ' Elapsed lag units, including the estimated variants, set
-                                        ' IsSuccessor True. That routes the lag through plain VB
+                                        ' bElapsedLag True. That routes the lag through plain VB
                                         ' DateAdd in minutes of calendar time, with
                                         ' no working calendar applied. Every other unit goes
                                         ' through Project's calendar-aware DateAdd or
@@ -101,12 +101,12 @@ Partial Public Class frmInspectSched
                                              MSP.PjFormatUnit.pjElapsedMinutesEstimated, _
                                              MSP.PjFormatUnit.pjElapsedMonthsEstimated, _
                                              MSP.PjFormatUnit.pjElapsedWeeksEstimated
-380:                                        IsSuccessor = True
+380:                                        bElapsedLag = True
 390:                                    Case Else
-400:                                        IsSuccessor = False
+400:                                        bElapsedLag = False
 410:                                End Select
-420:                                lngTotalLagInHours = .Lag
-430:                                Select Case LagType
+420:                                lngLagInMinutes = .Lag
+430:                                Select Case iLinkType
                                         ' Each link type compares a different pair of dates. FF
                                         ' compares predecessor Finish plus lag with task Finish.
                                         ' FS compares predecessor Finish plus lag with task Start.
@@ -119,22 +119,22 @@ Partial Public Class frmInspectSched
                                         ' keeps lngCount at one per task. Link types outside these
                                         ' four cases are never flagged.
                                         Case MSP.PjTaskLinkType.pjFinishToFinish
-440:                                        If lngTotalLagInHours Then
-450:                                            If IsSuccessor Then
+440:                                        If lngLagInMinutes Then
+450:                                            If bElapsedLag Then
 460:                                                newDate = DateAdd(DateInterval.Minute, _
-                                                                             lngTotalLagInHours, _
+                                                                             lngLagInMinutes, _
                                                                              CDate(.From.Finish))
 470:                                            Else
                                                     ' Get the calendar of the predecessor
 480:                                                sCalName = .From.Calendar
 490:                                                If sCalName = "None" Then sCalName = objProject.ActiveProject.Calendar.Name
 
-500:                                                If lngTotalLagInHours > 0 Then
+500:                                                If lngLagInMinutes > 0 Then
                                                         'Adjust date based on active schedule calendar
                                                         ' LAG IS IN MINUTES, NOT HOURS!!!!
-510:                                                    newDate = objProject.DateAdd(CDate(.From.Finish), lngTotalLagInHours, objProject.ActiveProject.BaseCalendars(sCalName))
+510:                                                    newDate = objProject.DateAdd(CDate(.From.Finish), lngLagInMinutes, objProject.ActiveProject.BaseCalendars(sCalName))
 520:                                                Else
-530:                                                    newDate = objProject.DateSubtract(CDate(.From.Finish), Math.Abs(lngTotalLagInHours), objProject.ActiveProject.BaseCalendars(sCalName))
+530:                                                    newDate = objProject.DateSubtract(CDate(.From.Finish), Math.Abs(lngLagInMinutes), objProject.ActiveProject.BaseCalendars(sCalName))
 540:                                                End If
 
 550:                                            End If
@@ -148,21 +148,21 @@ Partial Public Class frmInspectSched
 620:                                            Exit For
 630:                                        End If
 640:                                    Case MSP.PjTaskLinkType.pjFinishToStart
-650:                                        If lngTotalLagInHours Then
-660:                                            If IsSuccessor Then
+650:                                        If lngLagInMinutes Then
+660:                                            If bElapsedLag Then
 670:                                                newDate = DateAdd(DateInterval.Minute, _
-                                                                             lngTotalLagInHours, _
+                                                                             lngLagInMinutes, _
                                                                              CDate(.From.Finish))
 680:                                            Else
                                                     ' Get the calendar of the predecessor
 690:                                                sCalName = .From.Calendar
 700:                                                If sCalName = "None" Then sCalName = objProject.ActiveProject.Calendar.Name
 
-710:                                                If lngTotalLagInHours > 0 Then
+710:                                                If lngLagInMinutes > 0 Then
                                                         'Adjust date based on active schedule calendar
-720:                                                    newDate = objProject.DateAdd(CDate(.From.Finish), lngTotalLagInHours, objProject.ActiveProject.BaseCalendars(sCalName))
+720:                                                    newDate = objProject.DateAdd(CDate(.From.Finish), lngLagInMinutes, objProject.ActiveProject.BaseCalendars(sCalName))
 730:                                                Else
-740:                                                    newDate = objProject.DateSubtract(CDate(.From.Finish), Math.Abs(lngTotalLagInHours), objProject.ActiveProject.BaseCalendars(sCalName))
+740:                                                    newDate = objProject.DateSubtract(CDate(.From.Finish), Math.Abs(lngLagInMinutes), objProject.ActiveProject.BaseCalendars(sCalName))
 750:                                                End If
 
 760:                                            End If
@@ -176,21 +176,21 @@ Partial Public Class frmInspectSched
 830:                                            Exit For
 840:                                        End If
 850:                                    Case MSP.PjTaskLinkType.pjStartToFinish
-860:                                        If lngTotalLagInHours Then
-870:                                            If IsSuccessor Then
+860:                                        If lngLagInMinutes Then
+870:                                            If bElapsedLag Then
 880:                                                newDate = DateAdd("n", _
-                                                                             lngTotalLagInHours, _
+                                                                             lngLagInMinutes, _
                                                                              CDate(.From.Start))
 890:                                            Else
                                                     ' Get the calendar of the predecessor
 900:                                                sCalName = .From.Calendar
 910:                                                If sCalName = "None" Then sCalName = objProject.ActiveProject.Calendar.Name
 
-920:                                                If lngTotalLagInHours > 0 Then
+920:                                                If lngLagInMinutes > 0 Then
                                                         'Adjust date based on active schedule calendar
-930:                                                    newDate = objProject.DateAdd(CDate(.From.Start), lngTotalLagInHours, objProject.ActiveProject.BaseCalendars(sCalName))
+930:                                                    newDate = objProject.DateAdd(CDate(.From.Start), lngLagInMinutes, objProject.ActiveProject.BaseCalendars(sCalName))
 940:                                                Else
-950:                                                    newDate = objProject.DateSubtract(CDate(.From.Start), Math.Abs(lngTotalLagInHours), objProject.ActiveProject.BaseCalendars(sCalName))
+950:                                                    newDate = objProject.DateSubtract(CDate(.From.Start), Math.Abs(lngLagInMinutes), objProject.ActiveProject.BaseCalendars(sCalName))
 960:                                                End If
 
 970:                                            End If
@@ -204,21 +204,21 @@ Partial Public Class frmInspectSched
 1040:                                           Exit For
 1050:                                       End If
 1060:                                   Case MSP.PjTaskLinkType.pjStartToStart
-1070:                                       If lngTotalLagInHours Then
-1080:                                           If IsSuccessor Then
+1070:                                       If lngLagInMinutes Then
+1080:                                           If bElapsedLag Then
 1090:                                               newDate = DateAdd(DateInterval.Minute, _
-                                                                             lngTotalLagInHours, _
+                                                                             lngLagInMinutes, _
                                                                              CDate(.From.Start))
 1100:                                           Else
                                                     ' Get the calendar of the predecessor
 1110:                                               sCalName = .From.Calendar
 1120:                                               If sCalName = "None" Then sCalName = objProject.ActiveProject.Calendar.Name
 
-1130:                                               If lngTotalLagInHours > 0 Then
+1130:                                               If lngLagInMinutes > 0 Then
                                                         'Adjust date based on active schedule calendar
-1140:                                                   newDate = objProject.DateAdd(CDate(.From.Start), lngTotalLagInHours, objProject.ActiveProject.BaseCalendars(sCalName))
+1140:                                                   newDate = objProject.DateAdd(CDate(.From.Start), lngLagInMinutes, objProject.ActiveProject.BaseCalendars(sCalName))
 1150:                                               Else
-1160:                                                   newDate = objProject.DateSubtract(CDate(.From.Start), Math.Abs(lngTotalLagInHours), objProject.ActiveProject.BaseCalendars(sCalName))
+1160:                                                   newDate = objProject.DateSubtract(CDate(.From.Start), Math.Abs(lngLagInMinutes), objProject.ActiveProject.BaseCalendars(sCalName))
 1170:                                               End If
 
 1180:                                           End If
