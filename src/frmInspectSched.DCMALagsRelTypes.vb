@@ -7,13 +7,13 @@ Partial Public Class frmInspectSched
 
     Public Function check_DCMA_Lags(sKey As String, Optional sExemptCode As String = "") As DCMACheck
         ' Count Tasks With Lag
-        Dim gwp_Load1 As Double = 0
-        Dim gwp_Lag1 As Double = 0
+        Dim dLinks As Double = 0
+        Dim dLags As Double = 0
         Dim targ_lag As Long = 5
 
         Dim iCurrCompleted As Long = 0, iCurrTotal As Long = 0
         Dim aryDep() As Object = Nothing, i As Integer
-        Dim tskCompl_Sel As Tasks = Nothing, tskC As Task
+        Dim tskSel As Tasks = Nothing, tskC As Task
 
         Try
             check_DCMA_Lags.Exempt = 0
@@ -35,16 +35,16 @@ Partial Public Class frmInspectSched
             SafeFilter(FILTERNAME)
 
             objProject.SelectSheet()
-            tskCompl_Sel = objProject.ActiveSelection.Tasks
+            tskSel = objProject.ActiveSelection.Tasks
             'tasks with predecessor
 
-            If Not tskCompl_Sel Is Nothing Then
-                For Each tskItem In tskCompl_Sel
+            If Not tskSel Is Nothing Then
+                For Each tskItem In tskSel
                     If Not tskItem Is Nothing Then
                         aryDep = Split(tskItem.Predecessors, ",")
                         ' Each comma-separated entry in Predecessors is one link. For example,
                         ' "3,5FS+2d" counts as 2.
-                        gwp_Load1 = gwp_Load1 + UBound(aryDep) + 1
+                        dLinks = dLinks + UBound(aryDep) + 1
                     End If
                 Next
             End If
@@ -69,13 +69,13 @@ Partial Public Class frmInspectSched
 
 
             objProject.SelectSheet()
-            tskCompl_Sel = objProject.ActiveSelection.Tasks
+            tskSel = objProject.ActiveSelection.Tasks
             'tasks with predecessor
-            If Not tskCompl_Sel Is Nothing Then
+            If Not tskSel Is Nothing Then
                 ' Every task in the lag selection is tagged before its links are counted.
-                Call InsertCurrentTag(sKey, tskCompl_Sel, Nothing)
+                Call InsertCurrentTag(sKey, tskSel, Nothing)
 
-                For Each tskItem In tskCompl_Sel
+                For Each tskItem In tskSel
                     If tskItem Is Nothing Then
                         Continue For
 
@@ -88,13 +88,13 @@ Partial Public Class frmInspectSched
                         ' Lags are counted per link, not per task. An entry written with "-" (a
                         ' lead) is not counted.
                         If InStr(aryDep(i), "+") > 0 Then
-                            gwp_Lag1 = gwp_Lag1 + 1
+                            dLags = dLags + 1
                         End If
 
                     Next
                 Next
             Else
-                gwp_Lag1 = 0
+                dLags = 0
             End If
 
 
@@ -111,11 +111,11 @@ Partial Public Class frmInspectSched
                 SafeFilter(FILTERNAME)
 
                 objProject.SelectSheet()
-                tskCompl_Sel = objProject.ActiveSelection.Tasks
+                tskSel = objProject.ActiveSelection.Tasks
                 'tasks with predecessor
-                If Not tskCompl_Sel Is Nothing Then
+                If Not tskSel Is Nothing Then
 
-                    For Each tskItem In tskCompl_Sel
+                    For Each tskItem In tskSel
                         If tskItem Is Nothing Then
                             Continue For
 
@@ -135,15 +135,15 @@ Partial Public Class frmInspectSched
                 End If
 
             End If
-            check_DCMA_Lags.Count = gwp_Lag1
+            check_DCMA_Lags.Count = dLags
 
-            check_DCMA_Lags.Denom = gwp_Load1
+            check_DCMA_Lags.Denom = dLinks
 
             ' With no links the percentage is left unassigned instead of dividing by zero.
-            If gwp_Load1 <> 0 Then
+            If dLinks <> 0 Then
                 ' For example, 2 lag links out of 40 gives 5 percent, which still passes the "<=
                 ' 5" goal.
-                check_DCMA_Lags.Percentage = gwp_Lag1 / gwp_Load1 * 100
+                check_DCMA_Lags.Percentage = dLags / dLinks * 100
             End If
 
 
@@ -166,9 +166,9 @@ Partial Public Class frmInspectSched
     End Function
 
     Public Function check_DCMA_FSRels(sKey As String, Optional sExemptCode As String = "") As DCMACheck
-        Dim tskCompl_Sel As Tasks = Nothing, tskC As Task = Nothing, tskTDC As TaskDependency = Nothing
+        Dim tskSel As Tasks = Nothing, tskC As Task = Nothing, tskTDC As TaskDependency = Nothing
 
-        Dim dRelSum As Double = 0, dDNSum As Double = 0
+        Dim dRelSum As Double = 0, dFSSum As Double = 0
 
 
         Dim targ_nofs As Long = 90
@@ -192,14 +192,14 @@ Partial Public Class frmInspectSched
             SafeFilter(FILTERNAME)
 
             objProject.SelectSheet()
-            tskCompl_Sel = objProject.ActiveSelection.Tasks
+            tskSel = objProject.ActiveSelection.Tasks
             'tasks with predecessor
-            If Not tskCompl_Sel Is Nothing Then
+            If Not tskSel Is Nothing Then
 
                 ' The current status text is kept as a prefix for the progress messages.
                 sMsg = Me.tsslStatus.Text
 
-                For Each tskC In tskCompl_Sel
+                For Each tskC In tskSel
                     If tskC Is Nothing Then
                         Continue For
                     End If
@@ -210,7 +210,7 @@ Partial Public Class frmInspectSched
                     ' Progress is shown every 50 tasks, and DoEvents keeps the form repainting
                     ' during long loops.
                     If lNAF Mod 50 = 0 Then
-                        Call StatusBar(sMsg & " ... " & CStr(Math.Round((lNAF / tskCompl_Sel.Count * 100), 0)) & "% Complete")
+                        Call StatusBar(sMsg & " ... " & CStr(Math.Round((lNAF / tskSel.Count * 100), 0)) & "% Complete")
                         System.Windows.Forms.Application.DoEvents()
                     End If
 
@@ -237,7 +237,7 @@ Partial Public Class frmInspectSched
                             End If
                             ' Only FS links on non-exempt tasks reach this count, so it is the
                             ' numerator of the FS share.
-                            dDNSum += 1
+                            dFSSum += 1
                         Else
                             'stop bad task set
                             If bGoodTask Then
@@ -273,10 +273,10 @@ LabelCont:
 
             ' Count is the number of non-FS links. For example, 90 FS out of 100 links gives Count
             ' 10 and 90 percent, which meets the goal.
-            check_DCMA_FSRels.Count = dRelSum - dDNSum
+            check_DCMA_FSRels.Count = dRelSum - dFSSum
             check_DCMA_FSRels.Denom = dRelSum
             ' With no links there is no non-FS link, so the share is taken as 100 instead of dividing by zero.
-            check_DCMA_FSRels.Percentage = If(dRelSum <> 0, dDNSum / dRelSum * 100, 100)
+            check_DCMA_FSRels.Percentage = If(dRelSum <> 0, dFSSum / dRelSum * 100, 100)
 
             check_DCMA_FSRels.Goal = " >= " & CStr(targ_nofs)
 
