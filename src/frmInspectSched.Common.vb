@@ -56,9 +56,9 @@ Partial Public Class frmInspectSched
         Dim iERR As Integer = 10
 
         Dim oTask As MSP.Task
-        Dim sField As String
+        Dim sDelim As String
         iERR = 20
-        sField = ","
+        sDelim = ","
         iERR = 30
 
         Try
@@ -76,7 +76,7 @@ Partial Public Class frmInspectSched
                         ' can hold several keys. Example: a blank field tagged with 5 then 7 reads
                         ' ",5,,7,". The filter test ",7," then matches only key 7, and key 1 never
                         ' matches ",12,".
-                        oTask.SetField(objProject.FieldNameToFieldConstant(TagFLD), oTask.GetField(objProject.FieldNameToFieldConstant(TagFLD)) & sField & sKey & sField)
+                        oTask.SetField(objProject.FieldNameToFieldConstant(TagFLD), oTask.GetField(objProject.FieldNameToFieldConstant(TagFLD)) & sDelim & sKey & sDelim)
                     End If
                 Next
                 iERR = 80
@@ -84,7 +84,7 @@ Partial Public Class frmInspectSched
                 iERR = 100
                 If Not IsNothing(oTasktoTag) Then
                     iERR = 110
-                    oTasktoTag.SetField(objProject.FieldNameToFieldConstant(TagFLD), oTasktoTag.GetField(objProject.FieldNameToFieldConstant(TagFLD)) & sField & sKey & sField)
+                    oTasktoTag.SetField(objProject.FieldNameToFieldConstant(TagFLD), oTasktoTag.GetField(objProject.FieldNameToFieldConstant(TagFLD)) & sDelim & sKey & sDelim)
                     iERR = 120
                 Else
                     iERR = 140
@@ -108,8 +108,8 @@ Partial Public Class frmInspectSched
 
     Private Sub ViewCheckResult(ByVal sKey As String)
         Dim iERR As Integer = 10
-        Dim sField As String
-        sField = ","
+        Dim sDelim As String
+        sDelim = ","
 
         iERR = 20
         ' With no tag field loaded there is nothing to filter on, so the view is left unchanged.
@@ -122,7 +122,7 @@ Partial Public Class frmInspectSched
         Try
             iERR = 60
             'Search for the flag inserted into the Tag field
-            objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, Create:=True, OverwriteExisting:=True, FieldName:=TagFLD, Test:="contains", Value:=sField & sKey & sField, ShowInMenu:=False, ShowSummaryTasks:=False)
+            objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, Create:=True, OverwriteExisting:=True, FieldName:=TagFLD, Test:="contains", Value:=sDelim & sKey & sDelim, ShowInMenu:=False, ShowSummaryTasks:=False)
             iERR = 70
             'Apply the filter for the selected ListView check
             SafeFilter(FILTERNAME)
