@@ -29,7 +29,7 @@ Partial Public Class frmInspectSched
     Public Function check_DECM_MissBslDates(sKey As String, Optional sExemptCode As String = "") As DCMACheck
 10:     Dim oFltTasks As Tasks = Nothing
         Dim dcmaCheck As New DCMACheck
-20:     Dim nThreshold As Double = 0
+20:     Dim nMissing As Double = 0
 30:     Dim nGoal As Long = 5
 40:     Dim nTotTasks As Double = 0
 
@@ -65,7 +65,7 @@ Partial Public Class frmInspectSched
 230:        objProject.SelectSheet()
 240:        oFltTasks = objProject.ActiveSelection.Tasks
 250:        If Not oFltTasks Is Nothing Then
-260:            nThreshold = oFltTasks.Count
+260:            nMissing = oFltTasks.Count
 270:            InsertCurrentTag(sKey, oFltTasks)
 280:        End If
 
@@ -92,9 +92,9 @@ Partial Public Class frmInspectSched
 400:            End If
 410:        End If
 
-420:        dcmaCheck.Count = nThreshold
+420:        dcmaCheck.Count = nMissing
 430:        dcmaCheck.Denom = nTotTasks
-440:        dcmaCheck.Percentage = nThreshold / nTotTasks * 100
+440:        dcmaCheck.Percentage = nMissing / nTotTasks * 100
 450:        dcmaCheck.Goal = " <= " & nGoal
 460:        dcmaCheck.Score = dcmaCheck.Percentage <= nGoal
 
