@@ -6,7 +6,7 @@ Imports QuasaVia.BRIDEVIKConstants
 Imports QuasaVia.FieldUtilities
 Imports QuasaVia.frmDiagnostic
 Imports QuasaVia.LogUtilities
-Imports BRIDEVIK = Microsoft.Office.Interop.MSProject
+Imports MSProject = Microsoft.Office.Interop.MSProject
 #End Region
 
 Partial Public Class frmInspectSched
@@ -16,7 +16,7 @@ Partial Public Class frmInspectSched
 
     Public Function check_DECM_InvalASAF(ByVal sKey As String, Optional ByVal sExemptCode As String = "") As DCMACheck 'DCMA9
         Dim dStatDate As Date
-        Dim objActualTasks As BRIDEVIK.Tasks 'BRIDEVIK.Task ''this will be a collection of tasks
+        Dim objActualTasks As MSProject.Tasks 'MSProject.Task ''this will be a collection of tasks
         Dim nActualCount As Double 'actual number of tasks that meet the first filter 
         Dim nTotalCount As Double 'total number of ended tasks OR have test for "no"
 
