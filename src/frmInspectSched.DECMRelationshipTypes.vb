@@ -85,7 +85,7 @@ Partial Public Class frmInspectSched
 130:        If bProj10Pro Then
                 ' The Active row is appended only when bProj10Pro is set, so inactive tasks are
                 ' left out of both the tagged count and the exempt count. Keep this row identical
-                ' in the exempt pass at 134 so the two counts draw from the same pool.
+                ' in the exempt pass at 270 so the two counts draw from the same pool.
                 objProject.FilterEdit(Name:=FILTERNAME, TaskFIlter:=True, FieldName:="", NewFieldName:="Active", Test:="equals", Value:="Yes", Operation:="And", ShowSummaryTasks:=False)
             End If
 
@@ -138,7 +138,7 @@ Partial Public Class frmInspectSched
                 ' that are scheduled with respect to the status date
                 ' -------------------------------------------------------------------------------------
 270:            If bProj10Pro Then
-                    ' This must match the Active row at 82. Otherwise Exempt would include
+                    ' This must match the Active row at 130. Otherwise Exempt would include
                     ' inactive tasks that Count can never contain.
                     objProject.FilterEdit(Name:=FILTERNAME, TaskFIlter:=True, FieldName:="", NewFieldName:="Active", Test:="equals", Value:="Yes", Operation:="And", ShowSummaryTasks:=False)
                 End If
@@ -269,7 +269,7 @@ Partial Public Class frmInspectSched
                 ' that are scheduled with respect to the status date
                 ' -------------------------------------------------------------------------------------
 270:            If bProj10Pro Then
-                    ' This must match the Active row at 199 so that Exempt and Count are taken
+                    ' This must match the Active row at 120 so that Exempt and Count are taken
                     ' from the same set of tasks.
                     objProject.FilterEdit(Name:=FILTERNAME, TaskFilter:=True, FieldName:="", NewFieldName:="Active", Test:="equals", Value:="Yes", Operation:="And", ShowSummaryTasks:=False)
                 End If
