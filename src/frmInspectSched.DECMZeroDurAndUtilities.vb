@@ -239,7 +239,7 @@ Partial Public Class frmInspectSched
     End Function
 
     Private Function ProfExists(ByVal sProfileName As String)
-        Dim regFilters As RegistryKey
+        Dim regSettings As RegistryKey
         Dim SKey As String
         Dim sReturn As Object, sSubKeys() As String
 
@@ -247,12 +247,12 @@ Partial Public Class frmInspectSched
         sReturn = False
 
         ' A missing key means no profiles are saved, and False is returned.
-        regFilters = Registry.CurrentUser.OpenSubKey("Software\VB and VBA Program Settings\SharedFlds_OthUtils")
-        If regFilters Is Nothing Then
+        regSettings = Registry.CurrentUser.OpenSubKey("Software\VB and VBA Program Settings\SharedFlds_OthUtils")
+        If regSettings Is Nothing Then
             'no entries, return false
         Else
 
-            sSubKeys = regFilters.GetSubKeyNames()
+            sSubKeys = regSettings.GetSubKeyNames()
             For Each SKey In sSubKeys
                 ' Stored profile subkeys carry the PROFTAG prefix, so the name passed in is
                 ' matched only with that prefix added.
@@ -260,14 +260,14 @@ Partial Public Class frmInspectSched
                     'profile found
                     sReturn = True
                     'only deal with the one at hand
-                    regFilters.Close()
-                    GoTo evtfound
+                    regSettings.Close()
+                    GoTo ProfFound
                 End If
             Next
-            regFilters.Close()
+            regSettings.Close()
         End If
 
-evtfound:
+ProfFound:
         Return sReturn
 
     End Function
